@@ -54,17 +54,17 @@ Partial Public Class reserv2
         If ComboBox1.SelectedIndex = -1 Then
             r2.Fields("Gender").Value = System.DBNull.Value
         Else
-            r2.Fields("Gender").Value = ComboBox1.GetItemData(ComboBox1.SelectedIndex)
+            r2.Fields("Gender").Value = VB6.GetItemData(ComboBox1, ComboBox1.SelectedIndex)
         End If
         If ComboBox4.SelectedIndex = -1 Then
             r2.Fields("comp").Value = System.DBNull.Value
         Else
-            r2.Fields("comp").Value = ComboBox4.GetItemData(ComboBox4.SelectedIndex)
+            r2.Fields("comp").Value = VB6.GetItemData(ComboBox4, ComboBox4.SelectedIndex)
         End If
         If ComboBox2.SelectedIndex = -1 Then
             r2.Fields("comp_cat").Value = System.DBNull.Value
         Else
-            r2.Fields("comp_cat").Value = ComboBox2.GetItemData(ComboBox2.SelectedIndex)
+            r2.Fields("comp_cat").Value = VB6.GetItemData(ComboBox2, ComboBox2.SelectedIndex)
         End If
 
         Dim xrResult As Boolean = True
@@ -269,7 +269,7 @@ Partial Public Class reserv2
         If ComboBox5.Text = "" Then
             dr_code = 0
         Else
-            dr_code = ComboBox5.GetItemData(ComboBox5.SelectedIndex)
+            dr_code = VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex)
         End If
         r.Open("select deprat.*,dr_data.drname  FROM deprat LEFT OUTER JOIN dr_data ON deprat.def_doc = dr_data.drcode where code = " & dr_code, db)
         ' When no row matches, yprs to yprs4 and xsrv keep the values from the previous selection.
@@ -363,7 +363,7 @@ Partial Public Class reserv2
                 ryp.Open("SELECT test_data.* from test_data  where  stat = 1 and isnull(done,0) <> 1  Order By isnull(d_ser,1000),serial", db)
             Else
 
-                ryp.Open("SELECT test_data.* from test_data  where  r_type = " & ComboBox5.GetItemData(ComboBox5.SelectedIndex) & " and stat = 1 and isnull(done,0) <> 1  Order By isnull(d_ser,1000),serial", db)
+                ryp.Open("SELECT test_data.* from test_data  where  r_type = " & VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex) & " and stat = 1 and isnull(done,0) <> 1  Order By isnull(d_ser,1000),serial", db)
 
             End If
 

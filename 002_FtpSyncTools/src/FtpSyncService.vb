@@ -48,6 +48,21 @@ Public Class FtpSyncService
     Public tmk_user As String = "folders@files.example"
     Public tmk_pass As String = "<CLOUD_FTP_PASSWORD>"
     Public tmk_server As String = "ftp://cloud.files.example"
+    Public files_server As String = "ftp://files.example"
+    Public upd_user As String = "updates@files.example"
+    Public upd_pass As String = "<UPDATE_FTP_PASSWORD>"
+    Public act_user As String = "activation@files.example"
+    Public act_pass As String = "<ACTIVATION_FTP_PASSWORD>"
+    Public lan_server As String = "ftp://203.0.113.10/Updates"
+    Public lan_user As String = "backup@lan.example"
+    Public lan_pass As String = "<BACKUP_FTP_PASSWORD>"
+    Public folder_server As String = "ftp://203.0.113.20"
+    Public smtp_server As String = "smtp.live.com"
+    Public smtp_port As Integer = 587
+    Public checkip_old_url As String = "http://checkip.dyndns.org/"
+    Public checkip_url As String = "https://checkip.amazonaws.com"
+    Public up_file As String
+    Public xu_date As Date
     Public SysdirN As String
     Public fcust As Integer
     Public fco_code As Integer
@@ -236,10 +251,10 @@ L1:
         Dim ym(1) As String
         up_file = ""
         Dim ftppath As String
-        Dim ftprequest As FtpWebRequest = DirectCast(FtpWebRequest.Create("ftp://files.example"), FtpWebRequest)
+        Dim ftprequest As FtpWebRequest = DirectCast(FtpWebRequest.Create(files_server), FtpWebRequest)
         Dim proxy As WebProxy = WebProxy.GetDefaultProxy
         ftprequest.Proxy = proxy
-        ftprequest.Credentials = New NetworkCredential("updates@files.example", "<UPDATE_FTP_PASSWORD>")
+        ftprequest.Credentials = New NetworkCredential(upd_user, upd_pass)
         ftprequest.Method = System.Net.WebRequestMethods.Ftp.ListDirectoryDetails
 
         Dim ftpresponse As FtpWebResponse = DirectCast(ftprequest.GetResponse, FtpWebResponse)
@@ -327,7 +342,7 @@ L1:     get_update = "XXX" & up_file
         On Error GoTo L1
         Dim ym(1) As String
         Dim ftppath As String
-        Dim ftprequest As FtpWebRequest = DirectCast(FtpWebRequest.Create("ftp://files.example"), FtpWebRequest)
+        Dim ftprequest As FtpWebRequest = DirectCast(FtpWebRequest.Create(files_server), FtpWebRequest)
         Dim proxy As WebProxy = WebProxy.GetDefaultProxy
         ftprequest.Proxy = proxy
         ftprequest.Credentials = New NetworkCredential(xu, xp)
@@ -363,7 +378,7 @@ L1:     get_update = "XXX" & up_file
                         x2 = InStr(1, xupd, ".sec")
                         ftppath = Mid$(xupd, x1, x2 + 4 + xlen)
                         up_file = ftppath
-                        xt = down_file("ftp://files.example", up_file, path, xu, xp)
+                        xt = down_file(files_server, up_file, path, xu, xp)
                     End If
                 End If
             Next
@@ -392,7 +407,7 @@ L1:
             If Not IsWithinFolder(down_p, down_p & acsv) Then
                 Return False
             End If
-            Dim W As Byte() = client.DownloadData("ftp://files.example/" & acsv)
+            Dim W As Byte() = client.DownloadData(files_server & "/" & acsv)
             Dim FS As FileStream = File.Create(down_p & acsv)
             FS.Write(W, 0, W.Length)
             FS.Close()
@@ -525,13 +540,13 @@ L1:
         Dim client As New WebClient
         Dim proxy As WebProxy = WebProxy.GetDefaultProxy
         client.Proxy = proxy
-        client.Credentials = New NetworkCredential("updates@files.example", "<UPDATE_FTP_PASSWORD>")
+        client.Credentials = New NetworkCredential(upd_user, upd_pass)
 
 
         If Not IsWithinFolder(down_p, down_p & acsv) Then
             Return False
         End If
-        Dim W As Byte() = client.DownloadData("ftp://files.example/" & acsv)
+        Dim W As Byte() = client.DownloadData(files_server & "/" & acsv)
         Try
             Dim FS As FileStream = File.Create(down_p & acsv)
             FS.Write(W, 0, W.Length)
@@ -615,10 +630,10 @@ L1:
         Dim ym(1) As String
 
         Dim ftppath As String
-        Dim ftprequest As FtpWebRequest = DirectCast(FtpWebRequest.Create("ftp://203.0.113.10/Updates"), FtpWebRequest)
+        Dim ftprequest As FtpWebRequest = DirectCast(FtpWebRequest.Create(lan_server), FtpWebRequest)
         Dim proxy As WebProxy = WebProxy.GetDefaultProxy
         ftprequest.Proxy = proxy
-        ftprequest.Credentials = New NetworkCredential("backup@lan.example", "<BACKUP_FTP_PASSWORD>")
+        ftprequest.Credentials = New NetworkCredential(lan_user, lan_pass)
         ftprequest.Method = System.Net.WebRequestMethods.Ftp.ListDirectoryDetails
 
         Dim ftpresponse As FtpWebResponse = DirectCast(ftprequest.GetResponse, FtpWebResponse)
@@ -711,7 +726,7 @@ L1:     get_updateL = "XXX" & up_file
         Dim TheRequest1 As FtpWebRequest
         Dim TheResponse As FtpWebResponse
         TheRequest1 = CType(WebRequest.Create(TheServerURL & OldFile), FtpWebRequest)
-        TheRequest1.Credentials = New NetworkCredential("activation@files.example", "<ACTIVATION_FTP_PASSWORD>")
+        TheRequest1.Credentials = New NetworkCredential(act_user, act_pass)
         TheRequest1.Method = WebRequestMethods.Ftp.Rename
         TheRequest1.RenameTo = NewName
         RenameFileOnServer = False
@@ -738,7 +753,7 @@ L1:     get_updateL = "XXX" & up_file
         Dim TheRequest1 As FtpWebRequest
         Dim TheResponse As FtpWebResponse
         TheRequest1 = CType(WebRequest.Create(TheServerURL & OldFile), FtpWebRequest)
-        TheRequest1.Credentials = New NetworkCredential("activation@files.example", "<ACTIVATION_FTP_PASSWORD>")
+        TheRequest1.Credentials = New NetworkCredential(act_user, act_pass)
         TheRequest1.Method = WebRequestMethods.Ftp.DeleteFile
         DeleteFileOnServer = False
         Try
@@ -755,7 +770,7 @@ L1:     get_updateL = "XXX" & up_file
         End Try
     End Function
     Function creat_folder(ByRef filepathinftp As String, ByRef password As String, ByRef username As String, ByRef xport As String)
-        Dim ftpreq As FtpWebRequest = CType(WebRequest.Create(CType("ftp://203.0.113.20" & ":" & Trim(xport) & "/" & filepathinftp, String)), FtpWebRequest)
+        Dim ftpreq As FtpWebRequest = CType(WebRequest.Create(CType(folder_server & ":" & Trim(xport) & "/" & filepathinftp, String)), FtpWebRequest)
         Try
             ftpreq.Credentials = New NetworkCredential(username, password)
 
@@ -784,7 +799,7 @@ L1:     get_updateL = "XXX" & up_file
         client.Headers.Add("user-agent", "Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.2; .NET CLR1.0.3705;)")
         Dim request As System.IO.Stream
         Dim url As String
-        url = "http://checkip.dyndns.org/"
+        url = checkip_old_url
         Dim ProxyIE As IWebProxy = System.Net.WebRequest.GetSystemWebProxy()
         ProxyIE.Credentials = System.Net.CredentialCache.DefaultNetworkCredentials
         client.Proxy = ProxyIE
@@ -811,7 +826,7 @@ L1:     get_updateL = "XXX" & up_file
         Dim pub_ip As String
         Dim client As New Net.WebClient
 
-        pub_ip = client.DownloadString("https://checkip.amazonaws.com")
+        pub_ip = client.DownloadString(checkip_url)
 
         Dim new_ip As String = pub_ip 'Replaces pesky "." in Ip address
         new_ip = Replace(new_ip, ".", "-")
@@ -896,13 +911,13 @@ L1:     get_updateL = "XXX" & up_file
 
             ' Set email body.
             newEmail.Body = xbody
-            Dim client As New SmtpClient("smtp.live.com")
+            Dim client As New SmtpClient(smtp_server)
 
             client.EnableSsl = True
 
             client.Credentials = New Net.NetworkCredential(xx, yy)
 
-            client.Port = 587
+            client.Port = smtp_port
 
             ' Send the email
             client.Send(newEmail)
@@ -916,7 +931,7 @@ L1:     get_updateL = "XXX" & up_file
     End Function
 
     Function chk_folder(ByRef filepathinftp As String, ByRef password As String, ByRef username As String, ByRef xport As String) As Boolean
-        Dim requestDir As Object = DirectCast(WebRequest.Create(CType("ftp://203.0.113.20" & ":" & Trim(xport) & "/" & filepathinftp, [String])), FtpWebRequest)
+        Dim requestDir As Object = DirectCast(WebRequest.Create(CType(folder_server & ":" & Trim(xport) & "/" & filepathinftp, [String])), FtpWebRequest)
         Try
 
             requestDir.Credentials = New NetworkCredential(username, password)
@@ -1037,7 +1052,7 @@ L1:     get_updateL = "XXX" & up_file
         xt = xt & "=" & Format(dt_rec2, "yyyy-MM-dd") & ".dat"
 
         Dim cfp As Object = New FtpSyncService
-        Dim aa As Boolean = cfp.RenameFileOnServer("ftp://files.example/", tn, xt)
+        Dim aa As Boolean = cfp.RenameFileOnServer(files_server & "/", tn, xt)
         chk_act = xstatus
     End Function
     Function get_tmp_act(ByVal xname As String) As String
@@ -1047,10 +1062,10 @@ L1:     get_updateL = "XXX" & up_file
         Dim ym(1) As String
 
         Dim ftppath As String
-        Dim ftprequest As FtpWebRequest = DirectCast(FtpWebRequest.Create("ftp://files.example"), FtpWebRequest)
+        Dim ftprequest As FtpWebRequest = DirectCast(FtpWebRequest.Create(files_server), FtpWebRequest)
         Dim proxy As WebProxy = WebProxy.GetDefaultProxy
         ftprequest.Proxy = proxy
-        ftprequest.Credentials = New NetworkCredential("activation@files.example", "<ACTIVATION_FTP_PASSWORD>")
+        ftprequest.Credentials = New NetworkCredential(act_user, act_pass)
         ftprequest.Method = System.Net.WebRequestMethods.Ftp.ListDirectoryDetails
 
         Dim ftpresponse As FtpWebResponse = DirectCast(ftprequest.GetResponse, FtpWebResponse)
@@ -1832,6 +1847,9 @@ L1:
         <VBFixedString(100)> Dim SqlSaPassword As String
         <VBFixedString(500)> Dim coname As String
         <VBFixedString(50)> Dim SecretText As String
+    End Structure
+    Public Structure my_date
+        Dim xd As Date
     End Structure
     Public Structure rec_date
         <VBFixedString(25)> Dim Ydate As String

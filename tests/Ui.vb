@@ -1,0 +1,109 @@
+Imports System.Threading
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The program's forms live on one thread, as in the program; each test body runs there.
+''' Message boxes and the program's own modal dialogs are answered by a timer on that thread.
+''' </summary>
+Friend Module Ui
+    Private ctl As Control
+    Private ready As New ManualResetEvent(False)
+    ''' <summary>The texts of the message boxes shown since the last Run.</summary>
+    Public Messages As New List(Of String)
+    ''' <summary>How the next message boxes are answered.</summary>
+    Public Reply As DialogResult = DialogResult.Yes
+    Private dialogs As New Queue(Of Action(Of Form))
+
+    ''' <summary>The program's default form instances (My.Forms).</summary>
+    Public Function F() As Dr_Center.My.MyProject.MyForms
+        Return Dr_Center.My.MyProject.Forms
+    End Function
+
+    Private Sub start()
+        If ctl IsNot Nothing Then Return
+        Dim t As New Thread(Sub()
+                                ctl = New Control
+                                ctl.CreateControl()
+                                Dim tm As New System.Windows.Forms.Timer With {.Interval = 200}
+                                AddHandler tm.Tick, AddressOf answer
+                                tm.Start()
+                                ready.Set()
+                                Application.Run()
+                            End Sub)
+        t.SetApartmentState(ApartmentState.STA)
+        t.IsBackground = True
+        t.Start()
+        ready.WaitOne()
+    End Sub
+
+    ''' <summary>Runs a test body on the forms' thread.</summary>
+    Public Sub Run(ByVal body As Action)
+        start()
+        Dim err As Exception = Nothing
+        Messages.Clear()
+        Reply = DialogResult.Yes
+        dialogs.Clear()
+        ctl.Invoke(New MethodInvoker(Sub()
+                                         Try
+                                             body()
+                                         Catch ex As Exception
+                                             err = ex
+                                         End Try
+                                     End Sub))
+        If err IsNot Nothing Then Throw New Exception(err.ToString(), err)
+    End Sub
+
+    ''' <summary>The next modal form the program shows (not a message box) is handed to act.</summary>
+    Public Sub OnDialog(ByVal act As Action(Of Form))
+        dialogs.Enqueue(act)
+    End Sub
+
+    Private Sub answer(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Visible OrElse Not f.Modal Then Continue For
+            Dim fi = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+            If fi IsNot Nothing Then
+                Messages.Add(CStr(fi.GetValue(f)))
+                Dim buttons = CType(f.GetType().GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), MessageBoxButtons)
+                f.DialogResult = If(buttons = MessageBoxButtons.OK, DialogResult.OK, Reply)
+            ElseIf dialogs.Count > 0 Then
+                dialogs.Dequeue()(f)
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Points the start's settings record at the test database, opens it through the start's own
+    ''' routine, and sets the state a licensed login leaves: this user, all rights on.
+    ''' </summary>
+    Public Sub Login()
+        Dim ss As New Dr_Center.Module1.ztype
+        ss.xserver = "127.0.0.1,14330"
+        ss.xdata = If(Environment.GetEnvironmentVariable("DRC_TEST_DB"), "drcenter_test")
+        Dim f As Integer = FreeFile()
+        FileOpen(f, AppDomain.CurrentDomain.BaseDirectory & "/datacon.stk", OpenMode.Random, , , Len(ss))
+        FilePut(f, ss, 1)
+        FileClose(f)
+        If Dr_Center.Module1.db Is Nothing Then Dr_Center.My.MyApplication.open_db()
+        Dr_Center.Module1.xuser = "test"
+        Dr_Center.Module1.xuser_code = 1
+        Dr_Center.Module1.xuser_perm = New String("1", 254)
+        Dr_Center.Module1.xperm = New String("0", 254)
+        Dr_Center.Module1.xapp = "Dr Center"
+    End Sub
+
+    ''' <summary>Runs a statement on the test database (a test's setup).</summary>
+    Public Sub Exec(ByVal text As String)
+        Scalar(text)
+    End Sub
+
+    ''' <summary>The first value a query reads from the test database (a test's check).</summary>
+    Public Function Scalar(ByVal text As String) As Object
+        Using c As New SqlClient.SqlConnection(Dr_Center.Module1.cnn.ConnectionString)
+            c.Open()
+            Return New SqlClient.SqlCommand(text, c).ExecuteScalar()
+        End Using
+    End Function
+End Module
