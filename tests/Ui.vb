@@ -92,6 +92,9 @@ Friend Module Ui
         Dr_Center.Module1.xuser_perm = New String("1", 254)
         Dr_Center.Module1.xperm = New String("0", 254)
         Dr_Center.Module1.xapp = "Dr Center"
+        Dr_Center.Module1.xR_printer = ""
+        Dr_Center.Module1.xC_printer = ""
+        Dr_Center.Module1.xD_port = ""
     End Sub
 
     ''' <summary>Runs a statement on the test database (a test's setup).</summary>
