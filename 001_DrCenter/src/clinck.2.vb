@@ -113,8 +113,8 @@ Partial Public Class clinck
             ' Dates appear as year/month/day with slashes, whatever the system culture.
             dg2.Rows(i).Cells(0).Value = Format(r1.Fields("date").Value, "yyyy/MM/dd")
             dg2.Rows(i).Cells(1).Value = r1.Fields("ser_").Value
-            ' A null value shows as 0 here, while column 1 keeps the raw value.
-            dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("ser_").Value), 0, r1.Fields("ser_").Value)
+            ' The visit's reservation serial; a null value shows as 0.
+            dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("r_ser").Value), 0, r1.Fields("r_ser").Value)
             i = i + 1
             r1.MoveNext()
         Loop
@@ -330,8 +330,8 @@ Partial Public Class clinck
             ' Drug mode layout: 0 display name, 1 drug code (hidden), 2 dose (hidden), 3
             ' diagnosis, 4 stock.
             D3.Columns(0).Width = 250
-            D3.Columns(1).Width = 0
-            D3.Columns(2).Width = 0
+            D3.Columns(1).Width = 5
+            D3.Columns(2).Width = 5
             D3.Columns(3).Width = 250
             D3.Columns(4).Width = 50
             D3.Columns(1).Visible = False
@@ -383,11 +383,11 @@ Partial Public Class clinck
 
         ElseIf xsr_typ = 2 Then
             ' Dosage mode layout: 0 code (hidden), 1 name.
-            D3.Columns(0).Width = 0
+            D3.Columns(0).Width = 5
             D3.Columns(1).Width = 400
-            D3.Columns(2).Width = 0
-            D3.Columns(3).Width = 0
-            D3.Columns(4).Width = 0
+            D3.Columns(2).Width = 5
+            D3.Columns(3).Width = 5
+            D3.Columns(4).Width = 5
             D3.Columns(0).Visible = False
             D3.Columns(1).Visible = True
             D3.Columns(2).Visible = False
@@ -428,6 +428,15 @@ Partial Public Class clinck
             D3.CurrentCell = D3.Item(1, 0)
             D3.Visible = True
             r1.Close()
+        End If
+    End Sub
+    ''' <summary>
+    ''' Switching between search by name and by indication searches the drug text again.
+    ''' </summary>
+    Private Sub RadioButton8_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton8.CheckedChanged, RadioButton6.CheckedChanged
+        If sender.Checked Then
+            xsr_typ = 1
+            sear2()
         End If
     End Sub
     Private Sub D3_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles D3.CellContentClick

@@ -9,7 +9,9 @@ Partial Public Class clinck
     Friend WithEvents Date1 As System.Windows.Forms.DateTimePicker
     Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
 
-    Dim r2 As Recordset
+    Dim r2 As New Recordset
+    Dim r3 As New Recordset
+    Dim xopen, xload As Short
     Dim xnew As Boolean
     Dim r_print As Recordset
     Dim xr_ser As Integer
@@ -356,14 +358,14 @@ Partial Public Class clinck
 
     End Sub
     ''' <summary>
-    ''' Returns the text after the last backslash; a path with no backslash comes back whole, since
-    ''' LastIndexOf gives -1 and the substring starts at 0.
+    ''' Returns the text after the last backslash or slash (the file dialog gives slashes under Mono);
+    ''' a path with neither comes back whole, since LastIndexOfAny gives -1 and the substring starts at 0.
     ''' </summary>
     Public Function GetFileName(ByVal filepath As String) As String
         'C:\myfile.txt --> myfile.txt
         Dim xBeginLoc As Integer
         Dim xEndPos As Integer
-        xBeginLoc = filepath.LastIndexOf("\")
+        xBeginLoc = filepath.LastIndexOfAny({"\"c, "/"c})
         xEndPos = filepath.Length
         Return filepath.Substring(xBeginLoc + 1, xEndPos - xBeginLoc - 1)
 
@@ -412,6 +414,33 @@ Partial Public Class clinck
             sublingrep.Show()
             sublingrep.BringToFront()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Opens a sessions list with this patient's name in its search box, which lists the patient's
+    ''' sessions between the list's dates.
+    ''' </summary>
+    Private Sub show_sessions(ByVal frm As Form, ByVal search As TextBox)
+        If TextBox2.Text = "" Then
+            MsgBox("Please ... Select patient")
+            Exit Sub
+        End If
+        frm.MdiParent = MDIParent1
+        frm.Show()
+        search.Text = TextBox3.Text
+        frm.BringToFront()
+    End Sub
+
+    Private Sub Button17_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button17.Click
+        show_sessions(subcut1, subcut1.TextBox1)
+    End Sub
+
+    Private Sub Button18_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button18.Click
+        show_sessions(subling1, subling1.TextBox1)
+    End Sub
+
+    Private Sub Button19_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button19.Click
+        show_sessions(blazma, blazma.TextBox1)
     End Sub
 
     Private Sub Label10_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label10.Click

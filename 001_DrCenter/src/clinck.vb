@@ -156,7 +156,8 @@ Partial Public Class clinck
         d1.ColumnHeadersDefaultCellStyle.Font = New Font("tahoma", 8, FontStyle.Bold)
         d1.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         d1.Columns(0).Width = 250
-        d1.Columns(1).Width = 0
+        ' 5 is the least width a column takes (Windows turns 0 into it, Mono refuses 0).
+        d1.Columns(1).Width = 5
         d1.Columns(1).Visible = False
         d1.Columns(2).Visible = False
 
@@ -175,7 +176,7 @@ Partial Public Class clinck
         dg2.ColumnHeadersDefaultCellStyle.Font = New Font("tahoma", 8, FontStyle.Bold)
         dg2.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         dg2.Columns(0).Width = 150
-        dg2.Columns(1).Width = 0
+        dg2.Columns(1).Width = 5
         dg2.Columns(1).Visible = False
         dg2.Columns(2).Visible = False
 
@@ -195,8 +196,8 @@ Partial Public Class clinck
         D3.ColumnHeadersDefaultCellStyle.Font = New Font("tahoma", 8, FontStyle.Bold)
         D3.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         D3.Columns(0).Width = 250
-        D3.Columns(1).Width = 0
-        D3.Columns(2).Width = 0
+        D3.Columns(1).Width = 5
+        D3.Columns(2).Width = 5
         D3.Columns(3).Width = 250
         D3.Columns(4).Width = 50
         D3.Columns(1).Visible = False
@@ -367,6 +368,32 @@ Partial Public Class clinck
 
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Choosing a clinic or a doctor filters the waiting list again, except while Load fills them.
+    ''' </summary>
+    Private Sub ComboBox5_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox5.SelectedIndexChanged, ComboBox2.SelectedIndexChanged, ComboBox2.SelectedValueChanged
+        If xload = 0 Then
+            put_con_data()
+        End If
+    End Sub
+
+    Private Sub Button15_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button15.Click
+        put_con_data()
+    End Sub
+
+    ''' <summary>
+    ''' Takes the waiting patient chosen in D4 into a new visit on that reservation's serial.
+    ''' </summary>
+    Private Sub Button16_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button16.Click
+        If D4.CurrentRow Is Nothing Then
+            Exit Sub
+        End If
+        xr_ser = Val(D4.CurrentRow.Cells(1).Value.ToString)
+        TextBox2.Text = D4.CurrentRow.Cells(2).Value.ToString
+        TextBox2_Validating(TextBox2, New System.ComponentModel.CancelEventArgs)
+        Button5_Click(Button5, EventArgs.Empty)
     End Sub
     Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.Click
 
