@@ -43,6 +43,11 @@ Module Module1
     Public xapp As String
     Public xgenpass As String
     Public xt_s_ok As Int32
+    ''' <summary>
+    ''' Set by cash_scr: xok 1 when the cash dialog was left without OK (the save stops), 0 on OK, and
+    ''' zpay the amount the patient handed over.
+    ''' </summary>
+    Public xok As Int32, zpay As Single
     Public xuser As String
     Public xSt_name As String
     Public xSt_addr As String

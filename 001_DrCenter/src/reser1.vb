@@ -179,13 +179,13 @@ Public Class reser1
             xcash = xcstdf.xcash
             record = New ADODB.Recordset
             ' Shifts for this cash desk come back ordered by scode, so MoveLast reaches the
-            ' highest scode. No shift rows lets the booking go ahead. A null e_date on that last
-            ' shift blocks it.
+            ' highest scode. No shift rows lets the booking go ahead. An e_date on that last shift
+            ' (a closed shift) blocks it.
             record.Open("select * from shift where   cash_no = " & xcash & " order by scode ", db, 2, 3)
             If record.RecordCount = 0 Then
             Else
                 record.MoveLast()
-                If Not IsDBNull(record.Fields("e_date").Value) Then
+                If IsDBNull(record.Fields("e_date").Value) Then
                 Else
                     MsgBox("لا يمكن تسجيل حجز بدون فتح ورديه جديده", MsgBoxStyle.OkOnly, xapp)
                     Exit Sub

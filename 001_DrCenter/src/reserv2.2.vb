@@ -140,7 +140,7 @@ Partial Public Class reserv2
         dg1.Columns(1).DefaultCellStyle.Font = New Font("tahoma", 8, FontStyle.Bold)
         dg1.ColumnHeadersDefaultCellStyle.Font = New Font("tahoma", 8, FontStyle.Bold)
         dg1.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-        dg1.Columns(0).Width = 0
+        dg1.Columns(0).Width = dg1.Columns(0).MinimumWidth
         dg1.Columns(1).Width = 250
         dg1.Columns(2).Visible = False
         dg1.Columns(0).HeaderText = "Code"
@@ -156,7 +156,7 @@ Partial Public Class reserv2
         DG5.Columns(1).DefaultCellStyle.Font = New Font("tahoma", 8, FontStyle.Bold)
         DG5.ColumnHeadersDefaultCellStyle.Font = New Font("tahoma", 9, FontStyle.Bold)
         DG5.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-        DG5.Columns(0).Width = 0
+        DG5.Columns(0).Width = DG5.Columns(0).MinimumWidth
         DG5.Columns(1).Width = 250
         DG5.Columns(2).Visible = False
         DG5.Columns(0).HeaderText = "Code"

@@ -34,7 +34,7 @@ Partial Public Class reserv2
     Friend WithEvents Button8 As System.Windows.Forms.Button
     Friend WithEvents Panel1 As System.Windows.Forms.Panel
 
-    Dim table1 As DataTable
+    Dim table1 As New DataTable
     Dim yprs, yprs2, yprs3, yprs4 As Single
 
     Private Sub dg1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles dg1.KeyDown

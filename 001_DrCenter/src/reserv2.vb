@@ -8,6 +8,29 @@ Partial Public Class reserv2
 	Friend WithEvents TextBox28 As System.Windows.Forms.TextBox
 #End Region 
     Dim xopen As Integer
+    ''' <summary>
+    ''' r1 serves the searches, r2 the lists and saves, r4 the stored reservation and its sums, r5 the
+    ''' doctors. ADODB will not open a recordset that is already open, so two steps must not share one.
+    ''' </summary>
+    Dim r1, r2, r4, r5 As New ADODB.Recordset
+    ''' <summary>The services of ComboBox7 (code, name), filled by put_combo_data.</summary>
+    Dim table2 As New DataTable
+    ''' <summary>
+    ''' Set by the caller before the form loads: xnew True adds a reservation in clinic xdep (a clinic
+    ''' name); False edits reservation xser of cash box ycash.
+    ''' </summary>
+    Public xnew As Boolean
+    Public xser, ycash As Integer
+    Public xdep As String = ""
+    ''' <summary>While xv is nonzero, TextBox20_TextChanged skips the doctor search.</summary>
+    Dim xv As Short
+    ''' <summary>Default visit price (basic.prs) and the patient's percent of the net price.</summary>
+    Dim xprs, xpat_per As Single
+    ''' <summary>
+    ''' Payment id stored in pay_id, the refund row's id (0 until one is written), the day number,
+    ''' basic.d_ser_w (0: one day numbering for all clinics) and deprat.service (1: no doctor).
+    ''' </summary>
+    Dim yid, xcan_id, xd_Ser, xres_way, xsrv As Integer
     Private Sub reserv_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' Activated fires each time the form regains focus, so this guard moves it to the corner
         ' only once and later user moves stay.
@@ -20,6 +43,156 @@ Partial Public Class reserv2
     End Sub
     Private Sub reserv_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
+    End Sub
+    ''' <summary>
+    ''' Fills the patient fields from one patient row, by the code in TextBox1 when xty is 0 and by the
+    ''' exact name in TextBox2 otherwise. With no match it warns and clears every patient field.
+    ''' </summary>
+    Sub sear1()
+        Dim xwh As String
+        If xty = 0 Then
+            xwh = " Where pcode = " & Val(TextBox1.Text)
+        Else
+            xwh = " Where pname = '" & Replace(TextBox2.Text, "'", "''") & "'"
+        End If
+        r1.Open("SELECT patient.*, gender.gname AS Expr1, company.cname, comp_cat.cat_name " & _
+         "FROM patient LEFT OUTER JOIN " & _
+         "company ON patient.comp = company.ccode LEFT OUTER JOIN " & _
+         "comp_cat ON patient.comp_cat = comp_cat.cat_code AND patient.comp = comp_cat.ccode LEFT OUTER JOIN " & _
+         "gender ON patient.gender = gender.gcode " & xwh, db)
+        If r1.RecordCount = 0 Then
+            MsgBox("Patients not present")
+            TextBox2.Text = ""
+            TextBox1.Text = ""
+            TextBox3.Text = ""
+            TextBox4.Text = ""
+            TextBox5.Text = ""
+            TextBox6.Text = ""
+            TextBox8.Text = ""
+            TextBox7.Text = ""
+            MaskedTextBox1.Mask = "0000/00/00"
+            ComboBox1.Text = ""
+            ComboBox2.Text = ""
+            xv = 0
+            r1.Close()
+            Exit Sub
+        End If
+        TextBox2.Text = Trim(r1.Fields("pname").Value)
+        TextBox3.Text = Trim(r1.Fields("paddr").Value)
+        TextBox4.Text = Trim(r1.Fields("ptel").Value)
+        TextBox5.Text = Trim(r1.Fields("pmob1").Value)
+        TextBox6.Text = Trim(r1.Fields("pmob2").Value)
+        xpat_per = 100
+        If Not IsDBNull(r1.Fields("bdate").Value) Then
+            MaskedTextBox1.Text = Format(r1.Fields("bdate").Value, "yyyy/MM/dd")
+            Dim brd As Date, mth, yer As Integer
+            brd = r1.Fields("bdate").Value
+            mth = DateDiff(DateInterval.Month, brd.Date, Now.Date)
+            yer = Fix(mth / 12)
+            mth = mth - (yer * 12)
+            TextBox8.Text = mth
+            TextBox7.Text = yer
+        End If
+        ' The stored age overwrites the years computed from bdate; the computed months stay.
+        TextBox7.Text = Trim(IIf(IsDBNull(r1.Fields("age").Value), "", r1.Fields("age").Value))
+        ComboBox1.Text = Trim(IIf(IsDBNull(r1.Fields("expr1").Value), "", r1.Fields("expr1").Value))
+        ComboBox4.Text = Trim(IIf(IsDBNull(r1.Fields("cname").Value), "", r1.Fields("cname").Value))
+        Dim xco As Short
+        If ComboBox4.SelectedIndex <> -1 Then xco = VB6.GetItemData(ComboBox4, ComboBox4.SelectedIndex)
+        r2.Open("select * from comp_cat where ccode =" & xco, db)
+        ComboBox2.Items.Clear()
+        Dim ji As Short
+        Do While Not r2.EOF
+            ComboBox2.Items.Add(Trim(IIf(IsDBNull(r2.Fields("cat_name").Value), " ", r2.Fields("cat_name").Value)))
+            VB6.SetItemData(ComboBox2, ji, r2.Fields("cat_code").Value)
+            ji = ji + 1
+            r2.MoveNext()
+        Loop
+        r2.Close()
+        ' Set after the list is rebuilt, because Items.Clear above would drop an earlier choice.
+        ComboBox2.Text = Trim(IIf(IsDBNull(r1.Fields("cat_name").Value), "", r1.Fields("cat_name").Value))
+        r1.Close()
+        xv = 0
+    End Sub
+
+    ''' <summary>
+    ''' An empty code clears the patient fields; otherwise the patient is loaded by code.
+    ''' </summary>
+    Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
+        If TextBox1.Text = "" Or CheckBox1.Checked Then Exit Sub
+        xty = 0
+        sear1()
+    End Sub
+
+    Sub calc_pat_per()
+        ' For example, net 90 at 40 % gives a patient share of 36.00 and a company share of 54.00.
+        TextBox10.Text = Format((Val(TextBox16.Text) * xpat_per) / 100, "0.00")
+        TextBox11.Text = Format(Val(TextBox16.Text) - Val(TextBox10.Text), "0.00")
+    End Sub
+
+    ''' <summary>
+    ''' Lists in g (code, name) the rows of sql whose name holds txt; an empty txt or no match hides g.
+    ''' </summary>
+    Private Sub fill_grid(ByVal g As DataGridView, ByVal sql As String, ByVal txt As String)
+        g.Rows.Clear()
+        g.Visible = False
+        If txt = "" Then Exit Sub
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.CommandText = sql
+        cmd.Parameters.Append(cmd.CreateParameter("txt", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 100, "%" & txt & "%"))
+        r1.Open(cmd)
+        Do While Not r1.EOF
+            g.Rows.Add(r1.Fields(0).Value, r1.Fields(1).Value)
+            r1.MoveNext()
+        Loop
+        r1.Close()
+        If g.Rows.Count > 0 Then
+            g.CurrentCell = g(1, 0)
+            g.Visible = True
+        End If
+    End Sub
+
+    ''' <summary>The doctors whose name holds TextBox20's text, into dg1.</summary>
+    Sub sear2()
+        fill_grid(dg1, "select drcode, drname from dr_data where drname like ? order by drname", TextBox20.Text)
+    End Sub
+
+    ''' <summary>The clinics whose name holds TextBox26's text, into DG5.</summary>
+    Sub sear3()
+        fill_grid(DG5, "select code, name from deprat where name like ? order by name", TextBox26.Text)
+    End Sub
+
+    ''' <summary>The services (items) whose name holds TextBox21's text, into ComboBox7's table2.</summary>
+    Sub put_combo_data()
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.CommandText = "select code, iname from items where iname like ? order by iname"
+        cmd.Parameters.Append(cmd.CreateParameter("iname", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 100, "%" & TextBox21.Text & "%"))
+        r1.Open(cmd)
+        table2.Clear()
+        Do While Not r1.EOF
+            table2.Rows.Add(r1.Fields("code").Value, r1.Fields("iname").Value)
+            r1.MoveNext()
+        Loop
+        r1.Close()
+    End Sub
+
+    ''' <summary>A clinic button of Panel1 picks its clinic, as reser1's buttons do.</summary>
+    Friend Sub xbutton_click(ByVal sender As Object, ByVal e As System.EventArgs)
+        Dim button As Button = sender
+        ComboBox5.Text = button.Text
+        Button9.Text = button.Text
+        Panel1.Visible = False
+    End Sub
+
+    ''' <summary>
+    ''' Saves and refreshes the list. The form stays open, locked by save_res, for the receipt (Button2)
+    ''' and the doctor's slip (Button8).
+    ''' </summary>
+    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        save_res()
+        reser1.put_data()
     End Sub
     Private Sub reserv_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' FormClosed fires however the form is closed.
