@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Reflection
 Imports Dr_Center
 
@@ -7,6 +8,16 @@ Public Class StartTests
     Private Sub login_with(ByVal pass As String)
         F.form66.text1.Text = pass
         GetType(Dr_Center.form66).GetMethod("cmd_ok_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.form66, {F.form66.cmd_ok, EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub The_start_opens_the_database_and_ends_at_the_version_check()
+        Ui.Run(Sub() Ui.Login())
+        Dim dir = AppDomain.CurrentDomain.BaseDirectory
+        File.Delete(Path.Combine(dir, "prg_.err"))
+        Dim p = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(dir, "DrCenter.exe") & """") With {.UseShellExecute = False})
+        Assert.True(p.WaitForExit(120000))
+        Assert.StartsWith("Version Error", File.ReadAllText(Path.Combine(dir, "prg_.err")))
     End Sub
 
     <Fact>
