@@ -46,6 +46,14 @@ Public Class MDIParent1
         open_child(dep_sort)
     End Sub
 
+    Private Sub items1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles بياناتالخدماتوالمستلزماتToolStripMenuItem.Click
+        open_child(items1)
+    End Sub
+
+    Private Sub work1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles بياناتالعاملينToolStripMenuItem.Click
+        open_child(work1)
+    End Sub
+
     Private Sub reser1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ReservationToolStripMenuItem.Click, ToolStripButton9.Click
         open_child(reser1)
     End Sub
