@@ -9,7 +9,7 @@ su postgres -c "dropdb --if-exists $DRC_TEST_DB" 2>/dev/null || true
 bash "$here/../stubs/SqlServer/start.sh" "$DRC_TEST_DB"
 bin="$here/bin/Debug/net48"
 # The runner sits beside the program so that My.Application.Info.DirectoryPath is its folder.
-cp -u ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48/* "$bin/"
+find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -maxdepth 1 -type f -exec cp -u {} "$bin/" \;
 set +e
 xvfb-run -a mono "$bin/xunit.console.exe" "$bin/Tests.dll" -appdomains denied -parallel none -noshadow "$@" | tee /tmp/drc-tests.log
 rc=${PIPESTATUS[0]}
