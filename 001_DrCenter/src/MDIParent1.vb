@@ -117,4 +117,8 @@ Public Class MDIParent1
     Private Sub blazma_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BlazmaToolStripMenuItem.Click
         open_child(blazma)
     End Sub
+
+    Private Sub subling1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SublingToolStripMenuItem.Click
+        open_child(subling1)
+    End Sub
 End Class
