@@ -139,7 +139,7 @@ Public Class pay2
             ComboBox2.Text = Trim(IIf(IsDBNull(r1.Fields("expr3").Value), "", r1.Fields("expr3").Value))
             ' Setting SelectedValue after Text makes the cash box code, not the typed name, decide
             ' the selection.
-            ComboBox2.SelectedValue = Trim(r1.Fields("ccode").Value)
+            ComboBox2.SelectedValue = CInt(Trim(r1.Fields("ccode").Value))
             TextBox3.Text = Format(r1.Fields("aml").Value, "0.00")
             D1.Value = CDate(r1.Fields("p_date").Value)
             TextBox4.Text = IIf(IsDBNull(r1.Fields("note").Value), "", r1.Fields("note").Value)

@@ -63,7 +63,7 @@ Public Class shift1
         End Try
         FileClose(xx)
 
-            ComboBox1.SelectedValue = rs.xcash
+            ComboBox1.SelectedValue = CStr(rs.xcash)
         End With
         put_d()
     End Sub

@@ -39,7 +39,7 @@ Public Class shift3
         Else
             Me.D3.Value = rs.Fields("e_date").Value
         End If
-        Me.ComboBox2.SelectedValue = IIf(IsDBNull(rs.Fields("man_").Value), 0, rs.Fields("man_").Value)
+        Me.ComboBox2.SelectedValue = CStr(IIf(IsDBNull(rs.Fields("man_").Value), 0, rs.Fields("man_").Value))
 
         rs.Close()
     End Sub

@@ -402,7 +402,8 @@ Class Session
 End Class
 
 ' The T-SQL rewriting: [names] and "names" lower-cased and quoted, dbo. dropped, N'..' to '..', like to ilike,
-' @names to $n, convert(...) to cast/to_char, select top n to limit n, SET option ON/OFF skipped; ; splits statements.
+' @names to $n, convert(...) to cast/to_char, select top n to limit n, SET option ON/OFF skipped, a time alone
+' compared with a value ('00:00:00', VB's text of an empty Date) on day 0 (1900-01-01); ; splits statements.
 Module TSql
     Structure Statement
         Public Text As String, Values As List(Of Object)
@@ -464,6 +465,8 @@ Module TSql
                 toks(k) = "ilike"
             ElseIf low = "convert" Then
                 ConvertCall(toks, k)
+            ElseIf System.Text.RegularExpressions.Regex.IsMatch(t, "^'\d{1,2}:\d\d:\d\d'$") AndAlso k > 1 AndAlso "=<>".Contains(toks(If(toks(k - 1) = " ", k - 2, k - 1))) Then
+                toks(k) = "'1900-01-01 " & t.Substring(1)      ' compared with a date, a time alone is that time on day 0
             End If
         Next
         Dim sig = toks.Where(Function(t) t <> " ").Select(Function(t) t.ToLowerInvariant()).ToList()
