@@ -41,6 +41,7 @@ Public Class StartTests
     Public Sub Menus_open_their_forms_and_set_menu_disables_by_xperm()
         Ui.Run(Sub()
                    Ui.Login()
+                   F.MDIParent1 = Nothing
                    Module1.xperm = New String("0", 15) & "1" & New String("0", 238)   ' flag (1,1), the 16th, off: patients
                    F.MDIParent1.Show()
                    Assert.False(F.MDIParent1.PatientDataToolStripMenuItem.Enabled)
@@ -50,6 +51,7 @@ Public Class StartTests
                    Assert.True(F.user1.Visible)
                    Assert.Same(F.MDIParent1, F.user1.MdiParent)
                    F.user1.Close()
+                   F.MDIParent1.Close()
                End Sub)
     End Sub
 End Class

@@ -10,10 +10,11 @@ bash "$here/../stubs/SqlServer/start.sh" "$DRC_TEST_DB"
 bin="$here/bin/Debug/net48"
 # The runner sits beside the program so that My.Application.Info.DirectoryPath is its folder.
 find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -maxdepth 1 -type f -exec cp -u {} "$bin/" \;
+log=$(mktemp)
 set +e
-xvfb-run -a mono "$bin/xunit.console.exe" "$bin/Tests.dll" -appdomains denied -parallel none -noshadow "$@" | tee /tmp/drc-tests.log
+xvfb-run -a mono "$bin/xunit.console.exe" "$bin/Tests.dll" -appdomains denied -parallel none -noshadow "$@" | tee "$log"
 rc=${PIPESTATUS[0]}
-line=$(grep -E "^=== TEST EXECUTION SUMMARY|Total: " /tmp/drc-tests.log | tail -1)
+line=$(grep -E "^=== TEST EXECUTION SUMMARY|Total: " "$log" | tail -1)
 total=$(sed -nE 's/.*Total: ([0-9]+).*/\1/p' <<<"$line"); failed=$(sed -nE 's/.*Failed: ([0-9]+).*/\1/p' <<<"$line")
 skipped=$(sed -nE 's/.*Skipped: ([0-9]+).*/\1/p' <<<"$line")
 echo "$(( ${total:-0} - ${failed:-0} - ${skipped:-0} )) passed, ${failed:-0} failed"
