@@ -70,6 +70,10 @@ Public Class MDIParent1
         open_child(dailyexp1)
     End Sub
 
+    Private Sub exp1_1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExpansesDataToolStripMenuItem.Click, ToolStripButton8.Click
+        open_child(exp1_1)
+    End Sub
+
     Private Sub exp_rep_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExpansesReportToolStripMenuItem.Click
         open_child(exp_rep)
     End Sub

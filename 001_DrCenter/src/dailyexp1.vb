@@ -219,12 +219,12 @@ Public Class dailyexp1
         r2.Close()
         ' The main total filters only on cash desk, main category and dates, so it covers every
         ' sub category.
-        r2.Open("select sum(value) as tot from dailyexp where cash_n = " & VB6.GetItemData(ComboBox1, ComboBox1.SelectedIndex) & " and mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        r2.Open("select sum(value) as tot from dailyexp where cash_n = " & ComboBox1.SelectedValue & " and mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         ' SUM returns NULL when no rows match; that case is shown as 0.00.
         _Text1_2.Text = VB6.Format(IIf(IsDBNull(r2.Fields("tot").Value), 0, r2.Fields("tot").Value), "0.00")
         r2.Close()
         ' Same as the main total, plus the sub category filter.
-        r2.Open("select sum(value) as tot from dailyexp where cash_n = " & VB6.GetItemData(ComboBox1, ComboBox1.SelectedIndex) & " and mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " And scode =" & Val(Dg1.Rows(Dg1.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        r2.Open("select sum(value) as tot from dailyexp where cash_n = " & ComboBox1.SelectedValue & " and mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " And scode =" & Val(Dg1.Rows(Dg1.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         _Text1_3.Text = VB6.Format(IIf(IsDBNull(r2.Fields("tot").Value), 0, r2.Fields("tot").Value), "0.00")
         r2.Close()
     End Sub
@@ -350,6 +350,8 @@ Public Class dailyexp1
     ''' </summary>
     Private Sub dg2_RowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dg2.RowEnter
         If xfil = 0 Then
+            ' Mono raises RowEnter before it selects the entered row, which the reads below need.
+            dg2.ClearSelection() : dg2.Rows(e.RowIndex).Cells(0).Selected = True
             xfil2 = 1
             Put_sub()
             xfil2 = 0
@@ -382,7 +384,7 @@ Public Class dailyexp1
 
     Private Sub Dg1_RowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Dg1.RowEnter
         If xfil2 = 0 Then
-
+            Dg1.ClearSelection() : Dg1.Rows(e.RowIndex).Cells(0).Selected = True
             put_exp()
 
         End If
