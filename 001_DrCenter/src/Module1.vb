@@ -17,7 +17,7 @@ Module Module1
     Public Const WM_SETREDRAW = &HB
     Public cD_cOde As String
     Public Ypc_cOde As Int32, Yc_cOde As Int32, sys_counter As Int32, stp_counter As Int32, up_data_counter As Int32
-    Public ch_cOde As Int32, xxss As Object
+    Public ch_cOde As Int32, xxss As FtpSyncService.SecurityReturn
     Public YD_pAy1, YD_pAy2, YD_pAy3, YD_pAy4 As Double, xperm, xpass_net, MachineName As String
     Public zs_m As String, z_m As String, z_h As String, z_c As String, z_t As String
     Public xp_v As Int64
