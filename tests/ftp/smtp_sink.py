@@ -9,6 +9,8 @@ from aiosmtpd.smtp import AuthResult
 
 warnings.simplefilter("ignore")
 port, maildir = int(sys.argv[1]), sys.argv[2]
+for sub in ("tmp", "new", "cur"):
+    os.makedirs(os.path.join(maildir, sub), exist_ok=True)
 tmp = tempfile.mkdtemp()
 cert, key = os.path.join(tmp, "cert.pem"), os.path.join(tmp, "key.pem")
 subprocess.run(["openssl", "req", "-x509", "-newkey", "rsa:2048", "-nodes", "-days", "1", "-subj", "/CN=localhost",
