@@ -243,7 +243,15 @@ Public Class ReservationTests
                    Assert.Equal({"لا يمكن تسجيل حجز بدون فتح ورديه جديده"}, Ui.Messages.ToArray())
                    Assert.True(F.reser1.Enabled)
                    Ui.Exec("update shift set e_date = null")
-                   Dim r = open_new(0)
+                   F.MDIParent1.ToolStripButton5.PerformClick()           ' the toolbar's add: no clinic yet
+                   Dim r = F.reserv2
+                   Assert.True(r.xnew)
+                   Assert.Equal("", r.ComboBox5.Text)
+                   r.Button9.PerformClick()
+                   Assert.True(r.Panel1.Visible)
+                   DirectCast(r.Panel1.Controls(0), Button).PerformClick()
+                   Assert.Equal("باطنة", r.ComboBox5.Text)
+                   Assert.False(r.Panel1.Visible)
                    r.TextBox1.Text = "1"
                    handler(r, "TextBox1_Validated")
                    Ui.Exec("update shift set e_date = now()")

@@ -116,7 +116,8 @@ Partial Public Class reserv2
     End Sub
 
     ''' <summary>
-    ''' An empty code clears the patient fields; otherwise the patient is loaded by code.
+    ''' A code typed for an existing patient loads that patient, as reserv's TextBox1 does, so that
+    ''' save_pat writes the patient's own fields back.
     ''' </summary>
     Private Sub TextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Validated
         If TextBox1.Text = "" Or CheckBox1.Checked Then Exit Sub
