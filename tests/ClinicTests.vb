@@ -303,6 +303,9 @@ Public Class ClinicTests
                    Assert.Equal(9103, CInt(F.subcut1.Dg3.Rows(0).Cells(0).Value))   ' today's session
                    Assert.Equal(1, F.subcut1.Dg3.RowCount)
                    F.subcut1.Close()
+                   c.Button18.PerformClick()
+                   Assert.Equal("Clin Ahmed", F.subling1.TextBox1.Text)
+                   F.subling1.Close()
                    c.Button19.PerformClick()
                    Assert.Equal("Clin Ahmed", F.blazma.TextBox1.Text)
                    F.blazma.Close()

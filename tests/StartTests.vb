@@ -1,3 +1,4 @@
+Imports System.IO
 Imports System.Reflection
 Imports Dr_Center
 
@@ -7,6 +8,16 @@ Public Class StartTests
     Private Sub login_with(ByVal pass As String)
         F.form66.text1.Text = pass
         GetType(Dr_Center.form66).GetMethod("cmd_ok_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(F.form66, {F.form66.cmd_ok, EventArgs.Empty})
+    End Sub
+
+    <Fact>
+    Public Sub The_start_opens_the_database_and_ends_at_the_version_check()
+        Ui.Run(Sub() Ui.Login())
+        Dim dir = AppDomain.CurrentDomain.BaseDirectory
+        File.Delete(Path.Combine(dir, "prg_.err"))
+        Dim p = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(dir, "DrCenter.exe") & """") With {.UseShellExecute = False})
+        Assert.True(p.WaitForExit(120000))
+        Assert.StartsWith("Version Error", File.ReadAllText(Path.Combine(dir, "prg_.err")))
     End Sub
 
     <Fact>
@@ -30,6 +41,7 @@ Public Class StartTests
     Public Sub Menus_open_their_forms_and_set_menu_disables_by_xperm()
         Ui.Run(Sub()
                    Ui.Login()
+                   F.MDIParent1 = Nothing
                    Module1.xperm = New String("0", 15) & "1" & New String("0", 238)   ' flag (1,1), the 16th, off: patients
                    F.MDIParent1.Show()
                    Assert.False(F.MDIParent1.PatientDataToolStripMenuItem.Enabled)
@@ -39,6 +51,7 @@ Public Class StartTests
                    Assert.True(F.user1.Visible)
                    Assert.Same(F.MDIParent1, F.user1.MdiParent)
                    F.user1.Close()
+                   F.MDIParent1.Close()
                End Sub)
     End Sub
 End Class

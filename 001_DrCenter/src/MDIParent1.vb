@@ -46,6 +46,14 @@ Public Class MDIParent1
         open_child(dep_sort)
     End Sub
 
+    Private Sub items1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles بياناتالخدماتوالمستلزماتToolStripMenuItem.Click
+        open_child(items1)
+    End Sub
+
+    Private Sub work1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles بياناتالعاملينToolStripMenuItem.Click
+        open_child(work1)
+    End Sub
+
     Private Sub reser1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ReservationToolStripMenuItem.Click, ToolStripButton9.Click
         open_child(reser1)
     End Sub
@@ -68,6 +76,10 @@ Public Class MDIParent1
 
     Private Sub dailyexp1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExpansesToolStripMenuItem1.Click
         open_child(dailyexp1)
+    End Sub
+
+    Private Sub exp1_1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExpansesDataToolStripMenuItem.Click, ToolStripButton8.Click
+        open_child(exp1_1)
     End Sub
 
     Private Sub exp_rep_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ExpansesReportToolStripMenuItem.Click
@@ -108,5 +120,9 @@ Public Class MDIParent1
 
     Private Sub blazma_Click(ByVal sender As Object, ByVal e As EventArgs) Handles BlazmaToolStripMenuItem.Click
         open_child(blazma)
+    End Sub
+
+    Private Sub subling1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles SublingToolStripMenuItem.Click
+        open_child(subling1)
     End Sub
 End Class
