@@ -90,6 +90,10 @@ Public Class MDIParent1
         open_child(gen_rep)
     End Sub
 
+    Private Sub report1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles تقريرالكشوفاتToolStripMenuItem.Click
+        open_child(report1)
+    End Sub
+
     Private Sub shift1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles الوردياتToolStripMenuItem.Click
         open_child(shift1)
     End Sub

@@ -123,6 +123,8 @@ Public Class gen_rep
         ' Binding selects the first row, and -1 leaves no drawer chosen, which the reports treat
         ' as all drawers. The change events raised here are stopped by yload and ysh_.
         ComboBox1.SelectedIndex = -1
+        ' Under Mono -1 leaves the first row's text once the table has several rows; a blank box is no choice.
+        ComboBox1.Text = ""
 
         rs.Open("select * from deprat ", db)
         While Not rs.EOF
@@ -134,6 +136,7 @@ Public Class gen_rep
         End While
         rs.Close()
         ComboBox2.SelectedIndex = -1
+        ComboBox2.Text = ""
 
         rs.Open("select * from dr_data", db)
         While Not rs.EOF
@@ -145,6 +148,7 @@ Public Class gen_rep
         End While
         rs.Close()
         ComboBox5.SelectedIndex = -1
+        ComboBox5.Text = ""
 
         ' DG2 is filled before ysh_ is raised. The first report runs from Timer1 once yload is
         ' cleared.
