@@ -46,6 +46,10 @@ Public Class MDIParent1
         open_child(dep_sort)
     End Sub
 
+    Private Sub depart1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DepartDataToolStripMenuItem.Click
+        open_child(depart1)
+    End Sub
+
     Private Sub reser1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ReservationToolStripMenuItem.Click, ToolStripButton9.Click
         open_child(reser1)
     End Sub

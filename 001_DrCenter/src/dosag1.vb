@@ -61,7 +61,7 @@ Public Class dosag1
         Me.D2.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
         ' Column 0 is hidden but holds the code that edit and delete read.
-        Me.D2.Columns(0).Width = 0
+        Me.D2.Columns(0).Width = Me.D2.Columns(0).MinimumWidth ' .NET raises 0 to MinimumWidth; Mono refuses it
         Me.D2.Columns(1).Width = 450
         Me.D2.Columns(1).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
 
