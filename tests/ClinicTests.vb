@@ -29,9 +29,10 @@ Public Class ClinicTests
     End Sub
 
     ' Logs in, opens the screen from its menu with every doctor open to choice.
-    Private Shared Function open() As clinck
+    Private Shared Function open(Optional ByVal sql As String = "") As clinck
         Ui.Login()
         rows()
+        If sql <> "" Then Ui.Exec(sql)
         Module1.yWdr_code = 9999
         F.clinck.Dispose()                                 ' none left over from a failed test
         F.MDIParent1.Show()
@@ -347,10 +348,9 @@ Public Class ClinicTests
                        ss.xserver = "127.0.0.1,14330" : ss.xdata = Module1.xsqldata
                        Dim f As Integer = FreeFile()
                        FileOpen(f, stk, OpenMode.Random, , , Len(ss)) : FilePut(f, ss, 1) : FileClose(f)
-                       Ui.Exec("update basic set drug_way = 1; delete from items where nitemcode = 9103; delete from stk where itemcode = 'C9103'; " &
+                       Dim c = open("update basic set drug_way = 1; " &
                                "insert into items (itemcode, vencode, nitemcode, itemname, concentration, form, diagnosise, dose) values ('C9103', 'V1', 9103, 'Clinstock', '250mg', 'Syr', 'cough', '5ml'); " &
                                "insert into stk (itemcode, vencode, quan) values ('C9103', 'V1', 4), ('C9103', 'V1', 6)")
-                       Dim c = open()
                        c.TextBox6.Text = "Clinst"
                        Assert.Equal({"Clinstock - 250mg - Syr", "9103", "10"}, {CStr(c.D3.Rows(0).Cells(0).Value), CStr(c.D3.Rows(0).Cells(1).Value), CStr(c.D3.Rows(0).Cells(4).Value)})
                        handler("D3_KeyDown", c.D3, New KeyEventArgs(Keys.Enter))

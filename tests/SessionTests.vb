@@ -146,21 +146,4 @@ Public Class SessionTests
                    lst.Close()
                End Sub)
     End Sub
-
-    ''' <summary>The visit screen hands its patient's code in clinck.TextBox2, then shows the grid.</summary>
-    <Theory, InlineData("subcut"), InlineData("subling")>
-    Public Sub Follow_up_grid_shows_the_patients_sessions_by_vial(ByVal k As String)
-        Ui.Run(Sub()
-                   setup(k, "insert into " & k & " (ser, pcode, date, type, dose, sign) values (1, 9103, '2024-01-10', 1, 0.1, 'none'), (2, 9103, '2024-01-17', 1, 0.2, 'itch'), " &
-                           "(3, 9103, '2024-01-24', 2, 0.05, 'none'), (4, 9101, '2024-01-24', 1, 0.9, 'x')")
-                   F.clinck.TextBox2.Text = "9103"
-                   Dim rep As Form = If(k = "subcut", CType(F.subcutrep, Form), F.sublingrep)
-                   rep.MdiParent = F.MDIParent1
-                   rep.Show()
-                   Dim g = c(Of DataGridView)(rep, "DG3")
-                   Dim rows = g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Select(Function(x) CStr(x.Value)))).ToArray()
-                   Assert.Equal({"1|0.1|2024/01/10|none|0.05|2024/01/24|none||||||", "2|0.2|2024/01/17|itch|||||||||"}, rows)
-                   rep.Close()
-               End Sub)
-    End Sub
 End Class

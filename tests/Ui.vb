@@ -24,6 +24,8 @@ Friend Module Ui
     Private Sub start()
         If ctl IsNot Nothing Then Return
         Dim t As New Thread(Sub()
+                                ' An exception in an event handler fails the test instead of showing a dialog.
+                                Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
                                 ctl = New Control
                                 ctl.CreateControl()
                                 Dim tm As New System.Windows.Forms.Timer With {.Interval = 200}
@@ -47,6 +49,10 @@ Friend Module Ui
         dialogs.Clear()
         ctl.Invoke(New MethodInvoker(Sub()
                                          Try
+                                             ' Each test starts with no form of an earlier test open.
+                                             For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                                 f.Close()
+                                             Next
                                              body()
                                          Catch ex As Exception
                                              err = ex
@@ -87,6 +93,19 @@ Friend Module Ui
         FilePut(f, ss, 1)
         FileClose(f)
         If Dr_Center.Module1.db Is Nothing Then Dr_Center.My.MyApplication.open_db()
+        ' Each test starts from the schema's own rows: every table emptied, the seed rows put back.
+        Dim tables As New List(Of String)
+        Using c As New SqlClient.SqlConnection(Dr_Center.Module1.cnn.ConnectionString)
+            c.Open()
+            Dim r = New SqlClient.SqlCommand("select table_name from information_schema.tables where table_schema = 'public' and table_type = 'BASE TABLE'", c).ExecuteReader()
+            While r.Read()
+                tables.Add(r.GetString(0))
+            End While
+        End Using
+        Exec("truncate table " & String.Join(", ", tables))
+        For Each l In IO.File.ReadAllLines(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../001_DrCenter/db/schema.sql"))
+            If l.StartsWith("INSERT INTO") Then Exec(l)
+        Next
         Dr_Center.Module1.xuser = "test"
         Dr_Center.Module1.xuser_code = 1
         Dr_Center.Module1.xuser_perm = New String("1", 254)

@@ -52,6 +52,8 @@ Public Class MDIParent1
 
     Private Sub work1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles بياناتالعاملينToolStripMenuItem.Click
         open_child(work1)
+    End Sub
+
     Private Sub depart1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DepartDataToolStripMenuItem.Click
         open_child(depart1)
     End Sub
