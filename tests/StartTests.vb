@@ -48,9 +48,18 @@ Public Class StartTests
                    Assert.False(F.MDIParent1.ToolStripButton14.Enabled)
                    Assert.True(F.MDIParent1.UsersToolStripMenuItem.Enabled)
                    F.MDIParent1.UsersToolStripMenuItem.PerformClick()
-                   Assert.True(F.user1.Visible)
                    Assert.Same(F.MDIParent1, F.user1.MdiParent)
-                   F.user1.Close()
+                   ' Every other item with a screen opens it as a child of the main window.
+                   For Each top As ToolStripMenuItem In F.MDIParent1.MenuStrip1.Items
+                       For Each item As ToolStripMenuItem In top.DropDownItems
+                           For Each child In F.MDIParent1.MdiChildren
+                               child.Close()
+                           Next
+                           If Not item.Enabled OrElse item Is F.MDIParent1.SittinngsToolStripMenuItem Then Continue For
+                           item.PerformClick()
+                           Assert.True(F.MDIParent1.MdiChildren.Any(Function(c) c.Visible), item.Name)
+                       Next
+                   Next
                    F.MDIParent1.Close()
                End Sub)
     End Sub

@@ -12,7 +12,7 @@ bin="$here/bin/Debug/net48"
 find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -maxdepth 1 -type f -exec cp -u {} "$bin/" \;
 log=$(mktemp)
 set +e
-xvfb-run -a mono "$bin/xunit.console.exe" "$bin/Tests.dll" -appdomains denied -parallel none -noshadow "$@" | tee "$log"
+xvfb-run -a -n $((100 + RANDOM % 800)) mono "$bin/xunit.console.exe" "$bin/Tests.dll" -appdomains denied -parallel none -noshadow "$@" | tee "$log"
 rc=${PIPESTATUS[0]}
 line=$(grep -E "^=== TEST EXECUTION SUMMARY|Total: " "$log" | tail -1)
 total=$(sed -nE 's/.*Total: ([0-9]+).*/\1/p' <<<"$line"); failed=$(sed -nE 's/.*Failed: ([0-9]+).*/\1/p' <<<"$line")
