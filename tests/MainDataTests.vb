@@ -16,15 +16,6 @@ Public Class MainDataTests
         item.PerformClick()
     End Sub
 
-    ''' <summary>Toolbar: 1 add, 2 edit, 3 delete (tool_click on the active list's xfrm).</summary>
-    Private Sub tool(ByVal n As Integer)
-        Select Case n
-            Case 1 : F.MDIParent1.ToolStripButton5.PerformClick()
-            Case 2 : F.MDIParent1.ToolStripButton6.PerformClick()
-            Case 3 : F.MDIParent1.ToolStripButton7.PerformClick()
-        End Select
-    End Sub
-
     ''' <summary>Selects the row whose first cell holds code, and gives its list the focus again.</summary>
     Private Sub pick(ByVal list As Form, ByVal g As DataGridView, ByVal code As Object)
         list.Activate()
@@ -37,16 +28,12 @@ Public Class MainDataTests
         Throw New Exception("no row " & CStr(code))
     End Sub
 
-    Private Function codes(ByVal g As DataGridView, ByVal col As Integer) As String()
-        Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(col).Value)).ToArray()
-    End Function
-
     <Fact>
     Public Sub Company_add_saves_its_discount_flags_balance_and_categories()
         Ui.Run(Sub()
                    setup("delete from company; delete from comp_cat")
                    open(F.MDIParent1.ComanyDataToolStripMenuItem)
-                   tool(1)
+                   Ui.Tool(1)
                    F.comp2.TextBox2.Text = "Acme"
                    F.comp2.TextBox3.Text = "10"
                    F.comp2.TextBox4.Text = "500"
@@ -56,7 +43,7 @@ Public Class MainDataTests
                    F.comp2.Button2.PerformClick()
                    Assert.Equal("1|Acme|10|500|0|1|0|1|0|0", Ui.Scalar("select concat_ws('|', ccode, cname, disc, db, cr, clinic, skin, blood, blasma, vacc) from company"))
                    Assert.Equal("1|1|VIP|20", Ui.Scalar("select concat_ws('|', ccode, cat_code, cat_name, cat_pers) from comp_cat"))
-                   Assert.Equal({"Acme"}, codes(F.comp1.dg2, 1))
+                   Assert.Equal({"Acme"}, Ui.Column(F.comp1.dg2, 1))
                    F.comp1.Close()
                End Sub)
     End Sub
@@ -68,7 +55,7 @@ Public Class MainDataTests
                            "insert into comp_cat (ccode, cat_code, cat_name, cat_pers) values (4, 3, 'Gold', 10)")
                    open(F.MDIParent1.ComanyDataToolStripMenuItem)
                    pick(F.comp1, F.comp1.dg2, 4)
-                   tool(2)
+                   Ui.Tool(2)
                    Assert.Equal("Nile", F.comp2.TextBox2.Text)
                    Assert.True(F.comp2.CheckBox2.Checked)
                    Assert.Equal("Gold", CStr(F.comp2.dg1.Rows(0).Cells(1).Value))
@@ -77,7 +64,7 @@ Public Class MainDataTests
                    F.comp2.Button2.PerformClick()
                    Assert.Equal("Nile Co|5|1", Ui.Scalar("select concat_ws('|', cname, disc, skin) from company where ccode = 4"))
                    Assert.Equal("3 Gold 10,4 Staff 50", Ui.Scalar("select string_agg(concat_ws(' ', cat_code, cat_name, cat_pers), ',' order by cat_code) from comp_cat where ccode = 4"))
-                   Assert.Equal({"Nile Co"}, codes(F.comp1.dg2, 1))
+                   Assert.Equal({"Nile Co"}, Ui.Column(F.comp1.dg2, 1))
                    F.comp1.Close()
                End Sub)
     End Sub
@@ -90,11 +77,11 @@ Public Class MainDataTests
                            "insert into test_data (serial, cocode) values (9601, 6)")
                    open(F.MDIParent1.ComanyDataToolStripMenuItem)
                    pick(F.comp1, F.comp1.dg2, 6)
-                   tool(3)
+                   Ui.Tool(3)
                    Assert.Equal({"هل تريد إلغاء هذه الشركه ؟", "لا يمكن الغاء هذه الشركه ؟"}, Ui.Messages.ToArray())
                    pick(F.comp1, F.comp1.dg2, 5)
-                   tool(3)
-                   Assert.Equal({"6"}, codes(F.comp1.dg2, 0))
+                   Ui.Tool(3)
+                   Assert.Equal({"6"}, Ui.Column(F.comp1.dg2, 0))
                    Assert.Equal(0, CInt(Ui.Scalar("select count(*) from comp_cat")))
                    F.comp1.Close()
                    setup("delete from test_data where serial = 9601")
@@ -106,16 +93,16 @@ Public Class MainDataTests
         Ui.Run(Sub()
                    setup("delete from cash1; insert into cash1 values (7, 'Main')")
                    open(F.MDIParent1.CashierDataToolStripMenuItem)
-                   tool(1)
+                   Ui.Tool(1)
                    F.cash2.TextBox2.Text = "Second"
                    F.cash2.Button2.PerformClick()
                    pick(F.cash1, F.cash1.dg2, 7)
-                   tool(2)
+                   Ui.Tool(2)
                    Assert.Equal("Main", F.cash2.TextBox2.Text)
                    F.cash2.TextBox2.Text = "Front desk"
                    F.cash2.Button2.PerformClick()
                    Assert.Equal("7 Front desk,8 Second", Ui.Scalar("select string_agg(ccode || ' ' || cname, ',' order by ccode) from cash1"))
-                   Assert.Equal({"Front desk", "Second"}, codes(F.cash1.dg2, 1))
+                   Assert.Equal({"Front desk", "Second"}, Ui.Column(F.cash1.dg2, 1))
                    F.cash1.Close()
                End Sub)
     End Sub
@@ -126,11 +113,11 @@ Public Class MainDataTests
                    setup("delete from cash1; delete from payment where id = 9701; insert into cash1 values (61, 'Spare'), (62, 'Busy'); insert into payment (id, ccode, aml) values (9701, 62, 50)")
                    open(F.MDIParent1.CashierDataToolStripMenuItem)
                    pick(F.cash1, F.cash1.dg2, 62)
-                   tool(3)
+                   Ui.Tool(3)
                    Assert.Equal("لا يمكن الغاء هذه الخزينه", Ui.Messages.Last())
                    pick(F.cash1, F.cash1.dg2, 61)
-                   tool(3)
-                   Assert.Equal({"62"}, codes(F.cash1.dg2, 0))
+                   Ui.Tool(3)
+                   Assert.Equal({"62"}, Ui.Column(F.cash1.dg2, 0))
                    F.cash1.Close()
                    setup("delete from payment where id = 9701")
                End Sub)
@@ -141,17 +128,17 @@ Public Class MainDataTests
         Ui.Run(Sub()
                    setup("delete from items; insert into items (code, iname, price) values (3, 'Dressing', 20)")
                    open(F.MDIParent1.بياناتالخدماتوالمستلزماتToolStripMenuItem)
-                   tool(1)
+                   Ui.Tool(1)
                    F.items2.TextBox2.Text = "Syringe"
                    F.items2.TextBox3.Text = "2.5"
                    F.items2.Button2.PerformClick()
                    pick(F.items1, F.items1.dg1, 3)
-                   tool(2)
+                   Ui.Tool(2)
                    Assert.Equal("20", F.items2.TextBox3.Text)
                    F.items2.TextBox3.Text = "25"
                    F.items2.Button2.PerformClick()
                    Assert.Equal("3 Dressing 25,4 Syringe 2.5", Ui.Scalar("select string_agg(concat_ws(' ', code, iname, price), ',' order by code) from items"))
-                   Assert.Equal({"3", "4"}, codes(F.items1.dg1, 0))
+                   Assert.Equal({"3", "4"}, Ui.Column(F.items1.dg1, 0))
                    F.items1.Close()
                End Sub)
     End Sub
@@ -163,12 +150,12 @@ Public Class MainDataTests
                    open(F.MDIParent1.بياناتالخدماتوالمستلزماتToolStripMenuItem)
                    pick(F.items1, F.items1.dg1, 1)
                    Ui.Reply = DialogResult.No
-                   tool(3)
-                   Assert.Equal({"1", "2"}, codes(F.items1.dg1, 0))
+                   Ui.Tool(3)
+                   Assert.Equal({"1", "2"}, Ui.Column(F.items1.dg1, 0))
                    Ui.Reply = DialogResult.Yes
                    pick(F.items1, F.items1.dg1, 1)
-                   tool(3)
-                   Assert.Equal({"2"}, codes(F.items1.dg1, 0))
+                   Ui.Tool(3)
+                   Assert.Equal({"2"}, Ui.Column(F.items1.dg1, 0))
                    Assert.Equal(1, CInt(Ui.Scalar("select count(*) from items")))
                    F.items1.Close()
                End Sub)
@@ -179,19 +166,19 @@ Public Class MainDataTests
         Ui.Run(Sub()
                    setup("delete from worcker; insert into worcker values (2, 'Sami', 1000)")
                    open(F.MDIParent1.بياناتالعاملينToolStripMenuItem)
-                   tool(1)
+                   Ui.Tool(1)
                    F.work2.TextBox2.Text = "Hoda"
                    F.work2.TextBox3.Text = "1500"
                    F.work2.Button2.PerformClick()
                    pick(F.work1, F.work1.dg1, 2)
-                   tool(2)
+                   Ui.Tool(2)
                    Assert.Equal("Sami", F.work2.TextBox2.Text)
                    F.work2.TextBox3.Text = "1200"
                    F.work2.Button2.PerformClick()
                    Assert.Equal("2 Sami 1200,3 Hoda 1500", Ui.Scalar("select string_agg(concat_ws(' ', wcode, wname, salary), ',' order by wcode) from worcker"))
                    pick(F.work1, F.work1.dg1, 2)
-                   tool(3)
-                   Assert.Equal({"3"}, codes(F.work1.dg1, 0))
+                   Ui.Tool(3)
+                   Assert.Equal({"3"}, Ui.Column(F.work1.dg1, 0))
                    F.work1.Close()
                End Sub)
     End Sub
@@ -201,7 +188,7 @@ Public Class MainDataTests
         Ui.Run(Sub()
                    setup("delete from users; insert into users (code, name, pass, perm) values (1, 'admin', 'a1', '11111')")
                    open(F.MDIParent1.UsersToolStripMenuItem)
-                   tool(1)
+                   Ui.Tool(1)
                    F.user2.TextBox1.Text = "clerk"
                    F.user2.TextBox2.Text = "c2"
                    F.user2.dg2.Rows(0).Cells(1).Value = True     ' patients: run
@@ -209,7 +196,7 @@ Public Class MainDataTests
                    F.user2.Button2.PerformClick()
                    Assert.Equal("2|clerk|c2|" & "10000" & "00100" & New String("0"c, 115), Ui.Scalar("select concat_ws('|', code, name, pass, perm) from users where code = 2"))
                    pick(F.user1, F.user1.dg2, 2)
-                   tool(2)
+                   Ui.Tool(2)
                    Assert.Equal(True, F.user2.dg2.Rows(1).Cells(3).Value)
                    Assert.Equal(False, F.user2.dg2.Rows(1).Cells(1).Value)
                    F.user2.TextBox1.Text = "cashier"
@@ -226,15 +213,15 @@ Public Class MainDataTests
                    setup("delete from users; insert into users (code, name, pass, perm) values (1, 'admin', 'a1', ''), (2, 'nurse', 'n2', '')")
                    open(F.MDIParent1.UsersToolStripMenuItem)
                    pick(F.user1, F.user1.dg2, 2)
-                   tool(2)
+                   Ui.Tool(2)
                    F.user2.TextBox2.Text = "a1"
                    F.user2.Button2.PerformClick()
                    Assert.Equal("كلمة السر مكررة", Ui.Messages.Last())
                    Assert.Equal("n2", Ui.Scalar("select pass from users where code = 2"))
                    F.user2.Close()
                    pick(F.user1, F.user1.dg2, 2)
-                   tool(3)
-                   Assert.Equal({"1"}, codes(F.user1.dg2, 0))
+                   Ui.Tool(3)
+                   Assert.Equal({"1"}, Ui.Column(F.user1.dg2, 0))
                    F.user1.Close()
                End Sub)
     End Sub
@@ -246,22 +233,22 @@ Public Class MainDataTests
                            "insert into loan (lo_id, drcode, aml, ldate) values (5, 1, 100, '2024-01-02')")
                    open(F.MDIParent1.بياناتالسلفToolStripMenuItem)
                    pick(F.loan1, F.loan1.Dg1, 2)
-                   tool(1)
+                   Ui.Tool(1)
                    F.loan2.D1.Value = New Date(2024, 3, 4)
                    F.loan2.TextBox1.Text = "300"
                    F.loan2.TextBox2.Text = "rent"
                    F.loan2.Button2.PerformClick()
                    Assert.Equal("6|2|300|2024-03-04 00:00:00|rent", Ui.Scalar("select concat_ws('|', lo_id, drcode, aml, ldate, note) from loan where drcode = 2"))
-                   Assert.Equal({"2024/03/04"}, codes(F.loan1.Dg2, 0))
+                   Assert.Equal({"2024/03/04"}, Ui.Column(F.loan1.Dg2, 0))
                    pick(F.loan1, F.loan1.Dg1, 2)
                    F.loan1.Dg2.CurrentCell = F.loan1.Dg2.Rows(0).Cells(0)
-                   tool(2)
+                   Ui.Tool(2)
                    Assert.Equal("rent", F.loan2.TextBox2.Text)
                    F.loan2.TextBox1.Text = "350"
                    F.loan2.Button2.PerformClick()
                    Assert.Equal(350.0, CDbl(Ui.Scalar("select aml from loan where lo_id = 6")))
                    F.loan1.Dg2.CurrentCell = F.loan1.Dg2.Rows(0).Cells(0)
-                   tool(3)
+                   Ui.Tool(3)
                    Assert.Equal(0, F.loan1.Dg2.RowCount)
                    Assert.Equal("5", CStr(Ui.Scalar("select string_agg(lo_id::text, ',') from loan")))
                    F.loan1.Close()

@@ -19,22 +19,9 @@ Public Class PatientsTests
         item.PerformClick()
     End Sub
 
-    ' 1 add, 2 edit, 3 delete, as the toolbar buttons 5, 6, 7 call tool_click.
-    Private Sub tool(ByVal n As Integer)
-        Select Case n
-            Case 1 : F.MDIParent1.ToolStripButton5.PerformClick()
-            Case 2 : F.MDIParent1.ToolStripButton6.PerformClick()
-            Case 3 : F.MDIParent1.ToolStripButton7.PerformClick()
-        End Select
-    End Sub
-
-    Private Function col(ByVal g As DataGridView, ByVal c As Integer) As String()
-        Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(c).Value)).ToArray()
-    End Function
-
     ' Makes the row whose code (cell 0) is code the current one, as a click on it does.
     Private Sub pick(ByVal g As DataGridView, ByVal code As Integer)
-        Dim i = Array.IndexOf(col(g, 0), CStr(code))
+        Dim i = Array.IndexOf(Ui.Column(g, 0), CStr(code))
         g.ClearSelection()
         g.CurrentCell = g.Rows(i).Cells(g.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index)
     End Sub
@@ -48,9 +35,9 @@ Public Class PatientsTests
     Public Sub Patients_list_searches_by_part_of_the_name()
         Ui.Run(Sub()
                    open_list(F.MDIParent1.PatientDataToolStripMenuItem, pats)
-                   Assert.Equal({"1", "2", "3"}, col(F.patient1.Dg3, 0))
+                   Assert.Equal({"1", "2", "3"}, Ui.Column(F.patient1.Dg3, 0))
                    F.patient1.TextBox1.Text = " ali "
-                   Assert.Equal({"Ahmed Ali", "Ali Hassan"}, col(F.patient1.Dg3, 1))
+                   Assert.Equal({"Ahmed Ali", "Ali Hassan"}, Ui.Column(F.patient1.Dg3, 1))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -60,7 +47,7 @@ Public Class PatientsTests
         Ui.Run(Sub()
                    open_list(F.MDIParent1.PatientDataToolStripMenuItem, pats, "insert into company (ccode, cname) values (5, 'Acme')",
                              "insert into comp_cat (ccode, cat_code, cat_name) values (5, 2, 'Gold')")
-                   tool(1)
+                   Ui.Tool(1)
                    Assert.True(F.patients.Visible)
                    F.patients.TextBox2.Text = "Sara Nabil"
                    F.patients.TextBox5.Text = "0100"
@@ -72,7 +59,7 @@ Public Class PatientsTests
                    F.patients.Button1.PerformClick()
                    Assert.Equal("Sara Nabil|0100|30|2|5|2|1995-04-20",
                                 Ui.Scalar("select pname || '|' || pmob1 || '|' || age || '|' || gender || '|' || comp || '|' || comp_cat || '|' || to_char(bdate, 'YYYY-MM-DD') from patient where pcode = 4"))
-                   Assert.Contains("Sara Nabil", col(F.patient1.Dg3, 1))
+                   Assert.Contains("Sara Nabil", Ui.Column(F.patient1.Dg3, 1))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -82,7 +69,7 @@ Public Class PatientsTests
         Ui.Run(Sub()
                    open_list(F.MDIParent1.PatientDataToolStripMenuItem, pats)
                    pick(F.patient1.Dg3, 2)
-                   tool(2)
+                   Ui.Tool(2)
                    Assert.Equal("Mona Said", F.patients.TextBox2.Text)
                    Assert.Equal(2, CInt(F.patients.ComboBox1.SelectedValue))
                    F.patients.TextBox2.Text = "Mona Saeed"
@@ -101,12 +88,12 @@ Public Class PatientsTests
                              "insert into payment (id, pcode) values (1, 3)")
                    For Each code In {1, 2, 3}
                        pick(F.patient1.Dg3, code)
-                       tool(3)
+                       Ui.Tool(3)
                    Next
                    Assert.Equal(3, Ui.Messages.Where(Function(m) m = "لا يمكن الغاء هذا المريض").Count())
                    pick(F.patient1.Dg3, 4)
-                   tool(3)
-                   Assert.Equal({"1", "2", "3"}, col(F.patient1.Dg3, 0))
+                   Ui.Tool(3)
+                   Assert.Equal({"1", "2", "3"}, Ui.Column(F.patient1.Dg3, 0))
                    Assert.Equal("1,2,3", Ui.Scalar("select string_agg(pcode::text, ',' order by pcode) from patient"))
                    F.MDIParent1.Close()
                End Sub)
@@ -120,9 +107,9 @@ Public Class PatientsTests
     Public Sub Doctors_list_searches_by_the_start_of_the_name()
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DoctorDataToolStripMenuItem, drs)
-                   Assert.Equal({"Omar", "Hala", "Osama"}, col(F.dr1.D2, 1))
+                   Assert.Equal({"Omar", "Hala", "Osama"}, Ui.Column(F.dr1.D2, 1))
                    F.dr1.TextBox1.Text = "O"
-                   Assert.Equal({"1", "3"}, col(F.dr1.D2, 0))
+                   Assert.Equal({"1", "3"}, Ui.Column(F.dr1.D2, 0))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -131,7 +118,7 @@ Public Class PatientsTests
     Public Sub Doctors_add_saves_a_new_doctor()
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DoctorDataToolStripMenuItem, drs)
-                   tool(1)
+                   Ui.Tool(1)
                    F.dr2.TextBox1.Text = "Nour"
                    F.dr2.ComboBox1.SelectedIndex = 2
                    F.dr2.TextBox3.Text = "1000"
@@ -140,7 +127,7 @@ Public Class PatientsTests
                    F.dr2.CheckBox1.Checked = True
                    F.dr2.Button1.PerformClick()
                    Assert.Equal("Nour|2|1000|40|25|1|0", Ui.Scalar("select drname || '|' || dr_type || '|' || salery || '|' || pers || '|' || pers2 || '|' || auto_d || '|' || day_per from dr_data where drcode = 4"))
-                   Assert.Equal({"1", "2", "3", "4"}, col(F.dr1.D2, 0))
+                   Assert.Equal({"1", "2", "3", "4"}, Ui.Column(F.dr1.D2, 0))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -150,14 +137,14 @@ Public Class PatientsTests
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DoctorDataToolStripMenuItem, drs)
                    pick(F.dr1.D2, 2)
-                   tool(2)
+                   Ui.Tool(2)
                    Assert.Equal("Hala", F.dr2.TextBox1.Text)
                    Assert.Equal("300", F.dr2.TextBox3.Text)
                    F.dr2.TextBox1.Text = "Hala Adel"
                    F.dr2.CheckBox2.Checked = True
                    F.dr2.Button1.PerformClick()
                    Assert.Equal("Hala Adel|0|300|1", Ui.Scalar("select drname || '|' || dr_type || '|' || salery || '|' || day_per from dr_data where drcode = 2"))
-                   Assert.Equal("Hala Adel", col(F.dr1.D2, 1)(1))
+                   Assert.Equal("Hala Adel", Ui.Column(F.dr1.D2, 1)(1))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -168,11 +155,11 @@ Public Class PatientsTests
                    open_list(F.MDIParent1.DoctorDataToolStripMenuItem, drs)
                    pick(F.dr1.D2, 2)
                    Ui.Reply = DialogResult.No
-                   tool(3)
-                   Assert.Equal({"1", "2", "3"}, col(F.dr1.D2, 0))
+                   Ui.Tool(3)
+                   Assert.Equal({"1", "2", "3"}, Ui.Column(F.dr1.D2, 0))
                    Ui.Reply = DialogResult.Yes
-                   tool(3)
-                   Assert.Equal({"1", "3"}, col(F.dr1.D2, 0))
+                   Ui.Tool(3)
+                   Assert.Equal({"1", "3"}, Ui.Column(F.dr1.D2, 0))
                    Assert.Equal(2L, CLng(Ui.Scalar("select count(*) from dr_data")))
                    F.MDIParent1.Close()
                End Sub)
@@ -186,8 +173,8 @@ Public Class PatientsTests
     Public Sub Clinics_list_shows_code_name_and_price()
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DepartDataToolStripMenuItem, deps)
-                   Assert.Equal({"Chest", "Skin", "Eye"}, col(F.depart1.dg2, 1))
-                   Assert.Equal({"100", "150", "80"}, col(F.depart1.dg2, 2))
+                   Assert.Equal({"Chest", "Skin", "Eye"}, Ui.Column(F.depart1.dg2, 1))
+                   Assert.Equal({"100", "150", "80"}, Ui.Column(F.depart1.dg2, 2))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -196,7 +183,7 @@ Public Class PatientsTests
     Public Sub Clinics_add_saves_prices_service_and_default_doctor()
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DepartDataToolStripMenuItem, deps, drs)
-                   tool(1)
+                   Ui.Tool(1)
                    F.depart2.TextBox1.Text = "Lab"
                    F.depart2.TextBox2.Text = "50"
                    F.depart2.TextBox3.Text = "20"
@@ -204,7 +191,7 @@ Public Class PatientsTests
                    F.depart2.ComboBox1.SelectedValue = 3
                    F.depart2.Button1.PerformClick()
                    Assert.Equal("Lab|50|20|0|0|1|3|4", Ui.Scalar("select name || '|' || prs || '|' || prs2 || '|' || prs3 || '|' || prs4 || '|' || service || '|' || def_doc || '|' || sort from deprat where code = 4"))
-                   Assert.Equal("Lab", col(F.depart1.dg2, 1)(3))
+                   Assert.Equal("Lab", Ui.Column(F.depart1.dg2, 1)(3))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -214,13 +201,13 @@ Public Class PatientsTests
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DepartDataToolStripMenuItem, deps, drs, "update deprat set def_doc = 2 where code = 2")
                    pick(F.depart1.dg2, 2)
-                   tool(2)
+                   Ui.Tool(2)
                    Assert.Equal("Skin", F.depart2.TextBox1.Text)
                    Assert.Equal(2, CInt(F.depart2.ComboBox1.SelectedValue))
                    F.depart2.TextBox2.Text = "175"
                    F.depart2.Button1.PerformClick()
                    Assert.Equal("Skin|175|2|2|1", Ui.Scalar("select name || '|' || prs || '|' || def_doc || '|' || sort || '|' || show from deprat where code = 2"))
-                   Assert.Equal("175", col(F.depart1.dg2, 2)(1))
+                   Assert.Equal("175", Ui.Column(F.depart1.dg2, 2)(1))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -230,11 +217,11 @@ Public Class PatientsTests
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DepartDataToolStripMenuItem, deps, "insert into test_data (serial, r_type) values (1, 1)")
                    pick(F.depart1.dg2, 1)
-                   tool(3)
+                   Ui.Tool(3)
                    Assert.Contains("لا يمكن الغاء هذه العياده", Ui.Messages)
                    pick(F.depart1.dg2, 3)
-                   tool(3)
-                   Assert.Equal({"1", "2"}, col(F.depart1.dg2, 0))
+                   Ui.Tool(3)
+                   Assert.Equal({"1", "2"}, Ui.Column(F.depart1.dg2, 0))
                    Assert.Equal(2L, CLng(Ui.Scalar("select count(*) from deprat")))
                    F.MDIParent1.Close()
                End Sub)
@@ -245,18 +232,18 @@ Public Class PatientsTests
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DepSortToolStripMenuItem, deps)
                    Dim g = F.dep_sort.dg2
-                   Assert.Equal({"True", "True", "False"}, col(g, 4))
+                   Assert.Equal({"True", "True", "False"}, Ui.Column(g, 4))
                    pick(g, 3)
                    F.dep_sort.Button1.PerformClick()
-                   Assert.Equal({"1", "3", "2"}, col(g, 0))
+                   Assert.Equal({"1", "3", "2"}, Ui.Column(g, 0))
                    pick(g, 1)
                    F.dep_sort.Button2.PerformClick()
-                   Assert.Equal({"3", "1", "2"}, col(g, 0))
+                   Assert.Equal({"3", "1", "2"}, Ui.Column(g, 0))
                    g.Rows(0).Cells(4).Value = True
                    g.Rows(2).Cells(4).Value = False
                    F.dep_sort.Button3.PerformClick()
                    Assert.Equal("3:1:1,1:2:,2:3:0", Ui.Scalar("select string_agg(code || ':' || sort || ':' || coalesce(show::text, ''), ',' order by sort) from deprat"))
-                   Assert.Equal({"3", "1", "2"}, col(g, 0))
+                   Assert.Equal({"3", "1", "2"}, Ui.Column(g, 0))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -269,9 +256,9 @@ Public Class PatientsTests
     Public Sub Dosages_list_is_by_name_and_searches_within_it()
         Ui.Run(Sub()
                    open_list(F.MDIParent1.بياناتالجرعاتToolStripMenuItem, doses)
-                   Assert.Equal({"Before meals", "Once daily", "Twice daily"}, col(F.dosag1.D2, 1))
+                   Assert.Equal({"Before meals", "Once daily", "Twice daily"}, Ui.Column(F.dosag1.D2, 1))
                    F.dosag1.TextBox1.Text = "daily"
-                   Assert.Equal({"2", "1"}, col(F.dosag1.D2, 0))
+                   Assert.Equal({"2", "1"}, Ui.Column(F.dosag1.D2, 0))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -280,11 +267,11 @@ Public Class PatientsTests
     Public Sub Dosages_add_saves_a_new_dosage()
         Ui.Run(Sub()
                    open_list(F.MDIParent1.بياناتالجرعاتToolStripMenuItem, doses)
-                   tool(1)
+                   Ui.Tool(1)
                    F.dosag2.TextBox1.Text = "At bedtime"
                    F.dosag2.Button1.PerformClick()
                    Assert.Equal("At bedtime", Ui.Scalar("select name from dosage where code = 4"))
-                   Assert.Equal("At bedtime", col(F.dosag1.D2, 1)(0))
+                   Assert.Equal("At bedtime", Ui.Column(F.dosag1.D2, 1)(0))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -294,7 +281,7 @@ Public Class PatientsTests
         Ui.Run(Sub()
                    open_list(F.MDIParent1.بياناتالجرعاتToolStripMenuItem, doses)
                    pick(F.dosag1.D2, 2)
-                   tool(2)
+                   Ui.Tool(2)
                    Assert.Equal("Once daily", F.dosag2.TextBox1.Text)
                    F.dosag2.TextBox1.Text = "Once daily after food"
                    F.dosag2.Button1.PerformClick()
@@ -313,12 +300,12 @@ Public Class PatientsTests
     Public Sub Drugs_list_searches_by_name_start_or_by_indication()
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DrugsDataToolStripMenuItem, drgs)
-                   Assert.Equal({"1", "2", "3"}, col(F.DRUGS.dg2, 0))
+                   Assert.Equal({"1", "2", "3"}, Ui.Column(F.DRUGS.dg2, 0))
                    F.DRUGS.TextBox1.Text = "p"
-                   Assert.Equal({"Panadol", "Pulmicort"}, col(F.DRUGS.dg2, 1))
+                   Assert.Equal({"Panadol", "Pulmicort"}, Ui.Column(F.DRUGS.dg2, 1))
                    F.DRUGS.RadioButton6.PerformClick()
                    F.DRUGS.TextBox1.Text = "fever"
-                   Assert.Equal({"1", "3"}, col(F.DRUGS.dg2, 0))
+                   Assert.Equal({"1", "3"}, Ui.Column(F.DRUGS.dg2, 0))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -327,7 +314,7 @@ Public Class PatientsTests
     Public Sub Drugs_add_saves_a_new_drug()
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DrugsDataToolStripMenuItem, drgs)
-                   tool(1)
+                   Ui.Tool(1)
                    F.drugs2.TextBox1.Text = "Zyrtec"
                    F.drugs2.TextBox2.Text = "10mg"
                    F.drugs2.TextBox3.Text = "tab"
@@ -335,7 +322,7 @@ Public Class PatientsTests
                    F.drugs2.TextBox5.Text = "1 x 1"
                    F.drugs2.Button1.PerformClick()
                    Assert.Equal("Zyrtec|10mg|tab|allergy|1 x 1", Ui.Scalar("select drg_name || '|' || concentration || '|' || form || '|' || diagnosise || '|' || dose from drugs where drg_code = 4"))
-                   Assert.Contains("Zyrtec", col(F.DRUGS.dg2, 1))
+                   Assert.Contains("Zyrtec", Ui.Column(F.DRUGS.dg2, 1))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -345,12 +332,12 @@ Public Class PatientsTests
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DrugsDataToolStripMenuItem, drgs)
                    pick(F.DRUGS.dg2, 2)
-                   tool(2)
+                   Ui.Tool(2)
                    Assert.Equal("infection", F.drugs2.TextBox4.Text)
                    F.drugs2.TextBox4.Text = "chest infection"
                    F.drugs2.Button1.PerformClick()
                    Assert.Equal("Augmentin|1g|chest infection", Ui.Scalar("select drg_name || '|' || concentration || '|' || diagnosise from drugs where drg_code = 2"))
-                   Assert.Equal("chest infection", col(F.DRUGS.dg2, 4)(Array.IndexOf(col(F.DRUGS.dg2, 0), "2")))
+                   Assert.Equal("chest infection", Ui.Column(F.DRUGS.dg2, 4)(Array.IndexOf(Ui.Column(F.DRUGS.dg2, 0), "2")))
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -360,11 +347,11 @@ Public Class PatientsTests
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DrugsDataToolStripMenuItem, drgs, "insert into d_data (ser_, d_code) values (1, 1)")
                    pick(F.DRUGS.dg2, 1)
-                   tool(3)
+                   Ui.Tool(3)
                    Assert.Contains("لا يمكن الغاء هذه العياده", Ui.Messages)
                    pick(F.DRUGS.dg2, 2)
-                   tool(3)
-                   Assert.Equal({"1", "3"}, col(F.DRUGS.dg2, 0))
+                   Ui.Tool(3)
+                   Assert.Equal({"1", "3"}, Ui.Column(F.DRUGS.dg2, 0))
                    Assert.Equal(2L, CLng(Ui.Scalar("select count(*) from drugs")))
                    F.MDIParent1.Close()
                End Sub)

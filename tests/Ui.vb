@@ -116,6 +116,20 @@ Friend Module Ui
         Dr_Center.Module1.xD_port = ""
     End Sub
 
+    ''' <summary>The toolbar's add (1), edit (2) and delete (3): tool_click on the active list.</summary>
+    Public Sub Tool(ByVal n As Integer)
+        Select Case n
+            Case 1 : F.MDIParent1.ToolStripButton5.PerformClick()
+            Case 2 : F.MDIParent1.ToolStripButton6.PerformClick()
+            Case 3 : F.MDIParent1.ToolStripButton7.PerformClick()
+        End Select
+    End Sub
+
+    ''' <summary>The texts of one grid column, top to bottom.</summary>
+    Public Function Column(ByVal g As DataGridView, ByVal c As Integer) As String()
+        Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) Convert.ToString(r.Cells(c).Value)).ToArray()
+    End Function
+
     ''' <summary>Runs a statement on the test database (a test's setup).</summary>
     Public Sub Exec(ByVal text As String)
         Scalar(text)
