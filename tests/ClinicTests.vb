@@ -325,9 +325,9 @@ Public Class ClinicTests
                    Assert.Equal({"Please save clinic visit first"}, Ui.Messages.ToArray())
                    c.Button6.PerformClick()
                    Dim dir = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, c.TextBox1.Text)
-                   Ui.OnDialog(Sub(d)                              ' the file name typed, then Open
-                                   d.Controls.OfType(Of ComboBox)().ElementAt(1).Text = src
-                                   d.Controls.OfType(Of Button)().First(Function(b) b.Text = "Open").PerformClick()
+                   Ui.OnDialog(Sub(d)                              ' the file chosen, then OK
+                                   c.OpenFileDialog1.FileName = src
+                                   d.DialogResult = DialogResult.OK
                                End Sub)
                    c.Button11.PerformClick()
                    Assert.Equal("picture", IO.File.ReadAllText(IO.Path.Combine(dir, "clinic_xray.png")))

@@ -15,6 +15,7 @@ Friend Module Ui
     ''' <summary>How the next message boxes are answered.</summary>
     Public Reply As DialogResult = DialogResult.Yes
     Private dialogs As New Queue(Of Action(Of Form))
+    Private seen As New HashSet(Of Form)
 
     ''' <summary>The program's default form instances (My.Forms).</summary>
     Public Function F() As Dr_Center.My.MyProject.MyForms
@@ -28,9 +29,13 @@ Friend Module Ui
                                 Application.SetUnhandledExceptionMode(UnhandledExceptionMode.ThrowException)
                                 ctl = New Control
                                 ctl.CreateControl()
-                                Dim tm As New System.Windows.Forms.Timer With {.Interval = 200}
-                                AddHandler tm.Tick, AddressOf answer
-                                tm.Start()
+                                ' Two timers: a message box that a dialog's answer brings is answered by
+                                ' the other one while the first is busy.
+                                For Each h In New EventHandler() {AddressOf answer_messages, AddressOf answer_dialogs}
+                                    Dim tm As New System.Windows.Forms.Timer With {.Interval = 200}
+                                    AddHandler tm.Tick, h
+                                    tm.Start()
+                                Next
                                 ready.Set()
                                 Application.Run()
                             End Sub)
@@ -66,17 +71,26 @@ Friend Module Ui
         dialogs.Enqueue(act)
     End Sub
 
-    Private Sub answer(ByVal sender As Object, ByVal e As EventArgs)
-        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-            If Not f.Visible OrElse Not f.Modal Then Continue For
-            Dim fi = f.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-            If fi IsNot Nothing Then
-                Messages.Add(CStr(fi.GetValue(f)))
-                Dim buttons = CType(f.GetType().GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), MessageBoxButtons)
-                f.DialogResult = If(buttons = MessageBoxButtons.OK, DialogResult.OK, Reply)
-            ElseIf dialogs.Count > 0 Then
-                dialogs.Dequeue()(f)
-            End If
+    Private Function modal_forms() As List(Of Form)
+        Return Application.OpenForms.Cast(Of Form).Where(Function(f) f.Visible AndAlso f.Modal).ToList()
+    End Function
+
+    Private Sub answer_messages(ByVal sender As Object, ByVal e As EventArgs)
+        For Each frm In modal_forms()
+            Dim fi = frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+            If fi Is Nothing Then Continue For
+            Messages.Add(CStr(fi.GetValue(frm)))
+            Dim buttons = CType(frm.GetType().GetField("msgbox_buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(frm), MessageBoxButtons)
+            frm.DialogResult = If(buttons = MessageBoxButtons.OK, DialogResult.OK, Reply)
+        Next
+    End Sub
+
+    Private Sub answer_dialogs(ByVal sender As Object, ByVal e As EventArgs)
+        seen.RemoveWhere(Function(x) Not x.Visible)
+        For Each frm In modal_forms()
+            If frm.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance) IsNot Nothing Then Continue For
+            ' A dialog seen for the first time has a tick to finish loading.
+            If dialogs.Count > 0 AndAlso Not seen.Add(frm) Then dialogs.Dequeue()(frm)
         Next
     End Sub
 
