@@ -15,7 +15,6 @@ Public Class PatientsTests
             Ui.Exec(s)
         Next
         F.MDIParent1.Show()
-        Module1.set_menu()   ' the menus as this login's rights leave them (an earlier test may have shown MDIParent1)
         item.PerformClick()
     End Sub
 
