@@ -34,7 +34,7 @@ Public Class FtpSyncServers
         procs.Add(p)
     End Sub
 
-    Private Shared Function FreePort() As Integer
+    Friend Shared Function FreePort() As Integer
         Dim l As New TcpListener(IPAddress.Loopback, 0)
         l.Start()
         FreePort = CType(l.LocalEndpoint, IPEndPoint).Port
@@ -124,10 +124,9 @@ Public Class FtpSyncToolsTests
             Assert.True(svc.fast_upload2(url, local, "b.txt", "user", "pass"))
             Assert.True(svc.new_upload(url, local, "c.txt", "user", "pass"))
             Assert.True(svc.upload_file(url & "/", local, "d", "user", "pass", ".txt"))
-            ' uploadFileUsingFTP (also behind upload_fileN) leaves its request stream open: the transfer ends when collected
+            ' uploadFileUsingFTP (also behind upload_fileN) ends its transfer before it answers
             Assert.True(svc.uploadFileUsingFTP(url, local, "e.txt", "user", "pass"))
             Assert.True(svc.upload_fileN(url, local, "f.txt", "user", "pass"))
-            GC.Collect() : GC.WaitForPendingFinalizers()
             For Each n In {"a", "b", "c", "d", "e", "f"}
                 FtpSyncServers.AssertArrives(Path.Combine(srv.FtpDir, "up", n & ".txt"), "payload 1")
             Next
@@ -216,16 +215,13 @@ Public Class FtpSyncToolsTests
             Assert.Equal(names(1), svc.get_update("DrC_", local, 1))
             Assert.Equal(New Date(2026, 12, 1, 10, 30, 0), svc.xu_date)
             Assert.Equal(names(1), svc.get_updateL("DrC_", local, 1))
-            ' The installed update (Update1.TAM) is newer: nothing to fetch. The code looks for update1.TAM and reads
-            ' Update1.TAM, one file on Windows: here the record goes under both names.
+            ' The installed update (Update1.TAM) is newer: nothing to fetch.
             Dim rec As FtpSyncService.my_date
             rec.xd = New Date(2026, 12, 5)
-            For Each n In {"Update1.TAM", "update1.TAM"}
-                Dim f = FreeFile()
-                FileOpen(f, Path.Combine(local, n), OpenMode.Random, OpenAccess.Write, OpenShare.Default, Len(rec))
-                FilePut(f, rec, 1)
-                FileClose(f)
-            Next
+            Dim f = FreeFile()
+            FileOpen(f, Path.Combine(local, "Update1.TAM"), OpenMode.Random, OpenAccess.Write, OpenShare.Default, Len(rec))
+            FilePut(f, rec, 1)
+            FileClose(f)
             Assert.Equal("XXX" & names(1), svc.get_update("DrC_", local, 1))
             Assert.Equal("XXX" & names(1), svc.get_updateL("DrC_", local, 1))
         End Using
@@ -253,6 +249,19 @@ Public Class FtpSyncToolsTests
         Assert.Matches("^$|^([0-9A-F]{2}-){5}[0-9A-F]{2}$", svc.GetMAC())
         Dim ip = svc.GetMACAll(), parsed As IPAddress = Nothing
         Assert.True(ip Is Nothing OrElse IPAddress.TryParse(ip, parsed))
+        ' The old look-up's page, served here: the address alone, its dots as dashes
+        Dim web As New HttpListener, port = FtpSyncServers.FreePort()
+        web.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        web.Start()
+        web.BeginGetContext(Sub(r)
+                                Dim ctx = web.EndGetContext(r)
+                                Dim page = Text.Encoding.ASCII.GetBytes("<html><head><title>Current IP Check</title></head><body>Current IP Address: 192.0.2.45</body></html>")
+                                ctx.Response.OutputStream.Write(page, 0, page.Length)
+                                ctx.Response.Close()
+                            End Sub, Nothing)
+        svc.checkip_old_url = "http://127.0.0.1:" & port & "/"
+        Assert.Equal("192-0-2-45", svc.get_pub_ip_old())
+        web.Stop()
     End Sub
 
     <Fact>

@@ -90,7 +90,9 @@ Public Class FtpSyncService
         FS.Close()
         FS = Nothing
         ' Write the file to the server using the stream.
-        FTP.GetRequestStream.Write(btData, 0, btData.Length)
+        Using rs As Stream = FTP.GetRequestStream
+            rs.Write(btData, 0, btData.Length)
+        End Using
         System.Threading.Thread.Sleep(5000)
         FTP = Nothing
         uploadFileUsingFTP = True
@@ -320,7 +322,7 @@ L1:
         path = path.Trim
         Dim chk_file As Integer
         chk_file = FreeFile()
-        If Dir$(path + "update" & Trim(Str(prg)) & ".TAM") = "" Then
+        If Dir$(path + "Update" & Trim(Str(prg)) & ".TAM") = "" Then
         Else
             FileOpen(chk_file, path & "Update" & Trim(Str(prg)) & ".TAM", OpenMode.Random, OpenAccess.ReadWrite, OpenShare.LockReadWrite, Len(upf))
             FileGet(chk_file, upf, 1)
@@ -700,7 +702,7 @@ L1:
         path = path
         Dim chk_file As Integer
         chk_file = FreeFile()
-        If Dir$(path & "update" & Trim(Str(prg)) & ".TAM") = "" Then
+        If Dir$(path & "Update" & Trim(Str(prg)) & ".TAM") = "" Then
         Else
             FileOpen(chk_file, path & "Update" & Trim(Str(prg)) & ".TAM", OpenMode.Random, OpenAccess.Default, OpenShare.Default, Len(upf))
             FileGet(chk_file, upf, 1)
@@ -814,7 +816,7 @@ L1:     get_updateL = "XXX" & up_file
         request.Close()
         sr.Close() 'Have to close the StreamReaders
         'Take out the non-Ip portion of pub_ip 
-        pub_ip = pub_ip.Replace("<html><head><title>Current IP Check</title></head><body>", "").Replace("</body></html>", "").Replace("Current IP Address:", "").ToString()
+        pub_ip = pub_ip.Replace("<html><head><title>Current IP Check</title></head><body>", "").Replace("</body></html>", "").Replace("Current IP Address:", "").Trim()
         Dim new_ip As String = pub_ip 'Replaces pesky "." in Ip address
         new_ip = Replace(new_ip, ".", "-")
         new_ip = Replace(new_ip, Chr(13), "")
@@ -1051,7 +1053,7 @@ L1:     get_updateL = "XXX" & up_file
         xt = Mid(tn, 1, Len(xs) + 11)
         xt = xt & "=" & Format(dt_rec2, "yyyy-MM-dd") & ".dat"
 
-        Dim cfp As Object = New FtpSyncService
+        Dim cfp As Object = Me
         Dim aa As Boolean = cfp.RenameFileOnServer(files_server & "/", tn, xt)
         chk_act = xstatus
     End Function
