@@ -92,6 +92,7 @@ Public Class MainDataTests
     Public Sub Cash_box_add_and_edit()
         Ui.Run(Sub()
                    setup("delete from cash1; insert into cash1 values (7, 'Main')")
+                   Module1.xuser_perm = New String("0", 65) & "1111"          ' a cashier with the cash boxes' row only
                    open(F.MDIParent1.CashierDataToolStripMenuItem)
                    Ui.Tool(1)
                    F.cash2.TextBox2.Text = "Second"
@@ -251,6 +252,21 @@ Public Class MainDataTests
                    Ui.Tool(3)
                    Assert.Equal(0, F.loan1.Dg2.RowCount)
                    Assert.Equal("5", CStr(Ui.Scalar("select string_agg(lo_id::text, ',') from loan")))
+                   F.loan1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Loans_follow_the_doctor_picked_after_a_search()
+        Ui.Run(Sub()
+                   setup("delete from loan; delete from dr_data; insert into dr_data (drcode, drname) values (1, 'Dr A'), (2, 'Dr B'), (3, 'Nurse C'); " &
+                           "insert into loan (lo_id, drcode, aml, ldate) values (5, 1, 100, '2024-01-02'), (6, 2, 200, '2024-02-03')")
+                   open(F.MDIParent1.بياناتالسلفToolStripMenuItem)
+                   pick(F.loan1, F.loan1.Dg1, 2)
+                   Assert.Equal({"2024/02/03"}, Ui.Column(F.loan1.Dg2, 0))
+                   F.loan1.TextBox1.Text = "Dr"
+                   pick(F.loan1, F.loan1.Dg1, 1)
+                   Assert.Equal({"2024/01/02"}, Ui.Column(F.loan1.Dg2, 0))
                    F.loan1.Close()
                End Sub)
     End Sub

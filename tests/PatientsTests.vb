@@ -331,6 +331,10 @@ Public Class PatientsTests
         Ui.Run(Sub()
                    open_list(F.MDIParent1.DrugsDataToolStripMenuItem, drgs)
                    pick(F.DRUGS.dg2, 2)
+                   Module1.xuser_perm = New String("0", 75) & "1"             ' the drugs' Run only: no edit
+                   Ui.Tool(2)
+                   Assert.Equal({"غير مصرح باستخدام هذا البند"}, Ui.Messages.ToArray())
+                   Module1.xuser_perm = New String("0", 77) & "1"             ' the drugs' Edit
                    Ui.Tool(2)
                    Assert.Equal("infection", F.drugs2.TextBox4.Text)
                    F.drugs2.TextBox4.Text = "chest infection"
@@ -339,6 +343,32 @@ Public Class PatientsTests
                    Assert.Equal("chest infection", Ui.Column(F.DRUGS.dg2, 4)(Array.IndexOf(Ui.Column(F.DRUGS.dg2, 0), "2")))
                    F.MDIParent1.Close()
                End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Drugs_edit_in_stock_mode_saves_the_stock_item()
+        Dim stk = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "datacontmp.stk")
+        Dim shipped = IO.File.ReadAllBytes(stk)
+        Try
+            Ui.Run(Sub()
+                       Dim ss As New Module1.ztype                                ' the stock database: this one
+                       ss.xserver = "127.0.0.1,14330" : ss.xdata = If(Environment.GetEnvironmentVariable("DRC_TEST_DB"), "drcenter_test")
+                       Dim n As Integer = FreeFile()
+                       FileOpen(n, stk, OpenMode.Random, , , Len(ss)) : FilePut(n, ss, 1) : FileClose(n)
+                       open_list(F.MDIParent1.DrugsDataToolStripMenuItem, drgs, "update basic set drug_way = 1; insert into items (itemcode, nitemcode, itemname, concentration, diagnosise, dose) values ('C2', 2, 'Stockamol', '5mg', 'pain', '1 x 2')")
+                       pick(F.DRUGS.dg2, 2)
+                       Ui.Tool(2)
+                       Assert.Equal({"Stockamol", "1 x 2"}, {F.drugs2.TextBox1.Text, F.drugs2.TextBox5.Text})
+                       F.drugs2.TextBox1.Text = "Stockamol Forte"
+                       F.drugs2.Button1.PerformClick()
+                       Assert.Equal("Stockamol Forte|5mg|pain", Ui.Scalar("select itemname || '|' || concentration || '|' || diagnosise from items where nitemcode = 2"))
+                       Assert.Equal("Augmentin", Ui.Scalar("select drg_name from drugs where drg_code = 2"))
+                       Assert.Equal({"Stockamol Forte"}, Ui.Column(F.DRUGS.dg2, 1))
+                       F.MDIParent1.Close()
+                   End Sub)
+        Finally
+            IO.File.WriteAllBytes(stk, shipped)
+        End Try
     End Sub
 
     <Fact>

@@ -49,7 +49,7 @@ Module Module2
                             MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp)
                         End If
                     Case 3
-                        If xalow(xuser_perm, 52) Then
+                        If xalow(xuser_perm, 67) Then
                             cash2.xnew_ = True : cash2.MdiParent = MDIParent1 : cash2.Show()
                         Else
                             MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp)
@@ -242,7 +242,7 @@ Module Module2
                             exp4.MdiParent = MDIParent1 : exp4.Show()
                         End If
                     Case 6
-                        If xalow(xuser_perm, 76) Then
+                        If xalow(xuser_perm, 78) Then
                             drugs2.xnew_ = False : drugs2.xccode = DRUGS.dg2.Rows(DRUGS.dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString
                             drugs2.MdiParent = MDIParent1 : drugs2.Show()
                         Else

@@ -1,12 +1,14 @@
 ''' <summary>
 ''' Adds (xnew_) or edits the drug xccode in drugs: name, concentration, form, indications
 ''' (diagnosise, searched by DRUGS) and dose (shown by the visit screen). Save refreshes DRUGS.
+''' In stock mode (DRUGS.xdrug_way 1) it edits the stock item nitemcode in items on db2, its name in itemname.
 ''' </summary>
 Public Class drugs2
     Public xnew_ As Boolean
     Public xccode As Integer
     Dim r1 As ADODB.Recordset
     Dim xopen As Short
+    Dim xname As String
     Private Sub drugs2_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         If xopen = 0 Then
             Me.Location = New Point(400, 0)
@@ -16,6 +18,7 @@ Public Class drugs2
 
     Private Sub drugs2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         xfrm = 0
+        xname = IIf(DRUGS.xdrug_way = 1, "itemname", "drg_name")
         r1 = New ADODB.Recordset
         If xar_en = 1 Then
             Label1.Text = "الاسم"
@@ -32,7 +35,7 @@ Public Class drugs2
             Me.Text = IIf(xar_en = 1, "تعديل بيانات دواء", "Edit Drug")
             open_rec()
             If r1.RecordCount > 0 Then
-                TextBox1.Text = Trim(IIf(IsDBNull(r1.Fields("drg_name").Value), "", r1.Fields("drg_name").Value))
+                TextBox1.Text = Trim(IIf(IsDBNull(r1.Fields(xname).Value), "", r1.Fields(xname).Value))
                 TextBox2.Text = Trim(IIf(IsDBNull(r1.Fields("Concentration").Value), "", r1.Fields("Concentration").Value))
                 TextBox3.Text = Trim(IIf(IsDBNull(r1.Fields("Form").Value), "", r1.Fields("Form").Value))
                 TextBox4.Text = Trim(IIf(IsDBNull(r1.Fields("Diagnosise").Value), "", r1.Fields("Diagnosise").Value))
@@ -44,8 +47,8 @@ Public Class drugs2
 
     Sub open_rec()
         Dim cmd As New ADODB.Command
-        cmd.ActiveConnection = db
-        cmd.CommandText = "select * from drugs where drg_code = ?"
+        cmd.ActiveConnection = IIf(DRUGS.xdrug_way = 1, db2, db)
+        cmd.CommandText = IIf(DRUGS.xdrug_way = 1, "select * from items where nitemcode = ?", "select * from drugs where drg_code = ?")
         cmd.Parameters.Append(cmd.CreateParameter("drg_code", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, xccode))
         r1.Open(cmd, , 2, 3)
     End Sub
@@ -66,7 +69,7 @@ Public Class drugs2
         Else
             open_rec()
         End If
-        r1.Fields("drg_name").Value = Trim(TextBox1.Text)
+        r1.Fields(xname).Value = Trim(TextBox1.Text)
         r1.Fields("Concentration").Value = Trim(TextBox2.Text)
         r1.Fields("Form").Value = Trim(TextBox3.Text)
         r1.Fields("Diagnosise").Value = Trim(TextBox4.Text)

@@ -121,6 +121,8 @@ L0:
     End Sub
 
     Private Sub Dg1_RowEnter(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Dg1.RowEnter
+        ' Mono raises RowEnter before it selects the entered row, which put_loan reads.
+        Dg1.ClearSelection() : Dg1.Rows(e.RowIndex).Cells(0).Selected = True
         Call put_loan()
     End Sub
 
