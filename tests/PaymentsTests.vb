@@ -216,6 +216,92 @@ Public Class PaymentsTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Editing_a_refund_keeps_it_a_refund()
+        Ui.Run(Sub()
+                   setup()
+                   Ui.Exec("insert into payment (id, pcode, ccode, aml, p_date, pay_t, type, cat, user_) values (9503, 501, 1, 20, '2026-01-10 09:00', 0, 1, 3, 1)")
+                   open_pay1("501", False)
+                   F.pay1.Dg2.CurrentCell = F.pay1.Dg2.Rows(0).Cells(0)
+                   F.MDIParent1.ToolStripButton6.PerformClick()
+                   F.pay2.TextBox3.Text = "25"
+                   F.pay2.Button3.PerformClick()
+                   Assert.Equal("501;0;1;1;25;3;1", payments(501))
+                   Assert.Equal("مرتجع", F.pay1.Dg2.Rows(0).Cells(3).Value)
+                   F.pay1.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub From_To_lists_the_receipts_of_those_days_and_All_lists_every_one()
+        Ui.Run(Sub()
+                   setup()
+                   Ui.Exec("insert into payment (id, pcode, ccode, aml, p_date, pay_t, type, cat) values
+                              (9504, 501, 1, 10, '2026-01-05 09:00', 0, 0, 3), (9505, 501, 1, 11, '2026-01-10 23:00', 0, 0, 3), (9506, 501, 1, 12, '2026-01-20 09:00', 0, 0, 3)")
+                   open_pay1("501", False)
+                   F.pay1.D1.Value = New Date(2026, 1, 10)
+                   F.pay1.D2.Value = New Date(2026, 1, 10)
+                   F.pay1.RadioButton4.PerformClick()
+                   Assert.Equal({"9505"}, Ui.Column(F.pay1.Dg2, 0))
+                   F.pay1.D2.Value = New Date(2026, 1, 20)
+                   Assert.Equal({"9505", "9506"}, Ui.Column(F.pay1.Dg2, 0))
+                   F.pay1.RadioButton3.PerformClick()
+                   Assert.Equal({"9504", "9505", "9506"}, Ui.Column(F.pay1.Dg2, 0))
+                   F.pay1.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_statement_closes_the_same_whatever_the_From_date()
+        Ui.Run(Sub()
+                   setup()
+                   Dim d0 = "'" & Today.AddDays(-60).ToString("yyyy-MM-dd") & " 10:00'", d1 = "'" & Today.AddDays(-10).ToString("yyyy-MM-dd") & " 10:00'"
+                   ' Patient 502: 50 booked, blood type 1 7 (type 2 is not charged), subcut 8, subling 9, 30 paid; then subcut 5.
+                   ' Company 602: its part of a visit 70, skin 180-20, blasma 100-10, blood 50-5, subcut 20, subling 30; then a visit 100.
+                   Ui.Exec("insert into patient (pcode, pname) values (502, 'Statement Patient'); insert into company (ccode, cname) values (602, 'Statement Company');
+                            insert into test_data (serial, pcode, cocode, date, price, pat_p, stat) values (9801, 502, null, " & d0 & ", 0, 50, 1), (9802, 501, 602, " & d0 & ", 100, 30, 1), (9803, 501, 602, " & d1 & ", 100, 0, 1);
+                            insert into payment (id, pcode, ccode, aml, p_date, pay_t, type, cat) values (9801, 502, 1, 30, " & d0 & ", 0, 0, 3);
+                            insert into blood (serial, pcode, cocode, date, type, price, disc, prs_pat) values (1, 502, null, " & d0 & ", 1, 0, 0, 7), (2, 502, null, " & d0 & ", 2, 0, 0, 6), (3, 501, 602, " & d0 & ", 1, 50, null, 5);
+                            insert into subcut (ser, pcode, cocode, date, price, disc, prs_pat) values (1, 502, null, " & d0 & ", 0, 0, 8), (2, 502, null, " & d1 & ", 0, 0, 5), (3, 501, 602, " & d0 & ", 40, 50, 0);
+                            insert into subling (ser, pcode, cocode, date, price, disc, prs_pat) values (1, 502, null, " & d0 & ", 0, 0, 9), (2, 501, 602, " & d0 & ", 30, 0, null);
+                            insert into skin (serial, pcode, cocode, date, price, disc, prs_pat) values (1, 501, 602, " & d0 & ", 200, 10, 20);
+                            insert into blasma (ser, pcode, cocode, date, price, disc, prs_pat) values (1, 501, 602, " & d0 & ", 100, 0, 10)")
+                   F.MDIParent1.CompanyReportToolStripMenuItem.PerformClick()
+                   F.acc.D2.Value = Today
+                   For Each c In {"502;مدين ب 49.00", "602;مدين ب 515.00"}
+                       If c.StartsWith("602") Then F.acc.RadioButton2.PerformClick()
+                       F.acc.TextBox1.Text = c.Split(";"c)(0)
+                       For Each back In {30, 90}
+                           F.acc.D1.Value = Today.AddDays(-back)
+                           Assert.EndsWith(c.Split(";"c)(1), F.acc.Label3.Text)
+                       Next
+                   Next
+                   F.acc.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_statement_payment_offers_nothing_to_an_account_in_credit()
+        Ui.Run(Sub()
+                   setup()
+                   Ui.Exec("insert into patient (pcode, pname, db) values (502, 'Statement Patient', 49);
+                            insert into payment (id, pcode, ccode, aml, p_date, pay_t, type, cat) values (9801, 501, 1, 148, '2026-01-10 09:00', 0, 0, 3)")
+                   F.MDIParent1.CompanyReportToolStripMenuItem.PerformClick()
+                   F.acc.TextBox1.Text = "502"
+                   F.acc.TextBox1.Text = "501"
+                   Assert.EndsWith("دائن to 148.00", F.acc.Label3.Text)
+                   F.acc.Button1.PerformClick()
+                   Assert.Equal("Pay Patient", F.pay2.ComboBox4.Text)
+                   Assert.Equal("0", F.pay2.TextBox3.Text)
+                   F.pay2.Close()
+                   F.acc.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
     ' Box 1's money between two times: 100 received, 30 refunded, 15 spent, 20 sent to box 2, 7 received from it;
     ' and 999 received on box 2.
     Private Sub shift_money(ByVal from_ As String, ByVal to_ As String)

@@ -150,6 +150,11 @@ Public Class acc
         fdate = Format(D1.Value.Date, "yyyy/MM/dd 00:00:00")
         tdate = Format(D2.Value.Date, "yyyy/MM/dd 23:59:59")
 
+        ' The opening is the same sums as the period rows below, taken before From.
+        Dim cmd As New Command
+        cmd.ActiveConnection = db
+        cmd.Parameters.Append(cmd.CreateParameter("code", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString)))
+        cmd.Parameters.Append(cmd.CreateParameter("fdate", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, fdate))
         If pp = 0 Then
             r1.Open("select * from patient where pcode = " & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString), db)
             xtot_db = IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
@@ -164,6 +169,10 @@ Public Class acc
             r1.Open("select sum(prs_pat) as db from blasma where pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
+            cmd.CommandText = "select sum(prs_pat) as db from (select pcode, date, prs_pat from blood where type = 1 union all select pcode, date, prs_pat from subcut union all select pcode, date, prs_pat from subling) x where pcode = ? and date < ?"
+            r1.Open(cmd)
+            xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
+            r1.Close()
         Else
             r1.Open("select * from company where  ccode = " & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString), db)
             xtot_db = IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
@@ -172,16 +181,20 @@ Public Class acc
             r1.Open("select sum(price-isnull(pat_p,0)) as db from test_data where  cocode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
-            r1.Open("select sum(prs_pat) as db from skin where cocode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            r1.Open("select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from skin where cocode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
-            r1.Open("select sum(prs_pat) as db from blasma where cocode  =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            r1.Open("select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from blasma where cocode  =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
-            r1.Open("select sum(prs_pat) as db from subcut where cocode  =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            r1.Open("select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from subcut where cocode  =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
-            r1.Open("select sum(prs_pat) as db from subling where cocode  =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            r1.Open("select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from subling where cocode  =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
+            r1.Close()
+            cmd.CommandText = "select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from blood where type = 1 and cocode = ? and date < ?"
+            r1.Open(cmd)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
         End If
@@ -280,6 +293,7 @@ Public Class acc
             Else
                 Label3.Text = "ballance in " & D2.Value.Date & " creditor to " & Format(xtot_cr - xtot_db, "0.00")
             End If
+            xbal_1 = 0
         End If
 
 

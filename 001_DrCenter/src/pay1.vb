@@ -174,8 +174,17 @@ Public Class pay1
 
             End If
 
+            Dim cmd As New ADODB.Command
+            cmd.ActiveConnection = db
+            cmd.CommandText = "select * from payment where  pay_t = " & type & " " & df
+            ' From-To keeps the receipts from 00:00 on D1 to the end of D2; All keeps every date.
+            If RadioButton4.Checked Then
+                cmd.CommandText &= " and p_date >= ? and p_date < ?"
+                cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBDate, ADODB.ParameterDirectionEnum.adParamInput, 0, D1.Value.Date))
+                cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBDate, ADODB.ParameterDirectionEnum.adParamInput, 0, D2.Value.Date.AddDays(1)))
+            End If
             r1 = New ADODB.Recordset
-            r1.Open("select * from payment where  pay_t = " & type & " " & df, db)
+            r1.Open(cmd)
             Dim I As Integer
             I = 0
             Dim row2 As DataRow
@@ -282,5 +291,9 @@ err1:
     End Sub
 
     Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RadioButton1.CheckedChanged
+    End Sub
+
+    Private Sub RadioButton3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton3.Click, RadioButton4.Click, D1.ValueChanged, D2.ValueChanged
+        put_pay()
     End Sub
 End Class

@@ -131,7 +131,7 @@ Public Class pay2
             TextBox3.Text = xaml
             write_log("pay2 >>>>> 4")
         Else
-            r1.Open("SELECT company.cname AS Expr1, patient.pname AS Expr2, cash1.cname AS Expr3, payment.an_serial, payment.ccode, payment.aml, payment.pcode, payment.note,payment.id, payment.pay_t, payment.p_date, payment.bran FROM  payment LEFT OUTER JOIN company ON payment.pcode = company.ccode LEFT OUTER JOIN cash1 ON payment.ccode = cash1.ccode LEFT OUTER JOIN patient ON payment.pcode = patient.pcode where  id = " & xid, db)
+            r1.Open("SELECT company.cname AS Expr1, patient.pname AS Expr2, cash1.cname AS Expr3, payment.an_serial, payment.ccode, payment.aml, payment.pcode, payment.note,payment.id, payment.pay_t, payment.type, payment.p_date, payment.bran FROM  payment LEFT OUTER JOIN company ON payment.pcode = company.ccode LEFT OUTER JOIN cash1 ON payment.ccode = cash1.ccode LEFT OUTER JOIN patient ON payment.pcode = patient.pcode where  id = " & xid, db)
             TextBox1.Text = r1.Fields("id").Value
             ' pay_t 1 marks a company receipt, so Expr1 (the company name) is shown. Any other
             ' value shows Expr2 (the patient name).
@@ -143,6 +143,8 @@ Public Class pay2
             TextBox3.Text = Format(r1.Fields("aml").Value, "0.00")
             D1.Value = CDate(r1.Fields("p_date").Value)
             TextBox4.Text = IIf(IsDBNull(r1.Fields("note").Value), "", r1.Fields("note").Value)
+            ' A refund (any type but 0, as pay1 lists it) is edited with Return chosen.
+            If IIf(IsDBNull(r1.Fields("type").Value), 0, r1.Fields("type").Value) <> 0 Then RadioButton4.Checked = True
             ' an_serial is kept here only so the update writes back the same value.
             xan_ser = IIf(IsDBNull(r1.Fields("an_serial").Value), 0, r1.Fields("an_serial").Value)
             r1.Close()
