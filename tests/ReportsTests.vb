@@ -96,6 +96,30 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Gen_rep_opens_on_todays_shift_and_its_summary_takes_the_doctor()
+        Ui.Run(Sub()
+                   Ui.Login()
+                   Dim t = Date.Today.ToString("yyyy-MM-dd HH:mm:ss"), y = Date.Today.AddDays(-1).ToString("yyyy-MM-dd HH:mm:ss")
+                   Ui.Exec("insert into deprat (code, name) values (81, 'أطفال ت'), (82, 'نسا ت'); insert into dr_data (drcode, drname) values (81, 'د. هدى'), (82, 'د. كريم'); insert into patient (pcode, pname) values (8101, 'مريض ه'); insert into cash1 (ccode, cname) values (81, 'خزينة ه'), (82, 'خزينة ي')")
+                   Ui.Exec("insert into shift (scode, cash_no, s_date) values (81, 81, '" & t & "')")
+                   ' Today's open shift holds 8101 and 8102; 8103 is yesterday's, 8104 another cash box's.
+                   Ui.Exec("insert into test_data (serial, pcode, rdate, price, stat, r_type, drcode, csh_code) values (8101, 8101, '" & t & "', 120, 1, 81, 81, 81), (8102, 8101, '" & t & "', 80, 1, 82, 82, 81), (8103, 8101, '" & y & "', 300, 1, 81, 81, 81), (8104, 8101, '" & t & "', 250, 1, 81, 81, 82)")
+                   F.MDIParent1.Show()
+                   F.MDIParent1.ClinicReportToolStripMenuItem.PerformClick()
+                   Dim g = F.gen_rep
+                   pump(500)
+                   Dim d = Format(Date.Today, "yyyy/MM/dd")
+                   Assert.Equal({d & "|أطفال ت|120.00|د. هدى|مريض ه|خزينة ه|12:00 AM|", d & "|نسا ت|80.00|د. كريم|مريض ه|خزينة ه|12:00 AM|", "|الاجمالي|200.00|||||"}, grid(g.Dg3).OrderBy(Function(x) x.Contains("الاجمالي")).ThenBy(Function(x) x.Contains("نسا")).ToArray())
+                   ' With a doctor chosen, the summary sums that doctor's visits as the list shows them.
+                   g.ComboBox5.SelectedIndex = g.ComboBox5.FindStringExact("د. هدى")
+                   Assert.Equal({d & "|أطفال ت|120.00|د. هدى|مريض ه|خزينة ه|12:00 AM|", "|الاجمالي|120.00|||||"}, grid(g.Dg3))
+                   Assert.Equal({"أطفال ت|1|120.00"}, grid(g.Dg4))
+                   g.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Doc_rep_shares_and_bonus_drill_down_to_days_and_print()
         Ui.Run(Sub()
                    Ui.Login()
@@ -118,7 +142,13 @@ Public Class ReportsTests
                    GetType(doc_rep).GetMethod("Dg3_CellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, {d.Dg3, New DataGridViewCellEventArgs(1, 0)})
                    Assert.Equal("د. منى", F.doc_sub_r.Label1.Text)
                    Assert.Equal({New Date(2034, 5, 3).ToString & "|2", New Date(2034, 5, 4).ToString & "|1"}, grid(F.doc_sub_r.Dg3))
+                   ' A second doctor double-clicked with the detail open: the detail is that doctor's.
+                   d.ComboBox2.SelectedValue = 93
+                   GetType(doc_rep).GetMethod("Dg3_CellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, {d.Dg3, New DataGridViewCellEventArgs(1, 0)})
+                   Assert.Equal("د. هاني", F.doc_sub_r.Label1.Text)
+                   Assert.Equal({New Date(2034, 5, 3).ToString & "|3", New Date(2034, 5, 4).ToString & "|1"}, grid(F.doc_sub_r.Dg3))
                    F.doc_sub_r.Close()
+                   d.ComboBox2.SelectedValue = 92
 
                    d.Dg3.Rows(0).Cells(11).Value = True
                    Dim txt = print_text(d.Button2)

@@ -306,7 +306,9 @@ Public Class doc_rep
 
     Private Sub Dg3_CellDoubleClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Dg3.CellDoubleClick
         ' The row is taken from the first selected cell, not from e.RowIndex. All four values are
-        ' set before Show so the detail form opens with them already filled in.
+        ' set before Show so the detail form opens with them already filled in; an open one is
+        ' closed first, since its Load alone reads them.
+        If doc_sub_r.Visible Then doc_sub_r.Close()
         doc_sub_r.xdr_c = Trim(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString)
         doc_sub_r.xdr_n = Trim(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(1).Value.ToString)
         doc_sub_r.xd1 = D1.Value.Date

@@ -515,6 +515,8 @@ Public Class gen_rep
             table6.Rows.Add(rw)
             rs.MoveNext()
         End While
+        ' Under Mono a filled grid has no current cell until a row is clicked; the first row is made current as Windows does.
+        If DG2.Rows.Count > 0 Then DG2.CurrentCell = DG2.Rows(0).Cells(0)
 
 
         rs.Close()
@@ -560,6 +562,9 @@ Public Class gen_rep
         Dim fld1 As String
         If ComboBox2.Text <> "" Then
             sql &= " and test_data.r_type = " & Val(Me.ComboBox2.SelectedValue)
+        End If
+        If ComboBox5.Text <> "" Then
+            sql &= " and test_data.drcode = " & Val(Me.ComboBox5.SelectedValue)
         End If
 
         If Me.CheckBox2.Checked Then
