@@ -560,11 +560,14 @@ Public Class gen_rep
         Dim rs As ADODB.Recordset
         Dim sql As String = " WHERE (rdate >='" & yd1 & "' and rdate <= '" & yd2 & "' ) and stat <> 2 "
         Dim fld1 As String
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
         If ComboBox2.Text <> "" Then
             sql &= " and test_data.r_type = " & Val(Me.ComboBox2.SelectedValue)
         End If
         If ComboBox5.Text <> "" Then
-            sql &= " and test_data.drcode = " & Val(Me.ComboBox5.SelectedValue)
+            sql &= " and test_data.drcode = ?"
+            cmd.Parameters.Append(cmd.CreateParameter("drcode", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, Val(Me.ComboBox5.SelectedValue)))
         End If
 
         If Me.CheckBox2.Checked Then
@@ -585,7 +588,8 @@ Public Class gen_rep
         rs = New ADODB.Recordset
         ' The INNER joins leave out visits without a matching patient or clinic row, so these
         ' counts can be lower than the list shows.
-        rs.Open("SELECT deprat.name,  test_data.r_type, COUNT(test_data.serial) AS Expr1, SUM(test_data.price) AS Expr2 FROM test_data INNER JOIN patient ON test_data.pcode = patient.pcode INNER JOIN deprat ON test_data.r_type = deprat.code " & sql & " GROUP BY deprat.name,test_data.r_type" & fld1, db)
+        cmd.CommandText = "SELECT deprat.name,  test_data.r_type, COUNT(test_data.serial) AS Expr1, SUM(test_data.price) AS Expr2 FROM test_data INNER JOIN patient ON test_data.pcode = patient.pcode INNER JOIN deprat ON test_data.r_type = deprat.code " & sql & " GROUP BY deprat.name,test_data.r_type" & fld1
+        rs.Open(cmd)
         Dim i As Integer
         i = 0
         Dg4.DataSource = table7
