@@ -239,6 +239,10 @@ Public Class PaymentsTests
                    Dim first = printed(Sub()
                                            F.shift1.Button2.PerformClick()
                                            Assert.Equal("1", F.shift2.TextBox1.Text)
+                                           ' No worker is shown until one is chosen, and none is no save.
+                                           F.shift2.Button1.PerformClick()
+                                           Assert.Equal({"ادخل اسم المسئول"}, Ui.Messages.ToArray())
+                                           Ui.Messages.Clear()
                                            F.shift2.ComboBox2.SelectedValue = "1"
                                            F.shift2.Button1.PerformClick()
                                        End Sub)
@@ -300,8 +304,10 @@ Public Class PaymentsTests
     Public Sub Editing_a_shift_moves_its_neighbours_boundaries()
         Ui.Run(Sub()
                    setup()
+                   ' Box 2 numbers its shifts from 1 as well; its rows come first.
                    Ui.Exec("delete from worcker; insert into worcker (wcode, wname) values (1, 'Sami'), (2, 'Hoda');
                             insert into shift (cash_no, scode, s_date, e_date, man_) values
+                              (2, 1, '2026-01-02 08:00', '2026-01-02 16:00', 2), (2, 2, '2026-01-02 16:00', '2026-01-02 23:00', 2), (2, 3, '2026-01-02 23:00', null, 2),
                               (1, 1, '2026-01-01 08:00', '2026-01-01 16:00', 1), (1, 2, '2026-01-01 16:00', '2026-01-01 23:00', 1), (1, 3, '2026-01-01 23:00', null, 1)")
                    F.MDIParent1.الوردياتToolStripMenuItem.PerformClick()
                    F.shift1.Dg3.CurrentCell = F.shift1.Dg3.Rows(1).Cells(0)
@@ -315,6 +321,8 @@ Public Class PaymentsTests
                    F.shift3.Button1.PerformClick()
                    Assert.Equal("1;08:00;15:30;1 / 2;15:30;22:00;2 / 3;22:00;;1",
                                 Ui.Scalar("select string_agg(concat_ws(';', scode, to_char(s_date, 'HH24:MI'), coalesce(to_char(e_date, 'HH24:MI'), ''), man_), ' / ' order by scode) from shift where cash_no = 1"))
+                   Assert.Equal("1;08:00;16:00;2 / 2;16:00;23:00;2 / 3;23:00;;2",
+                                Ui.Scalar("select string_agg(concat_ws(';', scode, to_char(s_date, 'HH24:MI'), coalesce(to_char(e_date, 'HH24:MI'), ''), man_), ' / ' order by scode) from shift where cash_no = 2"))
                    Assert.Equal("01/01/2026 03:30:00 PM", F.shift1.Dg3.Rows(1).Cells(1).Value)
                    F.shift1.Close()
                    F.MDIParent1.Close()
@@ -339,14 +347,14 @@ Public Class PaymentsTests
                    Assert.Equal("2026/02/03 02:00 PM", F.f_c_rep.F2.TextMatrix(1, 2))
                    Assert.Equal("", F.f_c_rep.F2.TextMatrix(2, 2))
                    Dim totals = Function() String.Join(" ", Enumerable.Range(0, 11).Select(Function(r) F.f_c_rep.f1.TextMatrix(r, 1)))
-                   ' All shifts: bookings 100, receipts 60, 7 in; cancelled 12, spent 15, 20 out, vendors 4. The refund of
-                   ' 30 (cat 3, as pay2 saves it) is on no line.
-                   Assert.Equal("100.00 0.00 60.00 7.00 167.00 12.00 15.00 20.00 4.00 51.00 116.00", totals())
+                   ' All shifts: bookings 100, receipts 60, 7 in; cancelled 12 and refunded 30 (cat 3, as pay2 saves it),
+                   ' spent 15, 20 out, vendors 4.
+                   Assert.Equal("100.00 0.00 60.00 7.00 167.00 42.00 15.00 20.00 4.00 81.00 86.00", totals())
 
-                   ' One shift: the chosen row's start to its end, or to the end of the From day while it is open.
-                   F.f_c_rep.F2.Row = 1
+                   ' One shift: the current row's start to its end, or to the end of the From day while it is open. The
+                   ' current row is the first below the header until another is chosen.
                    F.f_c_rep.CheckBox1.Checked = False
-                   Assert.Equal("100.00 0.00 0.00 7.00 107.00 0.00 15.00 20.00 0.00 35.00 72.00", totals())
+                   Assert.Equal("100.00 0.00 0.00 7.00 107.00 30.00 15.00 20.00 0.00 65.00 42.00", totals())
                    F.f_c_rep.F2.Row = 2
                    Assert.Equal("0.00 0.00 60.00 0.00 60.00 12.00 0.00 0.00 4.00 16.00 44.00", totals())
                    F.f_c_rep.Close()

@@ -140,7 +140,7 @@ Public Class f_c_rep
             t1 = Val(.TextMatrix(0, 1)) + Val(.TextMatrix(1, 1)) + Val(.TextMatrix(2, 1)) + Val(.TextMatrix(3, 1))
             .TextMatrix(4, 1) = Format(t1, "0.00")
 
-            r1.Open("select sum(aml) as tt from payment " & det1 & " and isnull(type,0)= 1 and cat = 2", db)
+            r1.Open("select sum(aml) as tt from payment " & det1 & " and isnull(type,0)= 1 and cat in (2, 3)", db)
             .TextMatrix(5, 1) = Format(IIf(IsDBNull(r1("tt").Value) = True, 0, r1("tt").Value), "0.00")
             r1.Close()
 

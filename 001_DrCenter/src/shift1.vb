@@ -114,6 +114,7 @@ Public Class shift1
             shift3.MdiParent = MDIParent1
             ' Column 0 holds scode, taken from the row of the first selected cell.
             shift3.xscode = Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString
+            shift3.xcash_no = ComboBox1.SelectedValue
             shift3.Show()
         Else
             MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp)

@@ -34,6 +34,8 @@ Public Class shift2
 
         ' No worker is preselected, so the empty-name check on save forces a choice.
         ComboBox2.SelectedIndex = -1
+        ' Under Mono -1 leaves the first row's text once the table has several rows; a blank box is no choice.
+        ComboBox2.Text = ""
 
         r1.Open("select max(scode) as last_i from shift where cash_no = " & xcash_no, db)
         If r1.RecordCount = 0 Then

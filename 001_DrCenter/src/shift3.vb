@@ -2,9 +2,10 @@ Option Strict Off
 Option Explicit On
 Public Class shift3
     ''' <summary>
-    ''' Must be set before the form loads, because Load reads the shift with this code.
+    ''' Must be set before the form loads, because Load reads the shift with this code and cash box.
     ''' </summary>
     Public xscode As Integer
+    Public xcash_no As Integer
     Dim table As New DataTable
 
     Private Sub shift3_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -30,7 +31,7 @@ Public Class shift3
         ' Starts with no worker selected after the list is filled.
         ComboBox2.SelectedIndex = -1
 
-        rs.Open("select * from shift where scode = " & xscode, db)
+        rs.Open("select * from shift where scode = " & xscode & " and cash_no = " & xcash_no, db)
         Me.TextBox1.Text = rs.Fields("scode").Value
         Me.D2.Value = rs.Fields("s_date").Value
         ' A null end date marks an open shift; D3 stays disabled, so saving leaves e_date unset.
@@ -50,16 +51,16 @@ Public Class shift3
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If D3.Enabled = False Then
-            db.Execute("Update shift set  man_ = " & ComboBox2.SelectedValue & ",s_date ='" & D2.Value & "' where scode = " & Val(TextBox1.Text))
+            db.Execute("Update shift set  man_ = " & ComboBox2.SelectedValue & ",s_date ='" & D2.Value & "' where scode = " & Val(TextBox1.Text) & " and cash_no = " & xcash_no)
         Else
-            db.Execute("Update shift set  man_ = " & ComboBox2.SelectedValue & ",s_date ='" & D2.Value & "' ,e_date='" & D3.Value & "'  where scode = " & TextBox1.Text)
+            db.Execute("Update shift set  man_ = " & ComboBox2.SelectedValue & ",s_date ='" & D2.Value & "' ,e_date='" & D3.Value & "'  where scode = " & TextBox1.Text & " and cash_no = " & xcash_no)
         End If
 
 
-        ' Neighbours are found by code arithmetic: editing shift 7 ends shift 6 at its new start
+        ' Neighbours are found by code arithmetic in the same cash box: editing shift 7 ends shift 6 at its new start
         ' and starts shift 8 at its new end. A missing neighbour updates no row.
-        db.Execute("Update shift set e_date ='" & D2.Value & "' where scode = " & Val(TextBox1.Text) - 1)
-        db.Execute("Update shift set s_date ='" & D3.Value & "' where scode = " & Val(TextBox1.Text) + 1)
+        db.Execute("Update shift set e_date ='" & D2.Value & "' where scode = " & Val(TextBox1.Text) - 1 & " and cash_no = " & xcash_no)
+        db.Execute("Update shift set s_date ='" & D3.Value & "' where scode = " & Val(TextBox1.Text) + 1 & " and cash_no = " & xcash_no)
 
 
         shift1.put_d()

@@ -51,6 +51,8 @@ Namespace AxMSFlexGridLib
             Set(value As Integer)
                 g.RowCount = value
                 If _row >= value Then _row = Math.Max(value - 1, 0)
+                ' As the control's, the current cell stands on the first row below the fixed rows once there is one.
+                If _row < _fixedRows AndAlso value > _fixedRows Then _row = _fixedRows
                 PaintFixed()
             End Set
         End Property
@@ -71,6 +73,7 @@ Namespace AxMSFlexGridLib
             End Get
             Set(value As Integer)
                 _fixedRows = value
+                If _row < value AndAlso g.RowCount > value Then _row = value
                 PaintFixed()
             End Set
         End Property
