@@ -136,6 +136,22 @@ Public Class ReservationTests
     End Sub
 
     <Fact>
+    Public Sub Typing_part_of_a_name_lists_the_patients_and_a_row_taken_loads_that_patient()
+        Ui.Run(Sub()
+                   setup()
+                   Ui.Exec("insert into patient (pcode, pname, paddr, ptel, pmob1, pmob2, age) values (2, 'منير سالم', 'شارع الهرم', '0202', '', '', 30)")
+                   Dim r = open_new(0)
+                   r.TextBox2.Text = "سال"
+                   Assert.True(r.d1.Visible)
+                   Assert.Equal({"منير سالم"}, Ui.Column(r.d1, 1))
+                   handler(r, "d1_DoubleClick")
+                   Assert.False(r.d1.Visible)
+                   Assert.Equal("2|منير سالم|شارع الهرم|0202|30", String.Join("|", r.TextBox1.Text, r.TextBox2.Text, r.TextBox3.Text, r.TextBox4.Text, r.TextBox7.Text))
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Editing_a_reservation_loads_it_and_saves_the_changes()
         Ui.Run(Sub()
                    setup()

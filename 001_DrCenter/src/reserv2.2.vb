@@ -163,6 +163,10 @@ Partial Public Class reserv2
         DG5.Columns(1).HeaderText = "Name"
         DG5.Columns(0).ReadOnly = False
         DG5.Columns(1).ReadOnly = True
+        ' d1: the patients of the name search (code, name).
+        d1.ColumnCount = 2
+        d1.Columns(0).Width = d1.Columns(0).MinimumWidth
+        d1.Columns(1).Width = 250
 
         Dg3.DefaultCellStyle.BackColor = Color.White
         Dg3.Columns(0).DefaultCellStyle.Font = New Font("tahoma", 8, FontStyle.Bold)

@@ -22,7 +22,7 @@ Partial Public Class reserv2
     Public xnew As Boolean
     Public xser, ycash As Integer
     Public xdep As String = ""
-    ''' <summary>While xv is nonzero, TextBox20_TextChanged skips the doctor search.</summary>
+    ''' <summary>While xv is nonzero, TextBox2_TextChanged and TextBox20_TextChanged skip their searches.</summary>
     Dim xv As Short
     ''' <summary>Default visit price (basic.prs) and the patient's percent of the net price.</summary>
     Dim xprs, xpat_per As Single
@@ -77,6 +77,7 @@ Partial Public Class reserv2
             r1.Close()
             Exit Sub
         End If
+        xv = 1
         TextBox2.Text = Trim(r1.Fields("pname").Value)
         TextBox3.Text = Trim(r1.Fields("paddr").Value)
         TextBox4.Text = Trim(r1.Fields("ptel").Value)
@@ -123,6 +124,38 @@ Partial Public Class reserv2
         If TextBox1.Text = "" Or CheckBox1.Checked Then Exit Sub
         xty = 0
         sear1()
+    End Sub
+
+    ''' <summary>
+    ''' The name search, as reserv's TextBox2 and d1 do: typing lists in d1 the patients whose name
+    ''' holds the text (not for a new patient); Down goes to the list, Enter leaves the name, which
+    ''' is then looked up as typed; a row taken from d1 (double-click or Enter) loads that patient.
+    ''' </summary>
+    Private Sub TextBox2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox2.TextChanged
+        If CheckBox1.Checked Or xv Then Exit Sub
+        fill_grid(d1, "select pcode, pname from patient where pname like ? order by pname", TextBox2.Text)
+    End Sub
+    Private Sub TextBox2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox2.KeyDown
+        If e.KeyCode = Keys.Down Then
+            d1.Focus()
+        ElseIf e.KeyCode = Keys.Enter Then
+            d1.Visible = False
+            SendKeys.Send("{TAB}")
+        End If
+    End Sub
+    Private Sub TextBox2_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.Validated
+        If TextBox2.Text = "" Or CheckBox1.Checked Or d1.Visible Then Exit Sub
+        xty = 1
+        sear1()
+    End Sub
+    Private Sub d1_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles d1.DoubleClick
+        TextBox1.Text = d1.Rows(d1.SelectedCells(0).RowIndex).Cells(0).Value.ToString
+        d1.Visible = False
+        xty = 0
+        sear1()
+    End Sub
+    Private Sub d1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles d1.KeyDown
+        If e.KeyCode = Keys.Enter Then d1_DoubleClick(sender, e)
     End Sub
 
     Sub calc_pat_per()
