@@ -136,6 +136,46 @@ Public Class ReservationTests
     End Sub
 
     <Fact>
+    Public Sub Choosing_the_clinic_sets_the_net_so_a_visit_is_received_whatever_the_default_price()
+        Ui.Run(Sub()
+                   setup()
+                   Ui.Exec("update basic set prs = 0")
+                   Dim r = open_new(0)
+                   Assert.Equal("150.00", r.TextBox16.Text)
+                   r.TextBox1.Text = "1"
+                   handler(r, "TextBox1_Validated")
+                   cash("150")
+                   r.Button3.PerformClick()
+                   Assert.Equal("150|150|1", Ui.Scalar("select concat_ws('|', pat_p, payed, pay_id) from test_data"))
+                   Assert.Equal(150.0, Ui.Scalar("select aml from payment where id = 1"))
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Services_are_counted_once_after_a_clinic_or_quantity_change()
+        Ui.Run(Sub()
+                   setup()
+                   Dim r = open_new(0)
+                   r.TextBox1.Text = "1"
+                   handler(r, "TextBox1_Validated")
+                   r.TextBox21.Text = "قلب"
+                   r.Button5.PerformClick()
+                   r.ComboBox5.Text = "أطفال"
+                   Assert.Equal("170.00", r.TextBox24.Text)
+                   Assert.Equal("170", r.TextBox25.Text)
+                   r.TextBox27.Text = "2"
+                   handler(r, "TextBox27_Validated")
+                   Assert.Equal("290", r.TextBox25.Text)
+                   cash("300")
+                   r.Button3.PerformClick()
+                   Assert.Equal("240|50|290", Ui.Scalar("select concat_ws('|', price, tot_serv, payed) from test_data"))
+                   Assert.Equal(290.0, Ui.Scalar("select aml from payment"))
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Editing_a_reservation_loads_it_and_saves_the_changes()
         Ui.Run(Sub()
                    setup()
@@ -159,21 +199,80 @@ Public Class ReservationTests
     End Sub
 
     <Fact>
+    Public Sub Editing_keeps_the_earlier_receipt_and_receives_what_is_newly_due_without_a_same_day_warning()
+        Ui.Run(Sub()
+                   setup()
+                   stored_reservation(150)
+                   Dim r = open_edit()
+                   r.TextBox21.Text = "قلب"
+                   r.Button5.PerformClick()
+                   Assert.Equal("50", r.TextBox25.Text)
+                   cash("50")
+                   r.Button3.PerformClick()
+                   Assert.Empty(Ui.Messages)
+                   Assert.Equal("1=150|2=50", Ui.Scalar("select string_agg(concat_ws('=', id, aml), '|' order by id) from payment"))
+                   Assert.Equal("200|2", Ui.Scalar("select concat_ws('|', payed, pay_id) from test_data"))
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_company_category_of_40_percent_charges_the_patient_40_percent_of_the_net_and_the_company_the_rest()
+        Ui.Run(Sub()
+                   setup()
+                   Ui.Exec("insert into company (ccode, cname, disc) values (1, 'شركة النور', 10); " &
+                           "insert into comp_cat (ccode, cat_code, cat_name, cat_pers) values (1, 1, 'أولى', 40), (1, 2, 'ثانية', 70)")
+                   Dim r = open_new(0)
+                   r.TextBox1.Text = "1"
+                   handler(r, "TextBox1_Validated")
+                   r.ComboBox4.Text = "شركة النور"
+                   Assert.Equal("10", r.TextBox13.Text)
+                   r.ComboBox2.Text = "أولى"
+                   Assert.Equal("135.00|54.00|81.00|54", String.Join("|", r.TextBox16.Text, r.TextBox10.Text, r.TextBox11.Text, r.TextBox25.Text))
+                   cash("54")
+                   r.Button3.PerformClick()
+                   Assert.Equal("150|10|54|81|54", Ui.Scalar("select concat_ws('|', price, disc, pat_p, com_p, payed) from test_data"))
+                   Assert.Equal(54.0, Ui.Scalar("select aml from payment"))
+                   Assert.Equal("1|1", Ui.Scalar("select concat_ws('|', comp, comp_cat) from patient where pcode = 1"))
+                   close_all()
+                   Assert.Equal("0", open_edit().TextBox25.Text)       ' reopened, nothing more is due
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_discount_percent_sets_the_net_that_is_charged()
+        Ui.Run(Sub()
+                   setup()
+                   Dim r = open_new(0)
+                   r.TextBox1.Text = "1"
+                   handler(r, "TextBox1_Validated")
+                   r.TextBox13.Text = "10"
+                   Assert.Equal("15.00|135.00|135", String.Join("|", r.TextBox12.Text, r.TextBox16.Text, r.TextBox25.Text))
+                   cash("135")
+                   r.Button3.PerformClick()
+                   Assert.Equal(135.0, Ui.Scalar("select aml from payment"))
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub A_payment_against_a_reservation_is_a_receipt_row_of_this_cash_box()
         Ui.Run(Sub()
                    setup()
                    stored_reservation(100)
+                   Ui.Exec("insert into srv_data (icode, serial, price, quan) values (1, 7, 50, 1)")
                    Dim r = open_edit()
                    Ui.OnDialog(Sub(frm)
                                    Dim p = DirectCast(frm, payment)
                                    Assert.Equal("7", p.TextBox1.Text)
-                                   Assert.Equal("50.00", p.TextBox3.Text)
+                                   Assert.Equal("100.00", p.TextBox3.Text)     ' the fee and the services, less what was paid
                                    p.Button1.PerformClick()
                                End Sub)
                    r.Button1.PerformClick()
-                   Assert.Equal("2|7|0|1|1|50|0|1|باطنة", Ui.Scalar(
+                   Assert.Equal("2|7|0|1|1|100|0|1|باطنة", Ui.Scalar(
                        "select concat_ws('|', id, an_serial, pay_t, ccode, pcode, aml, type, user_, note) from payment where id = 2"))
-                   Assert.Equal("150.00", r.TextBox17.Text)
+                   Assert.Equal("200.00", r.TextBox17.Text)
                    close_all()
                End Sub)
     End Sub
@@ -271,7 +370,8 @@ Public Class ReservationTests
     Public Sub A_bed_is_refused_while_a_patient_who_has_not_left_holds_it_that_day()
         Ui.Run(Sub()
                    setup()
-                   Ui.Exec("insert into test_data (serial, pcode, date, rdate, stat, r_type, bed_no, pat_lev) values (3, 1, current_date, date_trunc('second', localtimestamp), 1, 1, 4, false), (4, 1, current_date, date_trunc('second', localtimestamp), 1, 1, 5, true)")
+                   Ui.Exec("insert into test_data (serial, pcode, date, rdate, stat, r_type, bed_no, pat_lev) values (3, 1, current_date, date_trunc('second', localtimestamp), 1, 1, 4, false), (4, 1, current_date, date_trunc('second', localtimestamp), 1, 1, 5, true), " &
+                           "(5, 1, current_date, date_trunc('second', localtimestamp), 1, 1, 0, false)")
                    Dim r = open_new(0)
                    r.TextBox19.Text = "4"
                    handler(r, "TextBox19_Validated")
@@ -280,6 +380,9 @@ Public Class ReservationTests
                    r.TextBox19.Text = "5"
                    handler(r, "TextBox19_Validated")
                    Assert.Equal("5", r.TextBox19.Text)
+                   r.TextBox19.Text = ""                                   ' no bed (saved as 0): nothing to check
+                   handler(r, "TextBox19_Validated")
+                   Assert.Single(Ui.Messages)
                    close_all()
                End Sub)
     End Sub

@@ -471,7 +471,8 @@ Partial Public Class reserv2
                 TextBox27.Text = IIf(IsDBNull(r4.Fields("qtyn").Value), "1", r4.Fields("qtyn").Value)
                 ' The printed price falls back to the stored price when prt_prs is null.
                 TextBox28.Text = IIf(IsDBNull(r4.Fields("prt_prs").Value), r4.Fields("price").Value, r4.Fields("prt_prs").Value)
-                TextBox16.Text = r4.Fields("price").Value
+                ' The net is the price less the stored discount %, which TextBox13 may already hold.
+                TextBox16.Text = r4.Fields("price").Value - r4.Fields("price").Value * r4.Fields("disc").Value / 100
                 TextBox13.Text = r4.Fields("disc").Value
                 TextBox10.Text = r4.Fields("pat_p").Value
                 TextBox11.Text = r4.Fields("com_p").Value

@@ -43,8 +43,9 @@ Partial Public Class reserv2
             Exit Sub
         End If
         Dim rst As New ADODB.Recordset
-        ' Only the date part of rdate is compared. A match only warns, and the user may continue.
-        rst.Open("select * from test_data where pcode = " & Val(TextBox1.Text) & " and convert(date,[rdate]) = '" & d3.Value.Date & "'", db)
+        ' Only the date part of rdate is compared, and the reservation being saved is not its own
+        ' match. A match only warns, and the user may continue.
+        rst.Open("select * from test_data where pcode = " & Val(TextBox1.Text) & " and convert(date,[rdate]) = '" & d3.Value.Date & "' and serial <> " & Val(TextBox15.Text), db)
         If rst.RecordCount > 0 Then
             Dim yu As Integer = MsgBox("يوجد حجز سابق لهذا العميل في نفس اليوم .. هل تريد الاستمرار؟", MsgBoxStyle.YesNo)
             If yu = MsgBoxResult.No Then
@@ -156,10 +157,11 @@ Partial Public Class reserv2
         r2.Fields("qtyn").Value = Val(TextBox27.Text)
         r2.Fields("prt_prs").Value = Val(TextBox28.Text)
         r2.Fields("disc").Value = Val(TextBox13.Text)
-        r2.Fields("pat_p").Value = Val(TextBox9.Text)
+        r2.Fields("pat_p").Value = Val(TextBox10.Text)
         r2.Fields("tot_serv").Value = Val(Label34.Text)
         r2.Fields("com_p").Value = Val(TextBox11.Text)
-        r2.Fields("payed").Value = Val(TextBox25.Text)
+        ' What was paid before (TextBox17) and what is received now (TextBox25).
+        r2.Fields("payed").Value = Val(TextBox17.Text) + Val(TextBox25.Text)
         r2.Fields("bed_no").Value = Val(TextBox19.Text)
         r2.Fields("pat_lev").Value = CheckBox2.Checked
         r2.Fields("ch_pay").Value = zpay
@@ -183,11 +185,11 @@ Partial Public Class reserv2
         ''''''''''''''''''''''''create payment
         Dim rst_pay As Object
         rst_pay = New ADODB.Recordset
-        If xnew = True Then
-            yid = 0
-            ' A new visit gets a payment row only when TextBox10 minus TextBox17 is nonzero.
-            ' Otherwise yid stays 0 and pay_id is saved as 0.
-            If Val(TextBox10.Text) - Val(TextBox17.Text) <> 0 Then
+        If xnew = True Or RadioButton3.Checked = False Then
+            If xnew = True Then yid = 0
+            ' A visit gets a payment row only when TextBox25, what is still due, is nonzero: on an
+            ' edit what was paid stays paid. Otherwise yid keeps its value (0 for a new visit).
+            If Val(TextBox25.Text) <> 0 Then
                 rst_pay.Open("Select max(id) as lcode from payment", db)
                 If rst_pay.RecordCount = 0 Then
                     yid = 1
@@ -260,14 +262,9 @@ Partial Public Class reserv2
                 Else
                     db.Execute("Update payment set aml =" & Val(TextBox12.Text) & ",ccode=" & yy & ",note='" & Replace(ComboBox5.Text, "'", "''") & "',type =" & IIf(RadioButton1.Checked = True, 0, IIf(RadioButton2.Checked = True, 0, 1)) & " where id = " & xcan_id)
                 End If
-            Else
-                ' On an edit, the payment with id yid is only rewritten when TextBox25 is nonzero.
-                If Val(TextBox25.Text) <> 0 Then
-                    db.Execute("Update payment set aml =" & Val(TextBox25.Text) & ",ccode=" & yy & ",type =" & IIf(RadioButton1.Checked = True, 0, IIf(RadioButton2.Checked = True, 0, 1)) & " where id = " & yid)
-                End If
             End If
         End If
-        ' On an edit, pay_id receives whatever yid already holds.
+        ' On an edit without a new payment row, pay_id receives whatever yid already holds.
         r2.Fields("pay_id").Value = yid
         r2.Update()
         r2.Close()

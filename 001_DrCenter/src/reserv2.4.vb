@@ -142,7 +142,7 @@ Partial Public Class reserv2
         payment.xserial = TextBox15.Text
         payment.xp_name = TextBox2.Text
         payment.xnote = ComboBox5.Text
-        payment.xam = Val(TextBox10.Text) - Val(TextBox17.Text)
+        payment.xam = Val(TextBox24.Text) - Val(TextBox17.Text)
         payment.xpcode = Val(TextBox1.Text)
         payment.ShowDialog()
 
@@ -236,10 +236,10 @@ Partial Public Class reserv2
 
     End Sub
 
-    Private Sub TextBox9_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.Validated
+    Private Sub TextBox9_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox9.Validated, TextBox13.TextChanged
 
-        ' Applies the percentage in TextBox13 as a discount. A price of 200 at 10 gives 20.00 off
-        ' and 180.00 to pay.
+        ' Applies the percentage in TextBox13 as a discount, on leaving the price and on each change
+        ' of the percentage. A price of 200 at 10 gives 20.00 off and 180.00 to pay.
         TextBox12.Text = Format(Val(TextBox9.Text) * Val(TextBox13.Text) / 100, "0.00")
 
         TextBox16.Text = Format(Val(TextBox9.Text) - Val(TextBox12.Text), "0.00")
@@ -309,11 +309,10 @@ Partial Public Class reserv2
         ' Fee times the quantity in TextBox27, for example 100 × 2 = 200.
         TextBox9.Text = xxx * Val(TextBox27.Text)
 
-        ' Label34 is added once here and again on the next line. With 200 and 5 that gives 205.00
-        ' and then 210.00.
-        TextBox24.Text = Format(Val(TextBox9.Text) + Val(Label34.Text), "0.00")
-
-        TextBox25.Text = Format(Val(TextBox24.Text) + Val(Label34.Text), "0.00")
+        ' The discount and the net follow the fee, as in TextBox27_Validated; calc_pat_per then
+        ' sums the bill once (calc_tot).
+        TextBox12.Text = Format(Val(TextBox9.Text) * Val(TextBox13.Text) / 100, "0.00")
+        TextBox16.Text = Format(Val(TextBox9.Text) - Val(TextBox12.Text), "0.00")
 
         calc_pat_per()
 
@@ -523,6 +522,8 @@ Partial Public Class reserv2
 
     Private Sub TextBox19_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox19.Validated
         Dim rr As New ADODB.Recordset
+        ' No bed (saved as 0) is none to check.
+        If Val(TextBox19.Text) = 0 Then Exit Sub
 
         ' The bed counts as taken if any entry on the d3 date uses it and pat_lev is NULL or 0.
         ' The field is then cleared.

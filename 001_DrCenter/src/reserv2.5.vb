@@ -216,9 +216,9 @@ Partial Public Class reserv2
         calc_pat_per()
     End Sub
     ''' <summary>
-    ''' Services total plus visit fee gives TextBox24. TextBox25 is that amount less TextBox17. For
-    ''' example, a fee of 100 and services of 25 give 125.00, and with 20 in TextBox17 the result is
-    ''' 105.
+    ''' Services total plus the patient's share of the visit fee gives TextBox24. TextBox25 is that
+    ''' amount less TextBox17. For example, a share of 100 and services of 25 give 125.00, and with
+    ''' 20 in TextBox17 the result is 105.
     ''' </summary>
     Sub calc_tot()
         Dim s As Single
@@ -226,8 +226,8 @@ Partial Public Class reserv2
             s = s + Val(Dg3.Rows(i).Cells(4).Value.ToString)
         Next
         Label34.Text = Format(s, "0.00")
-        ' This reads Label34, so the services total must be written first.
-        TextBox24.Text = Format(Val(TextBox9.Text) + Val(Label34.Text), "0.00")
+        ' This reads Label34 and the patient's share (calc_pat_per), so both must be written first.
+        TextBox24.Text = Format(Val(TextBox10.Text) + Val(Label34.Text), "0.00")
         TextBox25.Text = Val(TextBox24.Text) - Val(TextBox17.Text)
     End Sub
     Private Sub TextBox22_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox22.TextChanged
@@ -397,8 +397,6 @@ Partial Public Class reserv2
 
         ' Fee is unit price times quantity, for example 150 × 2 gives 300.
         TextBox9.Text = Val(TextBox28.Text) * Val(TextBox27.Text)
-        TextBox24.Text = Format(Val(TextBox9.Text) + Val(Label34.Text), "0.00")
-        TextBox25.Text = Format(Val(TextBox24.Text) + Val(Label34.Text), "0.00")
         ' TextBox13 is a percentage of the fee. For example, 10% of 300 gives 30.00 here and
         ' 270.00 in TextBox16.
         TextBox12.Text = Format(Val(TextBox9.Text) * Val(TextBox13.Text) / 100, "0.00")

@@ -129,6 +129,65 @@ Partial Public Class reserv2
         ' For example, net 90 at 40 % gives a patient share of 36.00 and a company share of 54.00.
         TextBox10.Text = Format((Val(TextBox16.Text) * xpat_per) / 100, "0.00")
         TextBox11.Text = Format(Val(TextBox16.Text) - Val(TextBox10.Text), "0.00")
+        ' The bill (calc_tot) holds the patient's share, so it follows each new share.
+        calc_tot()
+    End Sub
+
+    ''' <summary>
+    ''' As in reserv: the company's disc fills the discount %, whose TextChanged handler recalculates
+    ''' the net and the shares. The category list is then reloaded for this company.
+    ''' </summary>
+    Private Sub ComboBox4_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox4.SelectedIndexChanged
+        Dim xco As Short
+        If ComboBox4.SelectedIndex <> -1 Then xco = VB6.GetItemData(ComboBox4, ComboBox4.SelectedIndex)
+        open_by(r2, "select * from company where ccode = ?", xco)
+        If r2.RecordCount = 0 Then
+            TextBox13.Text = ""
+        Else
+            TextBox13.Text = IIf(IsDBNull(r2.Fields("disc").Value), "", r2.Fields("disc").Value)
+        End If
+        r2.Close()
+        open_by(r2, "select * from comp_cat where ccode = ?", xco)
+        ComboBox2.Items.Clear()
+        Dim ji As Short
+        Do While Not r2.EOF
+            ComboBox2.Items.Add(Trim(IIf(IsDBNull(r2.Fields("cat_name").Value), " ", r2.Fields("cat_name").Value)))
+            VB6.SetItemData(ComboBox2, ji, r2.Fields("cat_code").Value)
+            ji = ji + 1
+            r2.MoveNext()
+        Loop
+        r2.Close()
+        ComboBox2.Text = ""
+    End Sub
+
+    ''' <summary>
+    ''' As in reserv: the patient's percent is looked up by the company and category pair. With no
+    ''' match the patient pays 100.
+    ''' </summary>
+    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
+        Dim xco, xco1 As Short
+        If ComboBox4.SelectedIndex <> -1 Then xco = VB6.GetItemData(ComboBox4, ComboBox4.SelectedIndex)
+        If ComboBox2.SelectedIndex <> -1 Then xco1 = VB6.GetItemData(ComboBox2, ComboBox2.SelectedIndex)
+        Dim r10 As New ADODB.Recordset
+        open_by(r10, "select * from comp_cat where ccode = ? and cat_code = ?", xco, xco1)
+        If r10.RecordCount = 0 Then
+            xpat_per = 100
+        Else
+            xpat_per = r10.Fields("cat_pers").Value
+        End If
+        r10.Close()
+        calc_pat_per()
+    End Sub
+
+    ''' <summary>Opens r on sql, whose ? marks take the codes in order.</summary>
+    Private Sub open_by(ByVal r As ADODB.Recordset, ByVal sql As String, ByVal ParamArray xcodes() As Integer)
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.CommandText = sql
+        For Each xc As Integer In xcodes
+            cmd.Parameters.Append(cmd.CreateParameter("code", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, xc))
+        Next
+        r.Open(cmd)
     End Sub
 
     ''' <summary>
