@@ -100,16 +100,7 @@ Partial Public Class reserv2
         ComboBox4.Text = Trim(IIf(IsDBNull(r1.Fields("cname").Value), "", r1.Fields("cname").Value))
         Dim xco As Short
         If ComboBox4.SelectedIndex <> -1 Then xco = VB6.GetItemData(ComboBox4, ComboBox4.SelectedIndex)
-        r2.Open("select * from comp_cat where ccode =" & xco, db)
-        ComboBox2.Items.Clear()
-        Dim ji As Short
-        Do While Not r2.EOF
-            ComboBox2.Items.Add(Trim(IIf(IsDBNull(r2.Fields("cat_name").Value), " ", r2.Fields("cat_name").Value)))
-            VB6.SetItemData(ComboBox2, ji, r2.Fields("cat_code").Value)
-            ji = ji + 1
-            r2.MoveNext()
-        Loop
-        r2.Close()
+        put_cats(xco)
         ' Set after the list is rebuilt, because Items.Clear above would drop an earlier choice.
         ComboBox2.Text = Trim(IIf(IsDBNull(r1.Fields("cat_name").Value), "", r1.Fields("cat_name").Value))
         r1.Close()
@@ -180,6 +171,12 @@ Partial Public Class reserv2
             TextBox13.Text = IIf(IsDBNull(r2.Fields("disc").Value), "", r2.Fields("disc").Value)
         End If
         r2.Close()
+        put_cats(xco)
+        ComboBox2.Text = ""
+    End Sub
+
+    ''' <summary>The company xco's categories into ComboBox2, each with its cat_code.</summary>
+    Sub put_cats(ByVal xco As Short)
         open_by(r2, "select * from comp_cat where ccode = ?", xco)
         ComboBox2.Items.Clear()
         Dim ji As Short
@@ -190,7 +187,6 @@ Partial Public Class reserv2
             r2.MoveNext()
         Loop
         r2.Close()
-        ComboBox2.Text = ""
     End Sub
 
     ''' <summary>
