@@ -74,7 +74,7 @@ Public Class ExpensesTests
         Ui.Run(Sub()
                    Ui.Login()
                    setup("insert into mainx (code, name) values (1, 'Rent'), (2, 'Office'); " &
-                         "insert into subx (mcode, code, name) values (1, 5, 'Water'), (2, 1, 'Paper');")
+                         "insert into subx (mcode, code, name) values (1, 5, 'Water'), (1, 1, 'Gas'), (2, 1, 'Paper');" & exp(1, 1, 1, 1, 5))
                    F.MDIParent1.Show()
                    F.MDIParent1.ToolStripButton8.PerformClick()
                    pick(F.exp1_1.dg2, 0, "2")
@@ -101,8 +101,9 @@ Public Class ExpensesTests
                    F.exp3_1.Activate()
                    pick(F.exp3_1.dg2, 0, "1")
                    F.MDIParent1.ToolStripButton7.PerformClick()
+                   ' Rent's expense on its own sub code 1 does not block Office's unused code 1.
                    Assert.Equal("2", codes(F.exp3_1.dg2))
-                   Assert.Equal("Water", Ui.Scalar("select name from subx where mcode = 1"))
+                   Assert.Equal(2, CInt(Ui.Scalar("select count(*) from subx where mcode = 1")))
                    F.exp3_1.Close()
                    F.exp1_1.Close()
                    F.MDIParent1.Close()
@@ -114,12 +115,15 @@ Public Class ExpensesTests
         Ui.Run(Sub()
                    Ui.Login()
                    setup("insert into mainx (code, name) values (1, 'Rent'), (2, 'Office'); " &
-                         "insert into subx (mcode, code, name) values (1, 1, 'Flat'), (2, 1, 'Paper'), (2, 2, 'Ink'); " &
+                         "insert into subx (mcode, code, name) values (2, 1, 'Paper'), (2, 2, 'Ink'); " &
                          exp(1, 1, 2, 2, 30) & exp(2, 1, 2, 1, 8) & exp(3, 2, 2, 2, 100))
                    F.MDIParent1.Show()
                    F.MDIParent1.ExpansesToolStripMenuItem1.PerformClick()
                    Dim d = F.dailyexp1
+                   Dim shown = Function() d.Dg3.RowCount & "|" & d._Text1_3.Text & "|" & d._Text1_2.Text
                    Assert.Equal("box-1", d.ComboBox1.Text)
+                   ' Rent, shown first, has no sub-categories.
+                   Assert.Equal("0|0.00|0.00", shown())
                    pick(d.dg2, 0, "2")
                    pick(d.Dg1, 0, "2")
                    Assert.Equal("30.00", d._Text1_3.Text)
@@ -152,6 +156,16 @@ Public Class ExpensesTests
                    Assert.Equal(0, CInt(Ui.Scalar("select count(*) from dailyexp where serial = 4")))
                    Assert.Equal("30.00", d._Text1_3.Text)
                    Assert.Equal("38.00", d._Text1_2.Text)
+
+                   Ui.Exec(exp(5, 2, 2, 2, 40, -1))
+                   d.ComboBox1.SelectedIndex = d.ComboBox1.FindStringExact("box-2")
+                   Assert.Equal("1|100.00|100.00", shown())
+                   d.D1.Value = Date.Today.AddDays(-1)
+                   Assert.Equal("2|140.00|140.00", shown())
+                   d.D2.Value = Date.Today.AddDays(-1)
+                   Assert.Equal("1|40.00|40.00", shown())
+                   pick(d.dg2, 0, "1")
+                   Assert.Equal("0|0.00|0.00", shown())
                    d.Close()
                    F.MDIParent1.Close()
                End Sub)
@@ -180,6 +194,9 @@ Public Class ExpensesTests
                    Assert.Equal("Office - Ink", r.dg2.Rows(0).Cells(2).Value)
                    Assert.Equal("box-1", r.dg2.Rows(0).Cells(4).Value)
                    Assert.Equal("180.00", total())
+                   r.ComboBox1.SelectedIndex = r.ComboBox1.FindStringExact("Rent")
+                   Assert.Equal("", r.ComboBox2.Text)
+                   Assert.Equal("80.00", total())
                    r.Close()
                    F.MDIParent1.Close()
                End Sub)

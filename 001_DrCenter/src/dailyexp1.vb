@@ -197,8 +197,9 @@ Public Class dailyexp1
         If ComboBox1.Text = "" Then
             Exit Sub
         End If
-        ' Needs a selected cell in both dg2 and Dg1.
-        r2.Open("select * from dailyexp where cash_n = " & ComboBox1.SelectedValue & " And mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " And scode =" & Val(Dg1.Rows(Dg1.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')  order by serial,expdate,value", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        ' Needs a selected cell in dg2, and in Dg1 when it has rows. With no sub category in Dg1
+        ' the scode filter is 0, which no expense has, so the rows and the sub total are empty.
+        r2.Open("select * from dailyexp where cash_n = " & ComboBox1.SelectedValue & " And mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " And scode =" & Val(If(Dg1.RowCount = 0, "", Dg1.Rows(Dg1.SelectedCells(0).RowIndex).Cells(0).Value.ToString)) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')  order by serial,expdate,value", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Dim i As Integer
         i = 0
         Dg3.Rows.Clear()
@@ -224,7 +225,7 @@ Public Class dailyexp1
         _Text1_2.Text = VB6.Format(IIf(IsDBNull(r2.Fields("tot").Value), 0, r2.Fields("tot").Value), "0.00")
         r2.Close()
         ' Same as the main total, plus the sub category filter.
-        r2.Open("select sum(value) as tot from dailyexp where cash_n = " & ComboBox1.SelectedValue & " and mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " And scode =" & Val(Dg1.Rows(Dg1.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        r2.Open("select sum(value) as tot from dailyexp where cash_n = " & ComboBox1.SelectedValue & " and mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " And scode =" & Val(If(Dg1.RowCount = 0, "", Dg1.Rows(Dg1.SelectedCells(0).RowIndex).Cells(0).Value.ToString)) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         _Text1_3.Text = VB6.Format(IIf(IsDBNull(r2.Fields("tot").Value), 0, r2.Fields("tot").Value), "0.00")
         r2.Close()
     End Sub
@@ -246,9 +247,9 @@ Public Class dailyexp1
         put_exp()
     End Sub
 
-    Private Sub D1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles D1.ValueChanged
-        ' The list is refreshed only if Dg3 already has more than one row.
-        If Dg3.RowCount > 1 Then
+    Private Sub D1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles D1.ValueChanged, D2.ValueChanged
+        ' Both pickers refresh the list once dg2 holds the main categories.
+        If dg2.RowCount > 0 Then
 
             put_exp()
         Else
@@ -395,6 +396,7 @@ Public Class dailyexp1
     End Sub
 
     Private Sub ComboBox1_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox1.SelectedIndexChanged
-
+        ' Load sets the cash box before dg2 is filled; from then on a change refreshes the list.
+        If dg2.RowCount > 0 Then put_exp()
     End Sub
 End Class

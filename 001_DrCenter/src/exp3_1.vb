@@ -88,8 +88,8 @@ Public Class exp3_1
             xx = MsgBox("هل تريد الإلغاء ؟ ", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton2, xapp)
             If xx = vbYes Then
                 r1 = New Recordset
-                r1.Open("select * from dailyexp where scode = " & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString), db)
-                ' Any dailyexp row using this code blocks the delete.
+                r1.Open("select * from dailyexp where scode = " & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and mcode=" & xmcode, db)
+                ' Any dailyexp row using this code under this main expense blocks the delete.
                 If r1.RecordCount > 0 Then
                     xfound = True
                 End If

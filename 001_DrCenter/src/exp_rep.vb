@@ -103,9 +103,10 @@ Public Class exp_rep
         Dim xmc As Short = 0
         If ComboBox1.SelectedIndex = -1 Then xmc = 0 Else xmc = VB6.GetItemData(ComboBox1, ComboBox1.SelectedIndex)
         ' Sub codes belong to a main category, so the sub list is reloaded whenever the main
-        ' choice changes.
+        ' choice changes, and the text of the old sub choice goes with it.
         r2.Open("select * from subx where mcode =" & xmc, db)
         ComboBox2.Items.Clear()
+        ComboBox2.Text = ""
         i = 0
         While Not r2.EOF
             ComboBox2.Items.Add(Trim(IIf(IsDBNull(r2.Fields("name").Value), " ", r2.Fields("name").Value)))
