@@ -155,6 +155,12 @@ Public Class ClinicTests
                    Assert.Equal("1 0 91 40 " & ser, Ui.Scalar("select done || ' ' || hng || ' ' || drcode || ' ' || dr_pers || ' ' || p_d_serial from test_data where serial = 9101"))
                    c.Button15.PerformClick()
                    Assert.Empty(waiting(c))
+                   c.TextBox2.Text = "9102"                           ' New for another patient: no reservation
+                   handler("TextBox2_Validating", c.TextBox2, New System.ComponentModel.CancelEventArgs)
+                   c.Button5.PerformClick()
+                   c.Button6.PerformClick()
+                   Assert.Equal(0, CInt(Ui.Scalar("select r_ser from p_data where ser_ = " & c.TextBox1.Text)))
+                   Assert.Equal(ser, CInt(Ui.Scalar("select p_d_serial from test_data where serial = 9101")))
                    shut(c)
                End Sub)
     End Sub
@@ -196,6 +202,9 @@ Public Class ClinicTests
                    Assert.Equal("1|old cough, better", Ui.Scalar("select count(*) || '|' || max(diag) from p_data where pcode = 9102"))
                    Assert.Equal(1, CInt(Ui.Scalar("select done from test_data where serial = 9103")))
                    Assert.Equal(0, CInt(Ui.Scalar("select done from test_data where serial = 9101")))
+                   Assert.Equal("2024-01-05|2024-01-05", Ui.Scalar("select (select date::date from p_data where ser_ = 9150) || '|' || tdate::date from test_data where serial = 9103"))
+                   c.Button5.PerformClick()                           ' a new visit is today's
+                   Assert.Equal(Today, c.Date1.Value.Date)
                    shut(c)
                End Sub)
     End Sub
@@ -254,10 +263,14 @@ Public Class ClinicTests
                    Assert.True(F.skin_test.Visible)
                    F.skin_test.Dg2.Rows(0).Cells(2).Value = True
                    F.skin_test.Dg2.Rows(0).Cells(3).Value = "5mm"
+                   F.skin_test.Dg2.Rows(33).Cells(3).Value = "2mm"            ' a reading, its box unticked
                    F.skin_test.TextBox1.Text = "200"
                    F.skin_test.Button1.PerformClick()
                    ' 200 less 10% is 180: the patient's 20% share is 36, the company's 144
                    Assert.Equal("9101|200|10|36|144|91|true|5mm", Ui.Scalar("select pcode || '|' || price || '|' || disc || '|' || prs_pat || '|' || prs_com || '|' || cocode || '|' || ctrlp1 || '|' || ctrlp2 from skin where serial = " & ser))
+                   F.skin_test.Close()
+                   c.Button7.PerformClick()                           ' re-opened: the unticked boxes are NULL
+                   Assert.Equal({"True", "5mm", "False", "2mm"}, {CStr(F.skin_test.Dg2.Rows(0).Cells(2).Value), CStr(F.skin_test.Dg2.Rows(0).Cells(3).Value), CStr(F.skin_test.Dg2.Rows(33).Cells(2).Value), CStr(F.skin_test.Dg2.Rows(33).Cells(3).Value)})
                    F.skin_test.Close()
                    c.Button8.PerformClick()
                    F.blood.Dg2.Rows(0).Cells(2).Value = "0.35"
@@ -286,7 +299,8 @@ Public Class ClinicTests
                    Dim c = open()
                    Ui.Exec("insert into subcut (ser, pcode, date, type, dose, sign) values (9101, 9101, '2024-02-01', 1, 0.1, 'ok'), " &
                            "(9102, 9101, '2024-02-08', 1, 0.2, 'ok'), (9103, 9101, current_date, 2, 0.5, 'red'); " &
-                           "insert into subling (ser, pcode, date, type, dose, sign) values (9101, 9101, '2024-02-01', 3, 2, 'ok')")
+                           "insert into subling (ser, pcode, date, type, dose, sign) values (9101, 9101, '2024-02-01', 3, 2, 'ok'), (9102, 9102, '2024-03-01', 1, 4, 'ok'); " &
+                           "insert into subcut (ser, pcode, date, type, dose, sign) values (9104, 9102, '2024-03-01', 1, 0.3, 'ok')")
                    c.Button10.PerformClick()
                    Assert.Equal({"Please ... Select patient"}, Ui.Messages.ToArray())
                    c.TextBox2.Text = "9101"
@@ -295,10 +309,8 @@ Public Class ClinicTests
                    Dim g = F.subcutrep.DG3
                    Assert.Equal(2, g.RowCount)
                    Assert.Equal({"0.1", "2024/02/01", "0.5", "0.2"}, {CStr(g.Rows(0).Cells(1).Value), CStr(g.Rows(0).Cells(2).Value), CStr(g.Rows(0).Cells(4).Value), CStr(g.Rows(1).Cells(1).Value)})
-                   F.subcutrep.Close()
                    c.Button13.PerformClick()
                    Assert.Equal({"1", "2", "ok"}, {CStr(F.sublingrep.DG3.Rows(0).Cells(0).Value), CStr(F.sublingrep.DG3.Rows(0).Cells(7).Value), CStr(F.sublingrep.DG3.Rows(0).Cells(9).Value)})
-                   F.sublingrep.Close()
                    c.Button17.PerformClick()
                    Assert.Equal("Clin Ahmed", F.subcut1.TextBox1.Text)
                    Assert.Equal(9103, CInt(F.subcut1.Dg3.Rows(0).Cells(0).Value))   ' today's session
@@ -310,6 +322,11 @@ Public Class ClinicTests
                    c.Button19.PerformClick()
                    Assert.Equal("Clin Ahmed", F.blazma.TextBox1.Text)
                    F.blazma.Close()
+                   c.TextBox2.Text = "9102"                           ' both sheets still open: the next patient's rows
+                   handler("TextBox2_Validating", c.TextBox2, New System.ComponentModel.CancelEventArgs)
+                   c.Button10.PerformClick()
+                   c.Button13.PerformClick()
+                   Assert.Equal({"1", "0.3", "4", ""}, {CStr(g.RowCount), CStr(g.Rows(0).Cells(1).Value), CStr(F.sublingrep.DG3.Rows(0).Cells(1).Value), CStr(F.sublingrep.DG3.Rows(0).Cells(7).Value)})
                    shut(c)
                End Sub)
     End Sub
@@ -318,6 +335,8 @@ Public Class ClinicTests
     Public Sub A_picture_is_copied_to_the_visit_folder()
         Dim src = IO.Path.Combine(IO.Path.GetTempPath(), "clinic_xray.png")
         IO.File.WriteAllText(src, "picture")
+        Dim log = IO.Path.GetTempFileName()
+        Environment.SetEnvironmentVariable("EXPLORER_LOG", log)
         Ui.Run(Sub()
                    Dim c = open()
                    take_9101(c)
@@ -331,10 +350,18 @@ Public Class ClinicTests
                                End Sub)
                    c.Button11.PerformClick()
                    Assert.Equal("picture", IO.File.ReadAllText(IO.Path.Combine(dir, "clinic_xray.png")))
+                   c.Button12.PerformClick()                          ' the folder opened in the stand-in Explorer
+                   For i = 1 To 50
+                       If IO.File.Exists(log) AndAlso IO.File.ReadAllText(log) <> "" Then Exit For
+                       Threading.Thread.Sleep(100)
+                   Next
+                   Assert.Equal("clinic_xray.png", IO.File.ReadAllText(log).Trim())
                    IO.Directory.Delete(dir, True)
                    shut(c)
                End Sub)
+        Environment.SetEnvironmentVariable("EXPLORER_LOG", Nothing)
         IO.File.Delete(src)
+        IO.File.Delete(log)
     End Sub
 
     <Fact>

@@ -3,7 +3,7 @@
 # Xvfb, and ends with one line "N passed, N failed".
 set -e
 here="$(cd "$(dirname "$0")" && pwd)"
-export PATH="$here/../stubs/CashDrawer:$PATH" MONO_IOMAP=all DRC_TEST_DB="${DRC_TEST_DB:-drcenter_test}"
+export PATH="$here/../stubs/CashDrawer:$here/../stubs/Explorer:$PATH" MONO_IOMAP=all DRC_TEST_DB="${DRC_TEST_DB:-drcenter_test}"
 dotnet build "$here/Tests.vbproj" -nologo -v q -clp:ErrorsOnly
 su postgres -c "dropdb --if-exists $DRC_TEST_DB" 2>/dev/null || true
 bash "$here/../stubs/SqlServer/start.sh" "$DRC_TEST_DB"

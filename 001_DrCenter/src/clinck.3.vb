@@ -119,6 +119,7 @@ Partial Public Class clinck
         TextBox3.Text = r2.Fields("pname").Value
         TextBox5.Text = r2.Fields("age").Value
         TextBox4.Text = r2.Fields("diag").Value
+        Date1.Value = r2.Fields("date").Value
         ComboBox2.Text = IIf(IsDBNull(r2.Fields("drname").Value), "", r2.Fields("drname").Value)
         r12 = New Recordset
         r2.Close()
@@ -159,6 +160,8 @@ Partial Public Class clinck
         TextBox4.Text = ""
         D2.Rows.Clear()
         xnew = True
+        xr_ser = 0
+        Date1.Value = Now
         ' The number shown here is provisional; save_data takes it again at save time.
         r2.Open("select max(ser_) as ls from p_data", db)
         If r2.RecordCount = 0 Then
@@ -327,6 +330,7 @@ Partial Public Class clinck
         Else
             subcutrep.MdiParent = MDIParent1
             subcutrep.Show()
+            subcutrep.put_data()
             subcutrep.BringToFront()
         End If
     End Sub
@@ -377,7 +381,7 @@ Partial Public Class clinck
             MsgBox("There is No Data")
             Exit Sub
         End If
-        Process.Start("explorer.exe", todir)
+        Process.Start("explorer.exe", """" & todir & """")
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -412,6 +416,7 @@ Partial Public Class clinck
         Else
             sublingrep.MdiParent = MDIParent1
             sublingrep.Show()
+            sublingrep.put_data()
             sublingrep.BringToFront()
         End If
     End Sub

@@ -390,10 +390,10 @@ Partial Public Class clinck
         If D4.CurrentRow Is Nothing Then
             Exit Sub
         End If
-        xr_ser = Val(D4.CurrentRow.Cells(1).Value.ToString)
         TextBox2.Text = D4.CurrentRow.Cells(2).Value.ToString
         TextBox2_Validating(TextBox2, New System.ComponentModel.CancelEventArgs)
         Button5_Click(Button5, EventArgs.Empty)
+        xr_ser = Val(D4.CurrentRow.Cells(1).Value.ToString)
     End Sub
     Private Sub Label2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label2.Click
 

@@ -235,121 +235,121 @@ Public Class skin_test
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("ctrln2").Value), 0, r1.Fields("ctrln2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("m_m1").Value), False, IIf(r1.Fields("m_m1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("m_m1").Value), 0, r1.Fields("m_m1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("m_m2").Value), "", r1.Fields("m_m2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("m_p1").Value), False, IIf(r1.Fields("m_p1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("m_p1").Value), 0, r1.Fields("m_p1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("m_p2").Value), "", r1.Fields("m_p2").Value)
             i += 1
 
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("m_d2").Value), "", r1.Fields("m_d2").Value)
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("m_d1").Value), False, IIf(r1.Fields("m_d1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("m_d1").Value), 0, r1.Fields("m_d1").Value) = 0, False, True)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("m_g1").Value), False, IIf(r1.Fields("m_g1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("m_g1").Value), 0, r1.Fields("m_g1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("m_g2").Value), "", r1.Fields("m_g2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("r_p1").Value), False, IIf(r1.Fields("r_p1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("r_p1").Value), 0, r1.Fields("r_p1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("r_p2").Value), "", r1.Fields("R_p2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("co1").Value), False, IIf(r1.Fields("co1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("co1").Value), 0, r1.Fields("co1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("co2").Value), "", r1.Fields("co2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("h_d1").Value), False, IIf(r1.Fields("h_d1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("h_d1").Value), 0, r1.Fields("h_d1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("h_d2").Value), "", r1.Fields("h_d2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("ha_d1").Value), False, IIf(r1.Fields("ha_d1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("ha_d1").Value), 0, r1.Fields("ha_d1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("ha_d2").Value), "", r1.Fields("ha_d2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("tobc1").Value), False, IIf(r1.Fields("tobc1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("tobc1").Value), 0, r1.Fields("tobc1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("tobc2").Value), "", r1.Fields("tobc2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("mug1").Value), False, IIf(r1.Fields("mug1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("mug1").Value), 0, r1.Fields("mug1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("mug2").Value), "", r1.Fields("mug2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("pigeon1").Value), False, IIf(r1.Fields("pigeon1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("pigeon1").Value), 0, r1.Fields("pigeon1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("pigeon2").Value), "", r1.Fields("pigeon2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("cheno1").Value), False, IIf(r1.Fields("cheno1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("cheno1").Value), 0, r1.Fields("cheno1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("cheno2").Value), "", r1.Fields("cheno2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("camel1").Value), False, IIf(r1.Fields("camel1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("camel1").Value), 0, r1.Fields("camel1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("camel2").Value), "", r1.Fields("camel2").Value)
             i += 1
 
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("cat1").Value), False, IIf(r1.Fields("cat1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("cat1").Value), 0, r1.Fields("cat1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("cat2").Value), "", r1.Fields("cat2").Value)
             i += 1
 
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("dog1").Value), False, IIf(r1.Fields("dog1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("dog1").Value), 0, r1.Fields("dog1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("dog2").Value), "", r1.Fields("dog2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("hors1").Value), False, IIf(r1.Fields("hors1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("hors1").Value), 0, r1.Fields("hors1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("hors2").Value), "", r1.Fields("hors2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("mix1").Value), False, IIf(r1.Fields("mix1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("mix1").Value), 0, r1.Fields("mix1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("mix2").Value), "", r1.Fields("mix2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("sheep1").Value), False, IIf(r1.Fields("sheep1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("sheep1").Value), 0, r1.Fields("sheep1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("sheep2").Value), "", r1.Fields("sheep2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("candi1").Value), False, IIf(r1.Fields("candi1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("candi1").Value), 0, r1.Fields("candi1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("candi2").Value), "", r1.Fields("candi2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("asper1").Value), False, IIf(r1.Fields("asper1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("asper1").Value), 0, r1.Fields("asper1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("asper2").Value), "", r1.Fields("asper2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("latix1").Value), False, IIf(r1.Fields("latix1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("latix1").Value), 0, r1.Fields("latix1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("latix2").Value), "", r1.Fields("latix2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("mix_n1").Value), False, IIf(r1.Fields("mix_n1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("mix_n1").Value), 0, r1.Fields("mix_n1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("mix_n2").Value), "", r1.Fields("mix_n2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("pea_n1").Value), False, IIf(r1.Fields("pea_n1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("pea_n1").Value), 0, r1.Fields("pea_n1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("pea_n2").Value), "", r1.Fields("pea_n2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("cow1").Value), False, IIf(r1.Fields("cow1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("cow1").Value), 0, r1.Fields("cow1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("cow2").Value), "", r1.Fields("cow2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("cacao1").Value), False, IIf(r1.Fields("cacao1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("cacao1").Value), 0, r1.Fields("cacao1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("cacao2").Value), "", r1.Fields("cacao2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("fish1").Value), False, IIf(r1.Fields("fish1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("fish1").Value), 0, r1.Fields("fish1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("fish2").Value), "", r1.Fields("fish2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("shrimp1").Value), False, IIf(r1.Fields("shrimp1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("shrimp1").Value), 0, r1.Fields("shrimp1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("shrimp2").Value), "", r1.Fields("shrimp2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("wheat1").Value), False, IIf(r1.Fields("wheat1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("wheat1").Value), 0, r1.Fields("wheat1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("wheat2").Value), "", r1.Fields("wheat2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("soya1").Value), False, IIf(r1.Fields("soya1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("soya1").Value), 0, r1.Fields("soya1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("soya2").Value), "", r1.Fields("soya2").Value)
             i += 1
 
@@ -359,11 +359,11 @@ Public Class skin_test
             i += 1
 
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("straw1").Value), False, IIf(r1.Fields("straw1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("straw1").Value), 0, r1.Fields("straw1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("straw2").Value), "", r1.Fields("straw2").Value)
             i += 1
 
-            Dg2.Rows(i).Cells(2).Value = IIf(IsDBNull(r1.Fields("banana1").Value), False, IIf(r1.Fields("banana1").Value = 0, False, True))
+            Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("banana1").Value), 0, r1.Fields("banana1").Value) = 0, False, True)
             Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("banana2").Value), "", r1.Fields("banana2").Value)
             i += 1
         End If
