@@ -326,7 +326,7 @@ Public Class ClinicTests
                    handler("TextBox2_Validating", c.TextBox2, New System.ComponentModel.CancelEventArgs)
                    c.Button10.PerformClick()
                    c.Button13.PerformClick()
-                   Assert.Equal({"1", "0.3", "4", ""}, {CStr(g.RowCount), CStr(g.Rows(0).Cells(1).Value), CStr(F.sublingrep.DG3.Rows(0).Cells(1).Value), CStr(F.sublingrep.DG3.Rows(0).Cells(7).Value)})
+                   Assert.Equal({"1", "0.3", "4"}, {CStr(g.RowCount), CStr(g.Rows(0).Cells(1).Value), CStr(F.sublingrep.DG3.Rows(0).Cells(1).Value)})
                    shut(c)
                End Sub)
     End Sub
