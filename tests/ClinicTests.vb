@@ -263,13 +263,18 @@ Public Class ClinicTests
                    Assert.True(F.skin_test.Visible)
                    F.skin_test.Dg2.Rows(0).Cells(2).Value = True
                    F.skin_test.Dg2.Rows(0).Cells(3).Value = "5mm"
-                   F.skin_test.Dg2.Rows(33).Cells(3).Value = "2mm"            ' a reading, its box unticked
+                   F.skin_test.Dg2.Rows(33).Cells(3).Value = "2mm"   ' a reading, its box unticked
                    F.skin_test.TextBox1.Text = "200"
                    F.skin_test.Button1.PerformClick()
                    ' 200 less 10% is 180: the patient's 20% share is 36, the company's 144
                    Assert.Equal("9101|200|10|36|144|91|true|5mm", Ui.Scalar("select pcode || '|' || price || '|' || disc || '|' || prs_pat || '|' || prs_com || '|' || cocode || '|' || ctrlp1 || '|' || ctrlp2 from skin where serial = " & ser))
                    F.skin_test.Close()
+                   Dim thrown As Exception = Nothing                  ' Mono hands an exception in Load here, else ends the forms' loop
+                   Dim h As Threading.ThreadExceptionEventHandler = Sub(s, e) thrown = e.Exception
+                   AddHandler Application.ThreadException, h
                    c.Button7.PerformClick()                           ' re-opened: the unticked boxes are NULL
+                   RemoveHandler Application.ThreadException, h
+                   Assert.Null(thrown)
                    Assert.Equal({"True", "5mm", "False", "2mm"}, {CStr(F.skin_test.Dg2.Rows(0).Cells(2).Value), CStr(F.skin_test.Dg2.Rows(0).Cells(3).Value), CStr(F.skin_test.Dg2.Rows(33).Cells(2).Value), CStr(F.skin_test.Dg2.Rows(33).Cells(3).Value)})
                    F.skin_test.Close()
                    c.Button8.PerformClick()
@@ -352,7 +357,7 @@ Public Class ClinicTests
                    Assert.Equal("picture", IO.File.ReadAllText(IO.Path.Combine(dir, "clinic_xray.png")))
                    c.Button12.PerformClick()                          ' the folder opened in the stand-in Explorer
                    For i = 1 To 50
-                       If IO.File.Exists(log) AndAlso IO.File.ReadAllText(log) <> "" Then Exit For
+                       If IO.File.ReadAllText(log) <> "" Then Exit For
                        Threading.Thread.Sleep(100)
                    Next
                    Assert.Equal("clinic_xray.png", IO.File.ReadAllText(log).Trim())
