@@ -84,12 +84,18 @@ Public Class PaymentsTests
     End Sub
 
     <Fact>
-    Public Sub A_refund_is_saved_as_type_1_and_listed_as_a_return()
+    Public Sub A_refund_is_saved_as_type_1_and_listed_as_a_return_also_when_edited()
         Ui.Run(Sub()
                    setup()
                    open_pay1("501", False)
                    add_receipt("35", True)
                    Assert.Equal("501;0;1;1;35;3;1", payments(501))
+                   Assert.Equal("مرتجع", F.pay1.Dg2.Rows(0).Cells(3).Value)
+                   F.pay1.Dg2.CurrentCell = F.pay1.Dg2.Rows(0).Cells(0)   ' edited, it stays a refund
+                   F.MDIParent1.ToolStripButton6.PerformClick()
+                   F.pay2.TextBox3.Text = "25"
+                   F.pay2.Button3.PerformClick()
+                   Assert.Equal("501;0;1;1;25;3;1", payments(501))
                    Assert.Equal("مرتجع", F.pay1.Dg2.Rows(0).Cells(3).Value)
                    F.pay1.Close()
                    F.MDIParent1.Close()
@@ -212,23 +218,6 @@ Public Class PaymentsTests
                    Assert.Contains("| 100.00 | الرصيد مدين ب 125.00 | مدفوعات رقم :9701", cells(F.acc.dg2, 1))
                    Assert.EndsWith("مدين ب 125.00", F.acc.Label3.Text)
                    F.acc.Close()
-                   F.MDIParent1.Close()
-               End Sub)
-    End Sub
-
-    <Fact>
-    Public Sub Editing_a_refund_keeps_it_a_refund()
-        Ui.Run(Sub()
-                   setup()
-                   Ui.Exec("insert into payment (id, pcode, ccode, aml, p_date, pay_t, type, cat, user_) values (9503, 501, 1, 20, '2026-01-10 09:00', 0, 1, 3, 1)")
-                   open_pay1("501", False)
-                   F.pay1.Dg2.CurrentCell = F.pay1.Dg2.Rows(0).Cells(0)
-                   F.MDIParent1.ToolStripButton6.PerformClick()
-                   F.pay2.TextBox3.Text = "25"
-                   F.pay2.Button3.PerformClick()
-                   Assert.Equal("501;0;1;1;25;3;1", payments(501))
-                   Assert.Equal("مرتجع", F.pay1.Dg2.Rows(0).Cells(3).Value)
-                   F.pay1.Close()
                    F.MDIParent1.Close()
                End Sub)
     End Sub
