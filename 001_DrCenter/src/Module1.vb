@@ -67,7 +67,7 @@ Module Module1
     ByVal wParam As IntPtr, _
     ByVal lParam As IntPtr) As IntPtr
     Public Const ex_prt = "CHANGE_ME"
-    Public Declare Sub Sleep Lib "kernel32" (ByVal milliseconds As Int64)
+    Public Declare Sub Sleep Lib "kernel32" (ByVal milliseconds As Integer)
     Public ts_prt, zymac As String
     Public Const LOCALE_SSHORTDATE As Short = &H1F
     Public Const LANG_NL_STD = "00000413" ' Dutch Standard	
@@ -948,12 +948,12 @@ er1:    Return "error"
             objWMIService = GetObject("winmgmts:\\.\root\cimv2")
             objitems = objWMIService.ExecQuery("SELECT * FROM Win32_NetworkAdapterConfiguration WHERE IPEnabled = 'True'")
             For Each objitem In objitems
-                write_log("get_pc_ip --- " & objitem.MACAddress(0))
+                write_log("get_pc_ip --- " & objitem.MACAddress)
 
-                If objitem.MACAddress(0) = Trim(xmac) Then
+                If objitem.MACAddress = Trim(xmac) Then
                     ip_add = objitem.IpAddress(0)
                     write_log("get_ip --- " & ip_add)
-                    write_log("get_ip --- " & objitem.MACAddress(0))
+                    write_log("get_ip --- " & objitem.MACAddress)
 
                 End If
             Next

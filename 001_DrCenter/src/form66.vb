@@ -190,7 +190,7 @@ Friend Class form66
 		End If
 
 
-		db.Execute("CREATE TABLE [dbo].[users] ( [code] [smallint] NOT NULL ," & "[pass] [nvarchar] (50) COLLATE Arabic_CI_AS NULL ," & "[name] [nvarchar] (50) COLLATE Arabic_CI_AS NULL ," & "[perm] [nvarchar] (255) COLLATE Arabic_CI_AS NULL ")
+		db.Execute("CREATE TABLE [dbo].[users] ( [code] [smallint] NOT NULL ," & "[pass] [nvarchar] (50) COLLATE Arabic_CI_AS NULL ," & "[name] [nvarchar] (50) COLLATE Arabic_CI_AS NULL ," & "[perm] [nvarchar] (255) COLLATE Arabic_CI_AS NULL )")
 		db.Execute("ALTER TABLE [main_t] Add wieght real ")
 		db.Execute("ALTER TABLE [main_t] Add length real ")
 		db.Execute("ALTER TABLE [main_t] Add head real ")
