@@ -265,6 +265,28 @@ Public Class FtpSyncToolsTests
     End Sub
 
     <Fact>
+    Public Sub SaleExportRunsOncePerDay()
+        ' sale_table2 with xway 0 stops at the mark of today's upload (rec_d.tmk, written beside the program)
+        Dim dir = Path.GetDirectoryName(Reflection.Assembly.GetEntryAssembly().Location)
+        Dim marker = Path.Combine(dir, "rec_d.tmk"), logf = Path.Combine(dir, "logs", "tmk_fun_Log.txt")
+        Dim rec As FtpSyncService.rec_date
+        rec.Ydate = CStr(Now)
+        Dim f = FreeFile()
+        FileOpen(f, marker, OpenMode.Random, OpenAccess.Write, OpenShare.Default, Len(rec))
+        FilePut(f, rec, 1)
+        FileClose(f)
+        Try
+            Dim before = If(File.Exists(logf), File.ReadAllText(logf).Length, 0)
+            Dim svc = srv.Service()
+            svc.checkip_url = "http://127.0.0.1:" & FtpSyncServers.FreePort() & "/"
+            svc.sale_table2(0, 1)
+            Assert.Contains("sale_table done date", File.ReadAllText(logf).Substring(before))
+        Finally
+            File.Delete(marker)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ActivationChecksRefuseWithoutARecord()
         Using srv.Watchdog()
             Dim svc = srv.Service()

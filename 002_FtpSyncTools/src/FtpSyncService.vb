@@ -93,6 +93,7 @@ Public Class FtpSyncService
         Using rs As Stream = FTP.GetRequestStream
             rs.Write(btData, 0, btData.Length)
         End Using
+        FTP.GetResponse().Close()
         System.Threading.Thread.Sleep(5000)
         FTP = Nothing
         uploadFileUsingFTP = True
@@ -597,6 +598,7 @@ L1:
                CStr(IIf(enabled, "enable", "disable"))
             Dim wmiResult As ManagementBaseObject = wmiNic.InvokeMethod( _
                methodName, Nothing, Nothing)
+            Return CInt(wmiResult("ReturnValue")) = 0
         Catch ex As ManagementException
             Return False
         End Try
@@ -736,6 +738,7 @@ L1:     get_updateL = "XXX" & up_file
             TheResponse = CType(TheRequest1.GetResponse(), FtpWebResponse)
             Dim Description As String = TheResponse.StatusDescription
             Dim StatusCode As FtpStatusCode = TheResponse.StatusCode
+            TheResponse.Close()
             If StatusCode <> FtpStatusCode.FileActionOK Then
                 RenameFileOnServer = False
                 Exit Function
@@ -762,6 +765,7 @@ L1:     get_updateL = "XXX" & up_file
             TheResponse = CType(TheRequest1.GetResponse(), FtpWebResponse)
             Dim Description As String = TheResponse.StatusDescription
             Dim StatusCode As FtpStatusCode = TheResponse.StatusCode
+            TheResponse.Close()
             If StatusCode <> FtpStatusCode.FileActionOK Then
                 DeleteFileOnServer = False
                 Exit Function
@@ -1178,6 +1182,7 @@ L1:
             TheResponse = CType(TheRequest1.GetResponse(), FtpWebResponse)
             Dim Description As String = TheResponse.StatusDescription
             Dim StatusCode As FtpStatusCode = TheResponse.StatusCode
+            TheResponse.Close()
             If StatusCode <> FtpStatusCode.FileActionOK Then
                 del_ftp_file = False
                 Exit Function
@@ -1328,9 +1333,9 @@ L1:
                 Dim i As Integer
                 i = FreeFile()
                 Dim zf As String
-                zf = Dir("d:\stk\rec_d.tmk", FileAttribute.Normal)
+                zf = Dir(My.Application.Info.DirectoryPath & "\rec_d.tmk", FileAttribute.Normal)
                 If zf <> "" Then
-                    FileOpen(i, "d:\stk\rec_d.tmk", OpenMode.Random, OpenAccess.Default, OpenShare.Shared, Len(Xrecv))
+                    FileOpen(i, My.Application.Info.DirectoryPath & "\rec_d.tmk", OpenMode.Random, OpenAccess.Default, OpenShare.Shared, Len(Xrecv))
                     FileGet(i, Xrecv, 1)
                     FileClose(i)
                     If CType(Xrecv.Ydate, Date).Date = Date.Now.Date Then
@@ -1605,6 +1610,10 @@ L1:
                 End If
                 nrs.Close()
             End Try
+            If rs.State = 1 Then rs.Close()
+            If cnb.State = 1 Then cnb.Close()
+            If cnbs.State = 1 Then cnbs.Close()
+            If scn.State = 1 Then scn.Close()
             If fcust = 0 Then
                 Dim Zfile As String = Dir("d:\stk\*.CDT", FileAttribute.Normal)
                 Dim C_data As C_data
