@@ -31,6 +31,7 @@ Namespace ADODB
     Public Enum DataTypeEnum
         adInteger = 3
         adDBDate = 133
+        adDBTimeStamp = 135
         adVarWChar = 202
     End Enum
 
@@ -588,13 +589,14 @@ Namespace ADODB
     Public Class Parameter
         Friend Name As String, Type As DataTypeEnum, Value As Object
 
-        ' The value in the parameter's type; adDBDate carries the date alone.
+        ' The value in the parameter's type; adDBDate carries the date alone, adDBTimeStamp the time too.
         Friend Function ToSql(ByVal sqlName As String) As SqlParameter
             Select Case Type
                 Case DataTypeEnum.adInteger : Return Ado.Param(sqlName, Ado.ToType(Value, GetType(Integer)), GetType(Integer))
                 Case DataTypeEnum.adDBDate
                     Dim v = Ado.ToType(Value, GetType(Date))
                     Return Ado.Param(sqlName, If(TypeOf v Is Date, CDate(v).Date, v), GetType(Date))
+                Case DataTypeEnum.adDBTimeStamp : Return Ado.Param(sqlName, Ado.ToType(Value, GetType(Date)), GetType(Date))
                 Case Else : Return Ado.Param(sqlName, Ado.ToType(Value, GetType(String)), GetType(String))
             End Select
         End Function
