@@ -640,11 +640,6 @@ Public Class blood
         Dim pr, pr1, pr2 As Single
         ' dis is a whole percentage.
         Dim dis As Integer
-        ' Every row for this serial is removed, whatever its type, before the two new rows are
-        ' added. Saving again therefore replaces the pair instead of adding a second pair that
-        ' put_data could read first. Nothing wraps these steps in a transaction, so an error after
-        ' this line leaves the serial with no rows.
-        db.Execute("delete from blood where serial = " & xser)
         ' A dynamic cursor with optimistic locking lets AddNew and Update write. The rows the
         ' query returns are not read.
         r1.Open("select * from blood ", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
@@ -732,7 +727,7 @@ Public Class blood
             ' A null category percentage becomes 0, which puts the whole discounted price on the
             ' insurer.
             pr1 = IIf(IsDBNull(r2.Fields("cat_pers").Value), 0, r2.Fields("cat_pers").Value)
-            dis = r2.Fields("cdisc").Value
+            dis = IIf(IsDBNull(r2.Fields("cdisc").Value), 0, r2.Fields("cdisc").Value)
             comm = r2.Fields("comp").Value
         Else
             pr1 = 100
@@ -757,6 +752,11 @@ Public Class blood
         ' The insurer share is the remainder, so prs_pat plus prs_com equals the discounted price
         ' up to Single rounding.
         r1.Fields("prs_com").Value = pr - pr2
+        ' Every row for this serial is removed, whatever its type, before the two new rows are
+        ' added. Saving again therefore replaces the pair instead of adding a second pair that
+        ' put_data could read first. It runs once the row is filled and priced, so an error in
+        ' those steps leaves the old pair as it was.
+        db.Execute("delete from blood where serial = " & xser)
         ' Commits the respiratory row before AddNew starts the food row on the same recordset.
         r1.Update()
         r1.AddNew()

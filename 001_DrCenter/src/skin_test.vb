@@ -378,7 +378,6 @@ Public Class skin_test
         save_skin()
     End Sub
     Sub save_skin()
-        db.Execute("delete from skin where serial = " & xser)
         r1.Open("select * from skin ", db, 2, 3)
         r1.AddNew()
         r1.Fields("ctrlp2").Value = Dg2.Rows(0).Cells(3).Value
@@ -472,7 +471,7 @@ Public Class skin_test
                 mydisc = 0
             Else
                 pric = IIf(IsDBNull(r2.Fields("cat_pers").Value), 0, r2.Fields("cat_pers").Value)
-                mydisc = r2.Fields("disc").Value
+                mydisc = IIf(IsDBNull(r2.Fields("disc").Value), 0, r2.Fields("disc").Value)
                 disc2 = r2.Fields("comp").Value
             End If
         End If
@@ -484,6 +483,7 @@ Public Class skin_test
         r1.Fields("disc").Value = mydisc
         r1.Fields("prs_pat").Value = x_com
         r1.Fields("prs_com").Value = x_pat - x_com
+        db.Execute("delete from skin where serial = " & xser)
         r1.Update()
         r1.Close()
     End Sub
