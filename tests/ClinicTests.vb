@@ -121,6 +121,14 @@ Public Class ClinicTests
                    handler("d1_Click", c.d1, EventArgs.Empty)
                    Assert.Equal({"9101", "Clin Ahmed", "30"}, {c.TextBox2.Text, c.TextBox3.Text, c.TextBox5.Text})
                    Assert.False(c.d1.Visible)
+                   Ui.Exec("insert into patient (pcode, pname, age) values (9103, 'Clin Mo', 41)")
+                   For Each enter In {False, True}                   ' the second of two matches, by click and by Enter
+                       c.TextBox3.Text = "Clin M"
+                       Assert.Equal({"Clin Mona", "Clin Mo"}, Ui.Column(c.d1, 0))
+                       c.d1.CurrentCell = c.d1.Rows(1).Cells(0)
+                       If enter Then handler("d1_KeyDown", c.d1, New KeyEventArgs(Keys.Enter)) Else handler("d1_Click", c.d1, EventArgs.Empty)
+                       Assert.Equal({"9103", "Clin Mo", "41"}, {c.TextBox2.Text, c.TextBox3.Text, c.TextBox5.Text})
+                   Next
                    shut(c)
                End Sub)
     End Sub
@@ -294,6 +302,28 @@ Public Class ClinicTests
                    F.blood.Button1.PerformClick()
                    Assert.Equal("100|0|100|0", Ui.Scalar("select price || '|' || disc || '|' || prs_pat || '|' || prs_com from blood where type = 1 and serial = " & c.TextBox1.Text))
                    F.blood.Close()
+                   shut(c)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_company_with_no_discount_stored_takes_none_off_skin_and_blood_tests()
+        Ui.Run(Sub()
+                   Dim c = open("update company set disc = null where ccode = 91")
+                   take_9101(c)
+                   c.Button6.PerformClick()
+                   Dim ser = c.TextBox1.Text
+                   c.Button7.PerformClick()
+                   F.skin_test.TextBox1.Text = "200"
+                   F.skin_test.Button1.PerformClick()
+                   F.skin_test.Close()
+                   c.Button8.PerformClick()
+                   F.blood.TextBox1.Text = "300"
+                   F.blood.Button1.PerformClick()
+                   F.blood.Close()
+                   ' nothing off: the patient pays 20% of the price, the company the rest
+                   Assert.Equal("200|0|40|160", Ui.Scalar("select price || '|' || disc || '|' || prs_pat || '|' || prs_com from skin where serial = " & ser))
+                   Assert.Equal("300|0|60|240", Ui.Scalar("select price || '|' || disc || '|' || prs_pat || '|' || prs_com from blood where type = 1 and serial = " & ser))
                    shut(c)
                End Sub)
     End Sub

@@ -93,6 +93,23 @@ Public Class SessionTests
                End Sub)
     End Sub
 
+    <Theory, InlineData("subcut"), InlineData("blasma")>
+    Public Sub A_day_first_culture_lists_the_same_dates(ByVal k As String)
+        Ui.Run(Sub()
+                   setup(k, "insert into " & k & " (ser, pcode, date, type) values (1, 9101, '2024-01-10', '1'), (2, 9102, '2024-01-20', '2')")
+                   Dim lst = open(k)
+                   Dim was = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                   Try
+                       dates(lst, New Date(2024, 1, 13), New Date(2024, 1, 31))
+                       Assert.Equal({"2"}, codes(lst, 0))
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = was
+                   End Try
+                   lst.Close()
+               End Sub)
+    End Sub
+
     <Theory, InlineData("subling"), InlineData("subcut"), InlineData("blasma")>
     Public Sub New_session_takes_the_next_serial_and_shows_in_todays_list(ByVal k As String)
         Ui.Run(Sub()

@@ -66,7 +66,7 @@ Public Class blazma
         f = D1.Value.ToString
         f2 = D2.Value.ToString
 
-        wq = " where ( date >='" & D1.Value.Date & "' and date <='" & D2.Value.Date & "')"
+        wq = " where ( date >= ? and date <= ?)"
         If TextBox1.Text <> "" Then
             ' Val reads only the leading number, so text like "Sam" or "0" searches names, while
             ' "12" or "12ab" searches session number 12.
@@ -80,7 +80,12 @@ Public Class blazma
         End If
 
         r1 = New Recordset
-        r1.Open("SELECT blasma.*,  patient.pname  FROM blasma LEFT OUTER JOIN patient ON blasma.pcode = patient.pcode  " & wq, db)
+        Dim cmd As New Command
+        cmd.ActiveConnection = db
+        cmd.CommandText = "SELECT blasma.*,  patient.pname  FROM blasma LEFT OUTER JOIN patient ON blasma.pcode = patient.pcode  " & wq
+        cmd.Parameters.Append(cmd.CreateParameter("d1", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, D1.Value.Date))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, D2.Value.Date))
+        r1.Open(cmd)
         m = 0
         ' Rows are cleared first so each row index m matches the order of Rows.Add.
         Dg3.Rows.Clear()

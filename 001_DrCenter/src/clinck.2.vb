@@ -136,7 +136,7 @@ Partial Public Class clinck
     End Sub
 
     Private Sub TextBox3_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox3.TextChanged
-        ' xv is 1 only while a code lookup writes the name. Typing by the user always searches.
+        ' xv is 1 only while a code lookup or a pick in d1 writes the name. Typing always searches.
         If xv = 0 Then
             sear()
 
@@ -188,22 +188,25 @@ Partial Public Class clinck
     End Sub
 
     Private Sub d1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles d1.Click
-        ' d1 columns are 0 name, 1 code, 2 age.
+        ' d1 columns are 0 name, 1 code, 2 age. The guard keeps the name written into TextBox3
+        ' from rerunning sear, which would refill d1 and move the selection to its first row.
+        xv = 1
         TextBox3.Text = d1.Rows(d1.SelectedCells(0).RowIndex).Cells(0).Value.ToString
         TextBox2.Text = d1.Rows(d1.SelectedCells(0).RowIndex).Cells(1).Value.ToString
         TextBox5.Text = d1.Rows(d1.SelectedCells(0).RowIndex).Cells(2).Value.ToString
+        xv = 0
 
-        ' Must stay after the text assignments. Setting TextBox3 reruns sear, which makes d1
-        ' visible again.
         d1.Visible = False
         put_t_data()
         TextBox4.Focus()
     End Sub
     Private Sub d1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles d1.KeyDown
         If e.KeyCode = Keys.Enter Then
+            xv = 1
             TextBox3.Text = d1.Rows(d1.SelectedCells(0).RowIndex).Cells(0).Value.ToString
             TextBox2.Text = d1.Rows(d1.SelectedCells(0).RowIndex).Cells(1).Value.ToString
             TextBox5.Text = d1.Rows(d1.SelectedCells(0).RowIndex).Cells(2).Value.ToString
+            xv = 0
 
             d1.Visible = False
             put_t_data()
