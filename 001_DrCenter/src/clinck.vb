@@ -141,7 +141,7 @@ Partial Public Class clinck
         D4.Columns(2).Visible = False
         D4.Columns(0).HeaderText = IIf(xar_en = 1, "الاسم", "Name")
         D4.Columns(3).HeaderText = IIf(xar_en = 1, "النوع", "type")
-        D4.Columns(4).HeaderText = IIf(xar_en = 1, "تاريخ الحجز", "type")
+        D4.Columns(4).HeaderText = IIf(xar_en = 1, "تاريخ الحجز", "Booking date")
         D4.Columns(0).ReadOnly = True
         D4.Columns(1).ReadOnly = True
         D4.Columns(2).Visible = False

@@ -49,7 +49,7 @@ Partial Class sublingrep
         Me.Label4.Name = "Label4"
         Me.Label4.Size = New System.Drawing.Size(222, 39)
         Me.Label4.TabIndex = 92
-        Me.Label4.Text = "3st Bottle" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Conc. [4]" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
+        Me.Label4.Text = "4th Bottle" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "Conc. [4]" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10)
         Me.Label4.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'Label3
