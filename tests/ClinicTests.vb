@@ -283,7 +283,7 @@ Public Class ClinicTests
                    c.Button7.PerformClick()                           ' re-opened: the unticked boxes are NULL
                    RemoveHandler Application.ThreadException, h
                    Assert.Null(thrown)
-                   Assert.Equal({"True", "5mm", "False", "2mm"}, {CStr(F.skin_test.Dg2.Rows(0).Cells(2).Value), CStr(F.skin_test.Dg2.Rows(0).Cells(3).Value), CStr(F.skin_test.Dg2.Rows(33).Cells(2).Value), CStr(F.skin_test.Dg2.Rows(33).Cells(3).Value)})
+                   Assert.Equal({"True", "5mm", "False", "2mm", ""}, {CStr(F.skin_test.Dg2.Rows(0).Cells(2).Value), CStr(F.skin_test.Dg2.Rows(0).Cells(3).Value), CStr(F.skin_test.Dg2.Rows(33).Cells(2).Value), CStr(F.skin_test.Dg2.Rows(33).Cells(3).Value), CStr(F.skin_test.Dg2.Rows(1).Cells(3).Value)})
                    F.skin_test.Close()
                    c.Button8.PerformClick()
                    F.blood.Dg2.Rows(0).Cells(2).Value = "0.35"

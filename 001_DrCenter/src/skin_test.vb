@@ -232,7 +232,7 @@ Public Class skin_test
             i += 1
 
             Dg2.Rows(i).Cells(2).Value = If(IIf(IsDBNull(r1.Fields("ctrln1").Value), 0, r1.Fields("ctrln1").Value) = 0, False, True)
-            Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("ctrln2").Value), 0, r1.Fields("ctrln2").Value)
+            Dg2.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("ctrln2").Value), "", r1.Fields("ctrln2").Value)
             i += 1
 
             Dg2.Rows(i).Cells(2).Value = IIf(IIf(IsDBNull(r1.Fields("m_m1").Value), 0, r1.Fields("m_m1").Value) = 0, False, True)
