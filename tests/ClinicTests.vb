@@ -206,7 +206,13 @@ Public Class ClinicTests
                    Assert.Equal({"9150", "old cough", "Dr Clin B"}, {c.TextBox1.Text, c.TextBox4.Text, c.ComboBox2.Text})
                    Assert.Equal({"Clinadol", "1x2", "3 days"}, c.D2.Rows(0).Cells.Cast(Of DataGridViewCell).Take(3).Select(Function(x) CStr(x.Value)).ToArray())
                    c.TextBox4.Text = "old cough, better"
-                   c.Button6.PerformClick()
+                   Dim was = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                   Try
+                       c.Button6.PerformClick()                       ' day first: the dates stay 5 January
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = was
+                   End Try
                    Assert.Equal("1|old cough, better", Ui.Scalar("select count(*) || '|' || max(diag) from p_data where pcode = 9102"))
                    Assert.Equal(1, CInt(Ui.Scalar("select done from test_data where serial = 9103")))
                    Assert.Equal(0, CInt(Ui.Scalar("select done from test_data where serial = 9101")))

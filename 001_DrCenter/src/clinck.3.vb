@@ -59,7 +59,11 @@ Partial Public Class clinck
         r2.Close()
         ' CheckBox2 switches the two flags together: unchecked sets done = 1 and hng = 0, checked
         ' sets done = 0 and hng = 1.
-        db.Execute("Update test_data set done = " & IIf(CheckBox2.Checked = False, 1, 0) & ", hng = " & IIf(CheckBox2.Checked = False, 0, 1) & " , tdate ='" & Date1.Value & "' where serial = " & xr_ser)
+        Dim cmd As New Command
+        cmd.ActiveConnection = db
+        cmd.CommandText = "Update test_data set done = " & IIf(CheckBox2.Checked = False, 1, 0) & ", hng = " & IIf(CheckBox2.Checked = False, 0, 1) & " , tdate = ? where serial = " & xr_ser
+        cmd.Parameters.Append(cmd.CreateParameter("tdate", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, Date1.Value))
+        cmd.Execute()
 
         ' Doctor, doctor percentage and visit number are written to the test row only on the first
         ' save; later saves of the same visit leave them as they were.
