@@ -121,6 +121,14 @@ Public Class ClinicTests
                    handler("d1_Click", c.d1, EventArgs.Empty)
                    Assert.Equal({"9101", "Clin Ahmed", "30"}, {c.TextBox2.Text, c.TextBox3.Text, c.TextBox5.Text})
                    Assert.False(c.d1.Visible)
+                   Ui.Exec("insert into patient (pcode, pname, age) values (9103, 'Clin Mo', 41)")
+                   For Each enter In {False, True}                   ' the second of two matches, by click and by Enter
+                       c.TextBox3.Text = "Clin M"
+                       Assert.Equal({"Clin Mona", "Clin Mo"}, Ui.Column(c.d1, 0))
+                       c.d1.CurrentCell = c.d1.Rows(1).Cells(0)
+                       If enter Then handler("d1_KeyDown", c.d1, New KeyEventArgs(Keys.Enter)) Else handler("d1_Click", c.d1, EventArgs.Empty)
+                       Assert.Equal({"9103", "Clin Mo", "41"}, {c.TextBox2.Text, c.TextBox3.Text, c.TextBox5.Text})
+                   Next
                    shut(c)
                End Sub)
     End Sub
@@ -198,7 +206,13 @@ Public Class ClinicTests
                    Assert.Equal({"9150", "old cough", "Dr Clin B"}, {c.TextBox1.Text, c.TextBox4.Text, c.ComboBox2.Text})
                    Assert.Equal({"Clinadol", "1x2", "3 days"}, c.D2.Rows(0).Cells.Cast(Of DataGridViewCell).Take(3).Select(Function(x) CStr(x.Value)).ToArray())
                    c.TextBox4.Text = "old cough, better"
-                   c.Button6.PerformClick()
+                   Dim was = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                   Try
+                       c.Button6.PerformClick()                       ' day first: the dates stay 5 January
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = was
+                   End Try
                    Assert.Equal("1|old cough, better", Ui.Scalar("select count(*) || '|' || max(diag) from p_data where pcode = 9102"))
                    Assert.Equal(1, CInt(Ui.Scalar("select done from test_data where serial = 9103")))
                    Assert.Equal(0, CInt(Ui.Scalar("select done from test_data where serial = 9101")))
@@ -275,7 +289,7 @@ Public Class ClinicTests
                    c.Button7.PerformClick()                           ' re-opened: the unticked boxes are NULL
                    RemoveHandler Application.ThreadException, h
                    Assert.Null(thrown)
-                   Assert.Equal({"True", "5mm", "False", "2mm"}, {CStr(F.skin_test.Dg2.Rows(0).Cells(2).Value), CStr(F.skin_test.Dg2.Rows(0).Cells(3).Value), CStr(F.skin_test.Dg2.Rows(33).Cells(2).Value), CStr(F.skin_test.Dg2.Rows(33).Cells(3).Value)})
+                   Assert.Equal({"True", "5mm", "False", "2mm", ""}, {CStr(F.skin_test.Dg2.Rows(0).Cells(2).Value), CStr(F.skin_test.Dg2.Rows(0).Cells(3).Value), CStr(F.skin_test.Dg2.Rows(33).Cells(2).Value), CStr(F.skin_test.Dg2.Rows(33).Cells(3).Value), CStr(F.skin_test.Dg2.Rows(1).Cells(3).Value)})
                    F.skin_test.Close()
                    c.Button8.PerformClick()
                    F.blood.Dg2.Rows(0).Cells(2).Value = "0.35"
@@ -294,6 +308,28 @@ Public Class ClinicTests
                    F.blood.Button1.PerformClick()
                    Assert.Equal("100|0|100|0", Ui.Scalar("select price || '|' || disc || '|' || prs_pat || '|' || prs_com from blood where type = 1 and serial = " & c.TextBox1.Text))
                    F.blood.Close()
+                   shut(c)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_company_with_no_discount_stored_takes_none_off_skin_and_blood_tests()
+        Ui.Run(Sub()
+                   Dim c = open("update company set disc = null where ccode = 91")
+                   take_9101(c)
+                   c.Button6.PerformClick()
+                   Dim ser = c.TextBox1.Text
+                   c.Button7.PerformClick()
+                   F.skin_test.TextBox1.Text = "200"
+                   F.skin_test.Button1.PerformClick()
+                   F.skin_test.Close()
+                   c.Button8.PerformClick()
+                   F.blood.TextBox1.Text = "300"
+                   F.blood.Button1.PerformClick()
+                   F.blood.Close()
+                   ' nothing off: the patient pays 20% of the price, the company the rest
+                   Assert.Equal("200|0|40|160", Ui.Scalar("select price || '|' || disc || '|' || prs_pat || '|' || prs_com from skin where serial = " & ser))
+                   Assert.Equal("300|0|60|240", Ui.Scalar("select price || '|' || disc || '|' || prs_pat || '|' || prs_com from blood where type = 1 and serial = " & ser))
                    shut(c)
                End Sub)
     End Sub
