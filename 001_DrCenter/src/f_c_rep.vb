@@ -68,9 +68,9 @@ Public Class f_c_rep
             xd1 = Format$(D1.Value.Date, "yyyy/MM/dd 00:00:00")
             xd2 = Format$(D2.Value.Date, "yyyy/MM/dd 23:59:59")
         Else
-            ' Only the header row means the cashier has no shifts in the range, so the date range
-            ' is used even with All Shift unchecked.
-            If F2.Rows = 1 Then
+            ' Only the header row, or the header row current, means no shift is chosen, so the date
+            ' range is used even with All Shift unchecked.
+            If F2.Rows = 1 Or F2.Row = 0 Then
                 xd1 = Format$(D1.Value.Date, "yyyy/MM/dd 00:00:00")
                 xd2 = Format$(D2.Value.Date, "yyyy/MM/dd 23:59:59")
             Else
@@ -78,18 +78,23 @@ Public Class f_c_rep
                 r1.Open("select * from shift where  cash_no = " & xcash_no & " and scode = " & Val(F2.TextMatrix(F2.Row, 0)), db)
                 xd1 = r1("s_date").Value
                 If IsDBNull(r1("e_date").Value) = True Then
-                    ' A shift with no end date is taken to run to the end of the From day.
-                    xd2 = Format$(D1.Value.Date, "yyyy/MM/dd 23:59:59")
+                    ' A shift with no end date is taken to run to the end of the To day.
+                    xd2 = Format$(D2.Value.Date, "yyyy/MM/dd 23:59:59")
                 Else
                     xd2 = r1("e_date").Value
                 End If
                 r1.Close()
             End If
         End If
-        det1 = " Where  (p_date >='" & xd1 & "' and p_date <='" & xd2 & "') "
-        tex = " Where (expdate >='" & xd1 & "' and expdate <='" & xd2 & "') "
-        tew = " Where  (cdate >='" & xd1 & "' and cdate <='" & xd2 & "') "
-        det2 = " Where ptype = 1 and (date >='" & xd1 & "' and date <='" & xd2 & "') "
+        ' The two dates are the parameters of every query below, in a form read the same in any culture.
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, xd1.ToString("s")))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, xd2.ToString("s")))
+        det1 = " Where  (p_date >=? and p_date <=?) "
+        tex = " Where (expdate >=? and expdate <=?) "
+        tew = " Where  (cdate >=? and cdate <=?) "
+        det2 = " Where ptype = 1 and (date >=? and date <=?) "
         If ComboBox1.Text = "" Then xc = 0 Else xc = GetItemData(ComboBox1, ComboBox1.SelectedIndex)
         ' Only payments and expenses are filtered by cashier here; transfers and payments to
         ' vendors add their own cashier column below.
@@ -115,19 +120,19 @@ Public Class f_c_rep
 
             .TextMatrix(10, 0) = "الصافي"
 
-            r1.Open("select sum(aml) as tt from payment " & det1 & " and isnull(type,0)= 0 and cat = 1", db)
+            cmd.CommandText = "select sum(aml) as tt from payment " & det1 & " and isnull(type,0)= 0 and cat = 1" : r1.Open(cmd)
             ' SUM over no matching rows returns NULL, which is shown as 0.00.
             .TextMatrix(0, 1) = Format(IIf(IsDBNull(r1("tt").Value) = True, 0, r1("tt").Value), "0.00")
             r1.Close()
-            r1.Open("select sum(aml) as tt from payment " & det1 & " and isnull(type,0)= 0 and cat = 0", db)
+            cmd.CommandText = "select sum(aml) as tt from payment " & det1 & " and isnull(type,0)= 0 and cat = 0" : r1.Open(cmd)
             .TextMatrix(1, 1) = Format(IIf(IsDBNull(r1("tt").Value) = True, 0, r1("tt").Value), "0.00")
             r1.Close()
-            r1.Open("select sum(aml) as tt from payment " & det1 & " and isnull(type,0)= 0 and cat = 3", db)
+            cmd.CommandText = "select sum(aml) as tt from payment " & det1 & " and isnull(type,0)= 0 and cat = 3" : r1.Open(cmd)
             .TextMatrix(2, 1) = Format(IIf(IsDBNull(r1("tt").Value) = True, 0, r1("tt").Value), "0.00")
             r1.Close()
             ' Transfers in are matched on the receiving cashier, transfers out below on the
             ' sending one.
-            r1.Open("select sum(caml) as tt from cach_t " & tew & " and cash_nT= " & xc, db)
+            cmd.CommandText = "select sum(caml) as tt from cach_t " & tew & " and cash_nT= " & xc : r1.Open(cmd)
             .TextMatrix(3, 1) = Format(IIf(IsDBNull(r1("tt").Value) = True, 0, r1("tt").Value), "0.00")
             r1.Close()
             .Row = 4
@@ -140,17 +145,17 @@ Public Class f_c_rep
             t1 = Val(.TextMatrix(0, 1)) + Val(.TextMatrix(1, 1)) + Val(.TextMatrix(2, 1)) + Val(.TextMatrix(3, 1))
             .TextMatrix(4, 1) = Format(t1, "0.00")
 
-            r1.Open("select sum(aml) as tt from payment " & det1 & " and isnull(type,0)= 1 and cat in (2, 3)", db)
+            cmd.CommandText = "select sum(aml) as tt from payment " & det1 & " and isnull(type,0)= 1 and cat in (2, 3)" : r1.Open(cmd)
             .TextMatrix(5, 1) = Format(IIf(IsDBNull(r1("tt").Value) = True, 0, r1("tt").Value), "0.00")
             r1.Close()
 
-            r1.Open("select sum(value) as tt from dailyexp " & tex, db)
+            cmd.CommandText = "select sum(value) as tt from dailyexp " & tex : r1.Open(cmd)
             .TextMatrix(6, 1) = Format(IIf(IsDBNull(r1("tt").Value) = True, 0, r1("tt").Value), "0.00")
             r1.Close()
-            r1.Open("select sum(caml) as tt from cach_t " & tew & " and cash_nf= " & xc, db)
+            cmd.CommandText = "select sum(caml) as tt from cach_t " & tew & " and cash_nf= " & xc : r1.Open(cmd)
             .TextMatrix(7, 1) = Format(IIf(IsDBNull(r1("tt").Value) = True, 0, r1("tt").Value), "0.00")
             r1.Close()
-            r1.Open("select sum(quan1) as tt from vencuspay " & det2 & " and cash_n= " & xc, db)
+            cmd.CommandText = "select sum(quan1) as tt from vencuspay " & det2 & " and cash_n= " & xc : r1.Open(cmd)
             .TextMatrix(8, 1) = Format(IIf(IsDBNull(r1("tt").Value) = True, 0, r1("tt").Value), "0.00")
             r1.Close()
             .Row = 8
@@ -222,13 +227,18 @@ Public Class f_c_rep
 
     Public Sub put_shift()
         Dim xcash_no As Integer
-        Dim xd1, xd2 As String
+        Dim xd1, xd2 As Date
         xd1 = Format$(D1.Value.Date, "yyyy/MM/dd 00:00:00")
         xd2 = Format$(D2.Value.Date, "yyyy/MM/dd 23:59:59")
         If ComboBox1.Text = "" Then xcash_no = 0 Else xcash_no = GetItemData(ComboBox1, ComboBox1.SelectedIndex)
         ' Shifts are picked by start date only, so one that starts in the range is listed wherever
         ' it ends.
-        r2.Open("select * from shift where  cash_no = " & xcash_no & " and ( s_date >='" & xd1 & "' and s_date <='" & xd2 & "')", db)
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, xd1.ToString("s")))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, xd2.ToString("s")))
+        cmd.CommandText = "select * from shift where  cash_no = " & xcash_no & " and ( s_date >=? and s_date <=?)"
+        r2.Open(cmd)
         With F2
             .Redraw = False
             ' Clears all shift rows but keeps the header; Redraw is off so the grid does not
