@@ -153,7 +153,9 @@ Public Class shift1
             Dim s_man As String
             'Define last entry
             .Open("select * FROM worcker RIGHT OUTER JOIN shift ON worcker.wcode = shift.man_  where  cash_no = " & CInt(ComboBox1.SelectedValue) & " Order By scode", db, ADODB.CursorTypeEnum.adOpenUnspecified, ADODB.LockTypeEnum.adLockUnspecified)
-            ' Rows are ordered by scode, so the last row is taken as the current shift.
+            ' Rows are ordered by scode, so the last row is taken as the current shift; a box with no
+            ' shifts has none to close.
+            If .EOF Then .Close() : Exit Sub
             .MoveLast()
             'Store values
             s_code = .Fields("scode").Value
@@ -199,11 +201,17 @@ Public Class shift1
         Dim xs_date1, xe_date1 As Date
         xs_date1 = xs_date
         xe_date1 = xe_date
+        ' The two dates are the parameters of the three queries below, in a form read the same in any culture.
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, xs_date1.ToString("s")))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, xe_date1.ToString("s")))
 
         ' Payments are rows where type is null or 0. The left joins keep payments with no matching
         ' test or department, which then group under a null name. The vbTab only separates the
         ' query text before "and". Both date bounds are inclusive.
-        rs.Open("SELECt sum(aml) as a1 ,count(an_serial) as a2, deprat.name FROM payment LEFT OUTER JOIN test_data ON payment.ccode = test_data.csh_code AND payment.an_serial = test_data.serial LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code WHERE (p_date >= '" & xs_date1 & "' AND p_date <= '" & xe_date1 & "') and ccode = " & CInt(ComboBox1.SelectedValue) & vbTab & "and isnull(type,0) = 0 group by deprat.name", db, ADODB.CursorTypeEnum.adOpenUnspecified, ADODB.LockTypeEnum.adLockUnspecified)
+        cmd.CommandText = "SELECt sum(aml) as a1 ,count(an_serial) as a2, deprat.name FROM payment LEFT OUTER JOIN test_data ON payment.ccode = test_data.csh_code AND payment.an_serial = test_data.serial LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code WHERE (p_date >= ? AND p_date <= ?) and ccode = " & CInt(ComboBox1.SelectedValue) & vbTab & "and isnull(type,0) = 0 group by deprat.name"
+        rs.Open(cmd)
 
         rs1.Open("select * from [print1]", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Do While Not rs.EOF
@@ -219,9 +227,10 @@ Public Class shift1
         rs1.Close()
         rs.Close()
 
-        ' Refunds are payment rows with type = 1, grouped by department like the payments block
-        ' above.
-        rs.Open("SELECt sum(aml) as a1 ,count(an_serial) as a2, deprat.name FROM deprat RIGHT OUTER JOIN test_data ON deprat.code = test_data.r_type RIGHT OUTER JOIN payment ON test_data.serial = payment.an_serial WHERE (p_date >= '" & xs_date1 & "' AND p_date <= '" & xe_date1 & "') and ccode = " & CInt(ComboBox1.SelectedValue) & vbTab & "and type = 1 group by deprat.name", db, ADODB.CursorTypeEnum.adOpenUnspecified, ADODB.LockTypeEnum.adLockUnspecified)
+        ' Refunds are payment rows with type = 1, matched to the box's own test and grouped by
+        ' department like the payments block above.
+        cmd.CommandText = "SELECt sum(aml) as a1 ,count(an_serial) as a2, deprat.name FROM deprat RIGHT OUTER JOIN test_data ON deprat.code = test_data.r_type RIGHT OUTER JOIN payment ON test_data.serial = payment.an_serial AND test_data.csh_code = payment.ccode WHERE (p_date >= ? AND p_date <= ?) and ccode = " & CInt(ComboBox1.SelectedValue) & vbTab & "and type = 1 group by deprat.name"
+        rs.Open(cmd)
         rs1.Open("select * from [print1]", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Do While Not rs.EOF
             rs1.AddNew()
@@ -237,7 +246,8 @@ Public Class shift1
         rs.Close()
 
         ' Expenses have no count, so f3 stays empty for these rows.
-        rs.Open("SELECT SUM(dailyexp.value) AS Expr1, mainx.name FROM dailyexp LEFT OUTER JOIN mainx ON dailyexp.mcode = mainx.code WHERE  (expdate >= '" & xs_date1 & "' AND expdate <= '" & xe_date1 & "') and (dailyexp.cash_n = " & CInt(ComboBox1.SelectedValue) & ") GROUP BY dailyexp.mcode, mainx.name", db, ADODB.CursorTypeEnum.adOpenUnspecified, ADODB.LockTypeEnum.adLockUnspecified)
+        cmd.CommandText = "SELECT SUM(dailyexp.value) AS Expr1, mainx.name FROM dailyexp LEFT OUTER JOIN mainx ON dailyexp.mcode = mainx.code WHERE  (expdate >= ? AND expdate <= ?) and (dailyexp.cash_n = " & CInt(ComboBox1.SelectedValue) & ") GROUP BY dailyexp.mcode, mainx.name"
+        rs.Open(cmd)
         rs1.Open("select * from [print1]", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Do While Not rs.EOF
             rs1.AddNew()
