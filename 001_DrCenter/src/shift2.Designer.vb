@@ -85,7 +85,7 @@ Partial Class shift2
         '
         'D2
         '
-        Me.D2.CustomFormat = "dd/MM/yyyy ss:mm:hh tt"
+        Me.D2.CustomFormat = "dd/MM/yyyy hh:mm:ss tt"
         Me.D2.Enabled = False
         Me.D2.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
         Me.D2.Format = System.Windows.Forms.DateTimePickerFormat.Custom

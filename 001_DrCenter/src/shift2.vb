@@ -97,6 +97,8 @@ Public Class shift2
 
         r1.Open("select * from shift  where   cash_no = " & xcash_no & " and scode = " & Val(TextBox1.Text) - 1, db, 2, 3)
         If r1.RecordCount = 0 Then
+            ' With no previous shift there is nothing to close, total or report.
+            x2 = 1
             r1.Close()
         Else
             ' If the previous shift is still open, it is closed now. If it was already closed, x2
@@ -115,7 +117,7 @@ Public Class shift2
             r1.Close()
         End If
 
-        ybal = calc_shift(xcash_no, 0, xs_date, xe_date)
+        If x2 = 0 Then ybal = calc_shift(xcash_no, 0, xs_date, xe_date)
         r1.Open("select * from shift ", db, 2, 3)
         r1.AddNew()
         r1!scode = Val(TextBox1.Text)
@@ -159,10 +161,16 @@ Public Class shift2
 
         dxs_date = xs_date
         dxe_date = xe_date
+        ' The two dates are the parameters of the three queries below, in a form read the same in any culture.
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, dxs_date.ToString("s")))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, dxe_date.ToString("s")))
 
         ' The vbTab is the only whitespace between the cash number and "and". Removing it joins
         ' them into invalid SQL.
-        r8.Open("SELECt sum(aml) as a1 ,count(an_serial) as a2, deprat.name FROM payment LEFT OUTER JOIN test_data ON payment.ccode = test_data.csh_code AND payment.an_serial = test_data.serial LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code WHERE (p_date >= '" & dxs_date & "' AND p_date <= '" & dxe_date & "') and ccode = " & xcash_no & vbTab & "and type = 0 group by deprat.name", db)
+        cmd.CommandText = "SELECt sum(aml) as a1 ,count(an_serial) as a2, deprat.name FROM payment LEFT OUTER JOIN test_data ON payment.ccode = test_data.csh_code AND payment.an_serial = test_data.serial LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code WHERE (p_date >= ? AND p_date <= ?) and ccode = " & xcash_no & vbTab & "and type = 0 group by deprat.name"
+        r8.Open(cmd)
 
         r9.Open("select * from [print1]", db, 2, 3)
         Do Until r8.EOF
@@ -181,7 +189,8 @@ Public Class shift2
 
         r8.Close()
 
-        r8.Open("SELECt sum(aml) as a1 ,count(an_serial) as a2, deprat.name FROM deprat RIGHT OUTER JOIN test_data ON deprat.code = test_data.r_type RIGHT OUTER JOIN payment ON test_data.serial = payment.an_serial WHERE (p_date >= '" & dxs_date & "' AND p_date <= '" & dxe_date & "') and ccode = " & xcash_no & vbTab & "and type = 1 group by deprat.name", db)
+        cmd.CommandText = "SELECt sum(aml) as a1 ,count(an_serial) as a2, deprat.name FROM deprat RIGHT OUTER JOIN test_data ON deprat.code = test_data.r_type RIGHT OUTER JOIN payment ON test_data.serial = payment.an_serial AND test_data.csh_code = payment.ccode WHERE (p_date >= ? AND p_date <= ?) and ccode = " & xcash_no & vbTab & "and type = 1 group by deprat.name"
+        r8.Open(cmd)
 
         r9.Open("select * from [print1]", db, 2, 3)
         Do Until r8.EOF
@@ -201,7 +210,8 @@ Public Class shift2
         r8.Close()
 
 
-        r8.Open("SELECT SUM(dailyexp.value) AS Expr1, mainx.name FROM dailyexp LEFT OUTER JOIN mainx ON dailyexp.mcode = mainx.code WHERE  (expdate >= '" & dxs_date & "' AND expdate <= '" & dxe_date & "') and (dailyexp.cash_n = " & xcash_no & ") GROUP BY dailyexp.mcode, mainx.name", db)
+        cmd.CommandText = "SELECT SUM(dailyexp.value) AS Expr1, mainx.name FROM dailyexp LEFT OUTER JOIN mainx ON dailyexp.mcode = mainx.code WHERE  (expdate >= ? AND expdate <= ?) and (dailyexp.cash_n = " & xcash_no & ") GROUP BY dailyexp.mcode, mainx.name"
+        r8.Open(cmd)
         r9.Open("select * from [print1]", db, 2, 3)
         Do Until r8.EOF
             r9.AddNew()
