@@ -50,17 +50,33 @@ Public Class shift3
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        ' The worker and the times are parameters: no worker chosen saves none, and the times are in a form
+        ' read the same in any culture.
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.Parameters.Append(cmd.CreateParameter("man_", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, IIf(ComboBox2.SelectedValue Is Nothing, DBNull.Value, ComboBox2.SelectedValue)))
+        cmd.Parameters.Append(cmd.CreateParameter("s_date", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, D2.Value.ToString("s")))
         If D3.Enabled = False Then
-            db.Execute("Update shift set  man_ = " & ComboBox2.SelectedValue & ",s_date ='" & D2.Value & "' where scode = " & Val(TextBox1.Text) & " and cash_no = " & xcash_no)
+            cmd.CommandText = "Update shift set  man_ = ?,s_date =? where scode = " & Val(TextBox1.Text) & " and cash_no = " & xcash_no
         Else
-            db.Execute("Update shift set  man_ = " & ComboBox2.SelectedValue & ",s_date ='" & D2.Value & "' ,e_date='" & D3.Value & "'  where scode = " & TextBox1.Text & " and cash_no = " & xcash_no)
+            cmd.CommandText = "Update shift set  man_ = ?,s_date =? ,e_date=?  where scode = " & TextBox1.Text & " and cash_no = " & xcash_no
+            cmd.Parameters.Append(cmd.CreateParameter("e_date", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, D3.Value.ToString("s")))
         End If
+        cmd.Execute()
 
 
         ' Neighbours are found by code arithmetic in the same cash box: editing shift 7 ends shift 6 at its new start
         ' and starts shift 8 at its new end. A missing neighbour updates no row.
-        db.Execute("Update shift set e_date ='" & D2.Value & "' where scode = " & Val(TextBox1.Text) - 1 & " and cash_no = " & xcash_no)
-        db.Execute("Update shift set s_date ='" & D3.Value & "' where scode = " & Val(TextBox1.Text) + 1 & " and cash_no = " & xcash_no)
+        cmd = New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.CommandText = "Update shift set e_date =? where scode = " & Val(TextBox1.Text) - 1 & " and cash_no = " & xcash_no
+        cmd.Parameters.Append(cmd.CreateParameter("e_date", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, D2.Value.ToString("s")))
+        cmd.Execute()
+        cmd = New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.CommandText = "Update shift set s_date =? where scode = " & Val(TextBox1.Text) + 1 & " and cash_no = " & xcash_no
+        cmd.Parameters.Append(cmd.CreateParameter("s_date", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, D3.Value.ToString("s")))
+        cmd.Execute()
 
 
         shift1.put_d()
