@@ -292,13 +292,20 @@ Public Class PaymentsTests
     End Sub
 
     ' Box 1's money between two times: 100 received, 30 refunded, 15 spent, 20 sent to box 2, 7 received from it;
-    ' and 999 received on box 2.
+    ' and 999 received on box 2. The receipt and the refund are for box 1's test 5 (Lab); box 2 has a test 5 too.
+    ' The shift report's rows that print1 holds for this user.
+    Private Function report() As String
+        Return CStr(Ui.Scalar("select string_agg(concat_ws(';', coalesce(f1, ''), f2, coalesce(f3, ''), f4), ' / ' order by f4) from print1 where user_c = 1"))
+    End Function
+
     Private Sub shift_money(ByVal from_ As String, ByVal to_ As String)
         Ui.Exec("delete from worcker; insert into worcker (wcode, wname) values (1, 'Sami'), (2, 'Hoda');
                  delete from mainx; insert into mainx (code, name) values (1, 'Rent');
+                 delete from deprat; insert into deprat (code, name) values (1, 'Lab'), (2, 'X-ray');
+                 delete from test_data; insert into test_data (serial, csh_code, r_type) values (5, 1, 1), (5, 2, 2);
                  delete from payment where ccode in (1, 2) or id between 9800 and 9899; delete from dailyexp; delete from vencuspay; delete from cach_t; delete from print1;
-                 insert into payment (id, pcode, ccode, aml, p_date, pay_t, type, cat) values
-                   (9801, 501, 1, 100, " & from_ & ", 0, 0, 3), (9802, 501, 1, 30, " & from_ & ", 0, 1, 3), (9803, 501, 2, 999, " & from_ & ", 0, 0, 3);
+                 insert into payment (id, pcode, ccode, aml, p_date, pay_t, type, cat, an_serial) values
+                   (9801, 501, 1, 100, " & from_ & ", 0, 0, 3, 5), (9802, 501, 1, 30, " & from_ & ", 0, 1, 3, 5), (9803, 501, 2, 999, " & from_ & ", 0, 0, 3, null);
                  insert into dailyexp (serial, cash_n, mcode, stcode, expdate, value) values (1, 1, 1, 1, " & to_ & ", 15);
                  insert into cach_t (cash_nf, cash_nt, caml, cdate) values (1, 2, 20, " & to_ & "), (2, 1, 7, " & to_ & ")")
     End Sub
@@ -310,7 +317,7 @@ Public Class PaymentsTests
                    shift_money("localtimestamp(0) - interval '2 hours'", "localtimestamp(0) - interval '1 hours'")
                    F.MDIParent1.الوردياتToolStripMenuItem.PerformClick()
                    Assert.Equal("Main box", F.shift1.ComboBox1.Text)
-                   ' The box's first shift: there is no previous one, and its report covers nothing.
+                   ' The box's first shift: there is no previous one, so nothing is totalled or printed.
                    Dim first = printed(Sub()
                                            F.shift1.Button2.PerformClick()
                                            Assert.Equal("1", F.shift2.TextBox1.Text)
@@ -321,7 +328,7 @@ Public Class PaymentsTests
                                            F.shift2.ComboBox2.SelectedValue = "1"
                                            F.shift2.Button1.PerformClick()
                                        End Sub)
-                   Assert.Contains("text8=0" & vbLf, first)
+                   Assert.Equal("", first)
                    Ui.Exec("update shift set s_date = localtimestamp(0) - interval '3 hours' where cash_no = 1")
 
                    Dim second = printed(Sub()
@@ -339,7 +346,7 @@ Public Class PaymentsTests
                    Assert.Equal(42.0, Module1.calc_shift(1, 0, s, e))
                    Assert.Contains("text11=Main box" & vbLf & "text6=" & CStr(s) & vbLf, second)
                    Assert.Contains("text5=Sami" & vbLf & "text8=42" & vbLf & "xuser=1", second)
-                   Assert.Equal(";100;0;مدفوعات / ;30;0;مرتجعات / Rent;15;;مصروفات", Ui.Scalar("select string_agg(concat_ws(';', coalesce(f1, ''), f2, coalesce(f3, ''), f4), ' / ' order by f4) from print1 where user_c = 1"))
+                   Assert.Equal("Lab;100;1;مدفوعات / Lab;30;1;مرتجعات / Rent;15;;مصروفات", report())
                    F.shift1.Close()
                    F.MDIParent1.Close()
                End Sub)
@@ -356,7 +363,7 @@ Public Class PaymentsTests
                    Assert.Equal({"هل تريد اغلاق الورديه الحاليه ؟"}, Ui.Messages.ToArray())
                    Assert.Equal(1, CInt(Ui.Scalar("select count(*) from shift where cash_no = 1 and e_date > localtimestamp - interval '1 minute'")))
                    Assert.Contains("text5=Hoda" & vbLf & "text8=42" & vbLf, out)
-                   Assert.Equal(3, CInt(Ui.Scalar("select count(*) from print1 where user_c = 1")))
+                   Assert.Equal("Lab;100;1;مدفوعات / Lab;30;1;مرتجعات / Rent;15;;مصروفات", report())
                    Assert.NotEqual("", F.shift1.Dg3.Rows(0).Cells(2).Value)
 
                    ' Closing it again, or opening the next shift after it, prints nothing.
@@ -370,6 +377,42 @@ Public Class PaymentsTests
                    Assert.Equal({"هل تريد اغلاق الورديه الحاليه ؟", "الورديه الحاليه سبق اغلاقها "}, Ui.Messages.ToArray())
                    Assert.Equal("", out)
                    Assert.Equal(2, CInt(Ui.Scalar("select count(*) from shift where cash_no = 1")))
+                   F.shift1.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Closing_the_current_shift_of_a_box_with_none_does_nothing()
+        Ui.Run(Sub()
+                   setup()
+                   F.MDIParent1.الوردياتToolStripMenuItem.PerformClick()
+                   Assert.Equal("", printed(Sub() F.shift1.Button4.PerformClick()))
+                   Assert.Equal({"هل تريد اغلاق الورديه الحاليه ؟"}, Ui.Messages.ToArray())
+                   Assert.Equal(0, CInt(Ui.Scalar("select count(*) from shift where cash_no = 1")))
+                   F.shift1.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_shift_reports_take_the_same_times_under_a_day_first_culture()
+        Ui.Run(Sub()
+                   setup()
+                   shift_money("'2026-02-13 09:00'", "'2026-02-13 10:00'")
+                   F.MDIParent1.الوردياتToolStripMenuItem.PerformClick()
+                   Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                   Try
+                       printed(Sub() F.shift1.print_rep(New Date(2026, 2, 13, 8, 0, 0), New Date(2026, 2, 13, 16, 0, 0), 0, "Sami", 1))
+                       Assert.Equal("Lab;100;1;مدفوعات / Lab;30;1;مرتجعات / Rent;15;;مصروفات", report())
+                       F.shift2.xcash_no = 1
+                       printed(Sub() F.shift2.print_rep(New Date(2026, 2, 13, 8, 0, 0), New Date(2026, 2, 13, 16, 0, 0), 0, "Sami", 1))
+                       Assert.Equal("Lab;100;1;مدفوعات / Lab;30;1;مرتجعات / Rent;15;;مصروفات", report())
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = culture
+                   End Try
+                   F.shift2.Dispose()
                    F.shift1.Close()
                    F.MDIParent1.Close()
                End Sub)
@@ -404,6 +447,31 @@ Public Class PaymentsTests
                End Sub)
     End Sub
 
+    ' A shift with no worker is saved with none, and under a day-first culture its times are saved as shown.
+    <Fact>
+    Public Sub Editing_a_shift_with_no_worker_under_a_day_first_culture()
+        Ui.Run(Sub()
+                   setup()
+                   Ui.Exec("delete from worcker; insert into worcker (wcode, wname) values (1, 'Sami'), (2, 'Hoda');
+                            insert into shift (cash_no, scode, s_date, e_date, man_) values (1, 1, '2026-02-13 08:00', '2026-02-13 16:00', null), (1, 2, '2026-02-13 16:00', null, null)")
+                   Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                   Try
+                       F.MDIParent1.الوردياتToolStripMenuItem.PerformClick()
+                       F.shift1.Dg3.CurrentCell = F.shift1.Dg3.Rows(0).Cells(0)
+                       F.shift1.Button3.PerformClick()
+                       F.shift3.D3.Value = New Date(2026, 2, 13, 15, 0, 0)
+                       F.shift3.Button1.PerformClick()
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = culture
+                   End Try
+                   Assert.Equal("1;02-13 08:00;02-13 15:00; / 2;02-13 15:00;;",
+                                Ui.Scalar("select string_agg(concat_ws(';', scode, to_char(s_date, 'MM-DD HH24:MI'), coalesce(to_char(e_date, 'MM-DD HH24:MI'), ''), coalesce(man_::text, '')), ' / ' order by scode) from shift where cash_no = 1"))
+                   F.shift1.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
     <Fact>
     Public Sub The_cashier_report_totals_a_box_over_dates_or_over_the_chosen_shift()
         Ui.Run(Sub()
@@ -432,6 +500,23 @@ Public Class PaymentsTests
                    Assert.Equal("100.00 0.00 0.00 7.00 107.00 30.00 15.00 20.00 0.00 65.00 42.00", totals())
                    F.f_c_rep.F2.Row = 2
                    Assert.Equal("0.00 0.00 60.00 0.00 60.00 12.00 0.00 0.00 4.00 16.00 44.00", totals())
+                   ' The open shift runs to the end of the To day, also when From is an earlier day.
+                   F.f_c_rep.D1.Value = New Date(2026, 2, 2)
+                   F.f_c_rep.F2.Row = 2
+                   Assert.Equal("0.00 0.00 60.00 0.00 60.00 12.00 0.00 0.00 4.00 16.00 44.00", totals())
+                   ' With the header row current, as Load sets it, no shift is chosen: the dates' totals.
+                   F.f_c_rep.F2.Row = 0
+                   Assert.Equal("100.00 0.00 60.00 7.00 167.00 42.00 15.00 20.00 4.00 81.00 86.00", totals())
+                   ' A day-first culture totals the same days.
+                   Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                   Try
+                       F.f_c_rep.D1.Value = New Date(2026, 2, 3)
+                       F.f_c_rep.CheckBox1.Checked = True
+                       Assert.Equal("100.00 0.00 60.00 7.00 167.00 42.00 15.00 20.00 4.00 81.00 86.00", totals())
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = culture
+                   End Try
                    F.f_c_rep.Close()
                    F.MDIParent1.Close()
                End Sub)
