@@ -409,6 +409,7 @@ Public Class PaymentsTests
                        F.shift2.xcash_no = 1
                        printed(Sub() F.shift2.print_rep(New Date(2026, 2, 13, 8, 0, 0), New Date(2026, 2, 13, 16, 0, 0), 0, "Sami", 1))
                        Assert.Equal("Lab;100;1;مدفوعات / Lab;30;1;مرتجعات / Rent;15;;مصروفات", report())
+                       Assert.Equal(42.0, Module1.calc_shift(1, 0, New Date(2026, 2, 13, 8, 0, 0), New Date(2026, 2, 13, 16, 0, 0)))
                    Finally
                        Threading.Thread.CurrentThread.CurrentCulture = culture
                    End Try

@@ -33,7 +33,7 @@ Partial Class shift3
         '
         'D2
         '
-        Me.D2.CustomFormat = "dd/MM/yyyy ss:mm:hh tt"
+        Me.D2.CustomFormat = "dd/MM/yyyy hh:mm:ss tt"
         Me.D2.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
         Me.D2.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.D2.Location = New System.Drawing.Point(28, 40)
@@ -97,7 +97,7 @@ Partial Class shift3
         '
         'D3
         '
-        Me.D3.CustomFormat = "dd/MM/yyyy ss:mm:hh tt"
+        Me.D3.CustomFormat = "dd/MM/yyyy hh:mm:ss tt"
         Me.D3.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
         Me.D3.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.D3.Location = New System.Drawing.Point(28, 75)
