@@ -29,6 +29,7 @@ Public Class dr1
 
             Case Keys.F2
                 If xalow(xuser_perm, 118) Then
+                    If D2.SelectedCells.Count = 0 Then Exit Sub
                     dr2.xnew_ = False
                     ' The doctor code comes from column 0 of the row holding the first selected
                     ' cell.
@@ -101,13 +102,15 @@ Public Class dr1
         r1.Close()
     End Sub
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-
+        If xalow(xuser_perm, 117) = False Then MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp) : Exit Sub
         dr2.xnew_ = True
         dr2.MdiParent = MDIParent1
         dr2.Show()
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+        If xalow(xuser_perm, 118) = False Then MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp) : Exit Sub
+        If D2.SelectedCells.Count = 0 Then Exit Sub
         dr2.xnew_ = False
         dr2.xccode = Val(D2.Rows(D2.SelectedCells(0).RowIndex).Cells(0).Value.ToString)
         dr2.MdiParent = MDIParent1
@@ -115,6 +118,7 @@ Public Class dr1
     End Sub
     Sub delete_dr()
         Dim x As Short
+        If D2.SelectedCells.Count = 0 Then Exit Sub
         x = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذا الطبيب ؟", "Do you want to Delete this doctor?"), MsgBoxStyle.Critical + MsgBoxStyle.YesNo)
         If x = MsgBoxResult.Yes Then
             ' Val makes the code numeric, so it goes into the SQL without quotes, and the grid is
