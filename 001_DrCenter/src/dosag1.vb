@@ -16,20 +16,21 @@ Public Class dosag1
         Select Case e.KeyCode
             ' Adding is checked against permission 117; editing and deleting against 118.
             Case Keys.F1
-                If xalow(xuser_perm, 117) Then 'اضافه طبيب
-                    dr2.xnew_ = True
-                    dr2.MdiParent = MDIParent1
-                    dr2.Show()
+                If xalow(xuser_perm, 117) Then 'اضافه
+                    dosag2.xnew_ = True
+                    dosag2.MdiParent = MDIParent1
+                    dosag2.Show()
                 Else
                     MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp)
                 End If
             Case Keys.F2 'تعديل
                 If xalow(xuser_perm, 118) Then
-                    dr2.xnew_ = False
-                    ' A selected cell is required; with an empty grid SelectedCells(0) throws.
-                    dr2.xccode = Val(D2.Rows(D2.SelectedCells(0).RowIndex).Cells(0).Value.ToString)
-                    dr2.MdiParent = MDIParent1
-                    dr2.Show()
+                    ' With an empty grid nothing is selected, and nothing opens.
+                    If D2.SelectedCells.Count = 0 Then Exit Sub
+                    dosag2.xnew_ = False
+                    dosag2.xccode = Val(D2.Rows(D2.SelectedCells(0).RowIndex).Cells(0).Value.ToString)
+                    dosag2.MdiParent = MDIParent1
+                    dosag2.Show()
                 Else
                     MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp)
                 End If
@@ -105,24 +106,27 @@ Public Class dosag1
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        dr2.xnew_ = True
-        dr2.MdiParent = MDIParent1
-        dr2.Show()
+        If xalow(xuser_perm, 117) = False Then MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp) : Exit Sub
+        dosag2.xnew_ = True
+        dosag2.MdiParent = MDIParent1
+        dosag2.Show()
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        dr2.xnew_ = False
-        dr2.xccode = Val(D2.Rows(D2.SelectedCells(0).RowIndex).Cells(0).Value.ToString)
-        dr2.MdiParent = MDIParent1
-        dr2.Show()
+        If xalow(xuser_perm, 118) = False Then MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp) : Exit Sub
+        If D2.SelectedCells.Count = 0 Then Exit Sub
+        dosag2.xnew_ = False
+        dosag2.xccode = Val(D2.Rows(D2.SelectedCells(0).RowIndex).Cells(0).Value.ToString)
+        dosag2.MdiParent = MDIParent1
+        dosag2.Show()
     End Sub
     Sub delete_dr()
         Dim xx As Short
-
+        If D2.SelectedCells.Count = 0 Then Exit Sub
         xx = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذا الطبيب ؟", "Do you want to Delete this doctor?"), MsgBoxStyle.Critical Or MsgBoxStyle.YesNo)
         ' Only Yes deletes; the list is then reloaded.
         If xx = vbYes Then
-            db.Execute("Delete from dr_data where  drcode = " & Val(D2.Rows(D2.SelectedCells(0).RowIndex).Cells(0).Value.ToString))
+            db.Execute("Delete from dosage where  code = " & Val(D2.Rows(D2.SelectedCells(0).RowIndex).Cells(0).Value.ToString))
             put_data()
         End If
     End Sub
