@@ -155,6 +155,7 @@ Public Class DRUGS
                 MsgBox("غير مصرح باستخدام هذا البند", vbCritical, xapp)
                 Exit Sub
             End If
+            If dg2.SelectedCells.Count = 0 Then Exit Sub
 
             Dim resp As Int16
             resp = MsgBox("Do you to Delete this Drug?", vbYesNo + vbCritical)
