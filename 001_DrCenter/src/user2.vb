@@ -41,9 +41,9 @@ Public Class user2
         ComboBox6.ValueMember = "code"
         ComboBox6.SelectedValue = 0
         If xnew_ = True Then
-            Me.Text = IIf(xar_en = 1, "اضافة مستخدم جديد", "Add New Company")
+            Me.Text = IIf(xar_en = 1, "اضافة مستخدم جديد", "Add New User")
         Else
-            Me.Text = IIf(xar_en = 1, "تعديل بياتات مستخدم", "Edit Company")
+            Me.Text = IIf(xar_en = 1, "تعديل بياتات مستخدم", "Edit User")
         End If
         xrow(0) = IIf(xar_en = 1, "بيانات المرضي", "Patient Data")
         xrow(1) = IIf(xar_en = 1, "بيانات المستخدمين", "user data")
@@ -57,19 +57,19 @@ Public Class user2
         xrow(9) = IIf(xar_en = 1, "تقرير الشركات", "Company Report")
         xrow(10) = IIf(xar_en = 1, "تقرير المصروفات", "Expenses Report")
         xrow(11) = IIf(xar_en = 1, "بيانات الشركات", "Company Data")
-        xrow(12) = IIf(xar_en = 1, "بيانات الاطباء", "Company Data")
-        xrow(13) = IIf(xar_en = 1, "بيانات الخزائن", "Company Data")
-        xrow(14) = IIf(xar_en = 1, "بيانات المصروفات", "Company Data")
-        xrow(15) = IIf(xar_en = 1, "بيانات الادويه", "Company Data")
-        xrow(16) = IIf(xar_en = 1, "بيانات العياده", "Clinic Data")
-        xrow(17) = IIf(xar_en = 1, "تقرير الاطباء", "Clinic Data")
-        xrow(18) = IIf(xar_en = 1, "مدير عام", "Clinic Data")
-        xrow(19) = IIf(xar_en = 1, "الورديات", "Clinic Data")
-        xrow(20) = IIf(xar_en = 1, "تقرير عيادات / مستلزمات تفصيلي", "Clinic Data")
-        xrow(21) = IIf(xar_en = 1, "تقرير الكشوفات", "Clinic Data")
-        xrow(22) = IIf(xar_en = 1, "تقرير السلف", "Clinic Data")
-        xrow(23) = IIf(xar_en = 1, "تقرير العيادات", "Clinic Data")
-        xrow(24) = IIf(xar_en = 1, "طباعه روشته عند تعديل الحجز", "Clinic Data")
+        xrow(12) = IIf(xar_en = 1, "بيانات الاطباء", "Doctor Data")
+        xrow(13) = IIf(xar_en = 1, "بيانات الخزائن", "Cashier Data")
+        xrow(14) = IIf(xar_en = 1, "بيانات المصروفات", "Expenses Data")
+        xrow(15) = IIf(xar_en = 1, "بيانات الادويه", "Drugs Data")
+        xrow(16) = IIf(xar_en = 1, "بيانات العياده", "Clinic")
+        xrow(17) = IIf(xar_en = 1, "تقرير الاطباء", "Doctor Report")
+        xrow(18) = IIf(xar_en = 1, "مدير عام", "General Manager")
+        xrow(19) = IIf(xar_en = 1, "الورديات", "Shifts")
+        xrow(20) = IIf(xar_en = 1, "تقرير عيادات / مستلزمات تفصيلي", "Detailed Clinics / Supplies Report")
+        xrow(21) = IIf(xar_en = 1, "تقرير الكشوفات", "Visits Report")
+        xrow(22) = IIf(xar_en = 1, "تقرير السلف", "Advances Report")
+        xrow(23) = IIf(xar_en = 1, "تقرير العيادات", "Clinics Report")
+        xrow(24) = IIf(xar_en = 1, "طباعه روشته عند تعديل الحجز", "Print Prescription on Reservation Edit")
 
         dg2.ColumnCount = 1
         Dim ch1, ch2, ch3, ch4, ch5 As New DataGridViewCheckBoxColumn
