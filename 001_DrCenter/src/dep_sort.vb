@@ -44,8 +44,8 @@ Public Class dep_sort
             .Columns(4).Width = 50
             .Columns(0).HeaderText = IIf(xar_en = 1, "كود", "Code")
             .Columns(1).HeaderText = IIf(xar_en = 1, "الاسم", "Name")
-            .Columns(2).HeaderText = IIf(xar_en = 1, "ترتيب", "price")
-            .Columns(4).HeaderText = IIf(xar_en = 1, "إظهار", "price")
+            .Columns(2).HeaderText = IIf(xar_en = 1, "ترتيب", "Sort")
+            .Columns(4).HeaderText = IIf(xar_en = 1, "إظهار", "Show")
 
             .Columns(0).ReadOnly = True
             .Columns(1).ReadOnly = True
