@@ -209,6 +209,24 @@ Public Class MainDataTests
     End Sub
 
     <Fact>
+    Public Sub User_form_in_English_names_each_right_once()
+        Ui.Run(Sub()
+                   setup("delete from users")
+                   Module1.xar_en = 0                                           ' English; the start sets 1
+                   Try
+                       open(F.MDIParent1.UsersToolStripMenuItem)
+                       Ui.Tool(1)
+                       Assert.Equal("Add New User", F.user2.Text)
+                       Assert.Equal(25, Ui.Column(F.user2.dg2, 0).Distinct().Count())
+                       F.user2.Close()
+                       F.user1.Close()
+                   Finally
+                       Module1.xar_en = 1
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub User_refused_a_password_another_user_has_then_deleted()
         Ui.Run(Sub()
                    setup("delete from users; insert into users (code, name, pass, perm) values (1, 'admin', 'a1', ''), (2, 'nurse', 'n2', '')")

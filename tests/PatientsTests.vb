@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports Dr_Center
 
 ''' <summary>
@@ -23,6 +24,11 @@ Public Class PatientsTests
         Dim i = Array.IndexOf(Ui.Column(g, 0), CStr(code))
         g.ClearSelection()
         g.CurrentCell = g.Rows(i).Cells(g.Columns.Cast(Of DataGridViewColumn).First(Function(c) c.Visible).Index)
+    End Sub
+
+    ' Runs a list's own handler, as its key (the form has no KeyPreview) or its hidden button does.
+    Private Sub handler(ByVal frm As Form, ByVal name As String, ByVal e As EventArgs)
+        frm.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(frm, {frm, e})
     End Sub
 
     ' ---- patients (patient1, patients) ----
@@ -160,6 +166,26 @@ Public Class PatientsTests
                    Ui.Tool(3)
                    Assert.Equal({"1", "3"}, Ui.Column(F.dr1.D2, 0))
                    Assert.Equal(2L, CLng(Ui.Scalar("select count(*) from dr_data")))
+                   F.dr1.TextBox1.Text = "Z"                                 ' no doctor: nothing to ask about
+                   Ui.Tool(3)
+                   Assert.Equal(2, Ui.Messages.Count)
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Doctors_buttons_need_the_keys_rights_and_an_empty_list_opens_nothing()
+        Ui.Run(Sub()
+                   open_list(F.MDIParent1.DoctorDataToolStripMenuItem, drs)
+                   Module1.xuser_perm = New String("0", 254)                ' neither F1's right (117) nor F2's (118)
+                   handler(F.dr1, "Button1_Click", EventArgs.Empty)
+                   handler(F.dr1, "Button3_Click", EventArgs.Empty)
+                   Assert.Equal({"غير مصرح باستخدام هذا البند", "غير مصرح باستخدام هذا البند"}, Ui.Messages.ToArray())
+                   Module1.xuser_perm = New String("1", 254)
+                   F.dr1.TextBox1.Text = "Z"
+                   handler(F.dr1, "dr1_KeyDown", New KeyEventArgs(Keys.F2))
+                   handler(F.dr1, "Button3_Click", EventArgs.Empty)
+                   Assert.False(Application.OpenForms.OfType(Of dr2).Any())
                    F.MDIParent1.Close()
                End Sub)
     End Sub
@@ -290,6 +316,25 @@ Public Class PatientsTests
                End Sub)
     End Sub
 
+    <Fact>
+    Public Sub Dosages_keys_edit_and_delete_the_selected_dosage_and_skip_an_empty_list()
+        Ui.Run(Sub()
+                   open_list(F.MDIParent1.بياناتالجرعاتToolStripMenuItem, doses, "delete from dr_data; insert into dr_data (drcode, drname) values (2, 'Hala')")
+                   pick(F.dosag1.D2, 2)
+                   handler(F.dosag1, "dr1_KeyDown", New KeyEventArgs(Keys.F2))
+                   Assert.Equal("Once daily", F.dosag2.TextBox1.Text)
+                   F.dosag2.Close()
+                   handler(F.dosag1, "dr1_KeyDown", New KeyEventArgs(Keys.F3))
+                   Assert.Equal({"3", "1"}, Ui.Column(F.dosag1.D2, 0))
+                   Assert.Equal("Hala", Ui.Scalar("select drname from dr_data where drcode = 2"))
+                   F.dosag1.TextBox1.Text = "Z"
+                   handler(F.dosag1, "dr1_KeyDown", New KeyEventArgs(Keys.F2))
+                   handler(F.dosag1, "dr1_KeyDown", New KeyEventArgs(Keys.F3))
+                   Assert.Equal(1, Ui.Messages.Count)
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
     ' ---- drugs (DRUGS, drugs2) ----
 
     Private Const drgs = "delete from drugs; delete from d_data; insert into drugs (drg_code, drg_name, concentration, form, diagnosise) values " &
@@ -382,6 +427,10 @@ Public Class PatientsTests
                    Ui.Tool(3)
                    Assert.Equal({"1", "3"}, Ui.Column(F.DRUGS.dg2, 0))
                    Assert.Equal(2L, CLng(Ui.Scalar("select count(*) from drugs")))
+                   F.DRUGS.TextBox1.Text = "Z"                               ' no drug: nothing to ask about
+                   Dim asked = Ui.Messages.Count
+                   Ui.Tool(3)
+                   Assert.Equal(asked, Ui.Messages.Count)
                    F.MDIParent1.Close()
                End Sub)
     End Sub
