@@ -185,6 +185,7 @@ Public Class PatientsTests
                    F.dr1.TextBox1.Text = "Z"
                    handler(F.dr1, "dr1_KeyDown", New KeyEventArgs(Keys.F2))
                    handler(F.dr1, "Button3_Click", EventArgs.Empty)
+                   Ui.Tool(2)
                    Assert.False(Application.OpenForms.OfType(Of dr2).Any())
                    F.MDIParent1.Close()
                End Sub)
@@ -330,7 +331,9 @@ Public Class PatientsTests
                    F.dosag1.TextBox1.Text = "Z"
                    handler(F.dosag1, "dr1_KeyDown", New KeyEventArgs(Keys.F2))
                    handler(F.dosag1, "dr1_KeyDown", New KeyEventArgs(Keys.F3))
+                   Ui.Tool(2)
                    Assert.Equal(1, Ui.Messages.Count)
+                   Assert.False(Application.OpenForms.OfType(Of dosag2).Any())
                    F.MDIParent1.Close()
                End Sub)
     End Sub

@@ -338,6 +338,7 @@ Module Module2
                         End If
                     Case 15
                         If xalow(xuser_perm, 63) Then
+                            If dr1.D2.SelectedCells.Count = 0 Then Exit Sub
                             dr2.xnew_ = False : dr2.xccode = Val(dr1.D2.Rows(dr1.D2.SelectedCells(0).RowIndex).Cells(0).Value.ToString)
                             dr2.MdiParent = MDIParent1 : dr2.Show()
                         Else
@@ -351,6 +352,7 @@ Module Module2
                             MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp)
                         End If
                     Case 17
+                        If dosag1.D2.SelectedCells.Count = 0 Then Exit Sub
                         dosag2.xnew_ = False : dosag2.xccode = dosag1.D2.Rows(dosag1.D2.SelectedCells(0).RowIndex).Cells(0).Value.ToString
                         dosag2.MdiParent = MDIParent1 : dosag2.Show()
                     Case 18

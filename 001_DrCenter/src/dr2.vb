@@ -86,7 +86,7 @@ Public Class dr2
         r1.Fields("day_per").Value = IIf(CheckBox2.Checked, 1, 0)
         r1.Update()
         r1.Close()
-        ' dosag1's buttons open this form too, so dr1 may not be open.
+        ' dr1 may have been closed while this form was open.
         If dr1.Visible Then dr1.put_data()
         Me.Close()
     End Sub
