@@ -98,6 +98,9 @@ Public Class ExpensesTests
                    F.exp4.Button2.PerformClick()
                    Assert.Equal("Toner", Ui.Scalar("select name from subx where mcode = 2 and code = 2"))
 
+                   ' Another main category picked in exp1_1 meanwhile: the reload after the delete is still Office's.
+                   F.exp1_1.Activate()
+                   pick(F.exp1_1.dg2, 0, "1")
                    F.exp3_1.Activate()
                    pick(F.exp3_1.dg2, 0, "1")
                    F.MDIParent1.ToolStripButton7.PerformClick()
@@ -172,6 +175,21 @@ Public Class ExpensesTests
     End Sub
 
     <Fact>
+    Public Sub Daily_expenses_of_a_single_main_category_show_on_opening()
+        Ui.Run(Sub()
+                   Ui.Login()
+                   setup("insert into mainx (code, name) values (2, 'Office'); insert into subx (mcode, code, name) values (2, 1, 'Paper'), (2, 2, 'Ink'); " & exp(1, 1, 2, 1, 30) & exp(2, 1, 2, 2, 8))
+                   F.MDIParent1.Show()
+                   F.MDIParent1.ExpansesToolStripMenuItem1.PerformClick()
+                   Dim d = F.dailyexp1
+                   Assert.Equal("1,2", codes(d.Dg1))
+                   Assert.Equal("1|30.00|38.00", d.Dg3.RowCount & "|" & d._Text1_3.Text & "|" & d._Text1_2.Text)
+                   d.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Expenses_report_filters_by_cash_box_category_and_dates()
         Ui.Run(Sub()
                    Ui.Login()
@@ -197,6 +215,15 @@ Public Class ExpensesTests
                    r.ComboBox1.SelectedIndex = r.ComboBox1.FindStringExact("Rent")
                    Assert.Equal("", r.ComboBox2.Text)
                    Assert.Equal("80.00", total())
+                   ' Six-digit expenses with cents add up to the cent.
+                   Ui.Exec(exp(6, 1, 1, 1, 250000.35) & exp(7, 1, 1, 1, 250000.38))
+                   r.D2.Value = Date.Today.AddDays(1)
+                   Assert.Equal("500080.73", total())
+                   ' Typed text that names no cash box lists nothing.
+                   r.ComboBox3.SelectedIndex = -1
+                   r.ComboBox3.Text = "box-9"
+                   r.D1.Value = Date.Today.AddDays(-11)
+                   Assert.Equal("0.00", total())
                    r.Close()
                    F.MDIParent1.Close()
                End Sub)

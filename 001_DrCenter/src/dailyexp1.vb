@@ -155,14 +155,14 @@ Public Class dailyexp1
 
 
         xfil = 0
-        ' Dg1 and Dg3 are loaded at startup only when dg2 has more than one row.
-        If dg2.RowCount > 1 Then
+        ' Dg1 and Dg3 are loaded at startup once dg2 has a row.
+        If dg2.RowCount > 0 Then
             xfil2 = 1
 
             Put_sub()
             xfil2 = 0
         End If
-        If dg2.RowCount > 1 Then
+        If dg2.RowCount > 0 Then
             put_exp()
         End If
 
@@ -193,13 +193,13 @@ Public Class dailyexp1
         dat2 = Format(D2.Value.Date, "yyyy/MM/dd 23:59:59")
 
         ' With no cash desk text, nothing is queried, and the grids and totals keep their old
-        ' contents.
+        ' contents. Typed text that names no desk filters on desk 0.
         If ComboBox1.Text = "" Then
             Exit Sub
         End If
         ' Needs a selected cell in dg2, and in Dg1 when it has rows. With no sub category in Dg1
         ' the scode filter is 0, which no expense has, so the rows and the sub total are empty.
-        r2.Open("select * from dailyexp where cash_n = " & ComboBox1.SelectedValue & " And mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " And scode =" & Val(If(Dg1.RowCount = 0, "", Dg1.Rows(Dg1.SelectedCells(0).RowIndex).Cells(0).Value.ToString)) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')  order by serial,expdate,value", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        r2.Open("select * from dailyexp where cash_n = " & Val(ComboBox1.SelectedValue) & " And mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " And scode =" & Val(If(Dg1.RowCount = 0, "", Dg1.Rows(Dg1.SelectedCells(0).RowIndex).Cells(0).Value.ToString)) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')  order by serial,expdate,value", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Dim i As Integer
         i = 0
         Dg3.Rows.Clear()
@@ -220,12 +220,12 @@ Public Class dailyexp1
         r2.Close()
         ' The main total filters only on cash desk, main category and dates, so it covers every
         ' sub category.
-        r2.Open("select sum(value) as tot from dailyexp where cash_n = " & ComboBox1.SelectedValue & " and mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        r2.Open("select sum(value) as tot from dailyexp where cash_n = " & Val(ComboBox1.SelectedValue) & " and mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         ' SUM returns NULL when no rows match; that case is shown as 0.00.
         _Text1_2.Text = VB6.Format(IIf(IsDBNull(r2.Fields("tot").Value), 0, r2.Fields("tot").Value), "0.00")
         r2.Close()
         ' Same as the main total, plus the sub category filter.
-        r2.Open("select sum(value) as tot from dailyexp where cash_n = " & ComboBox1.SelectedValue & " and mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " And scode =" & Val(If(Dg1.RowCount = 0, "", Dg1.Rows(Dg1.SelectedCells(0).RowIndex).Cells(0).Value.ToString)) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        r2.Open("select sum(value) as tot from dailyexp where cash_n = " & Val(ComboBox1.SelectedValue) & " and mcode =" & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " And scode =" & Val(If(Dg1.RowCount = 0, "", Dg1.Rows(Dg1.SelectedCells(0).RowIndex).Cells(0).Value.ToString)) & " and (expdate >='" & dat1 & "'  and expdate <='" & dat2 & "')", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         _Text1_3.Text = VB6.Format(IIf(IsDBNull(r2.Fields("tot").Value), 0, r2.Fields("tot").Value), "0.00")
         r2.Close()
     End Sub

@@ -52,10 +52,10 @@ Public Class exp3_1
     End Sub
     Sub put_d()
         Dim ii As Integer
-        ' The main code is read again from exp1_1's current selection, not from xmcode, so that
-        ' row must still be selected.
+        ' The main code is xmcode, the one Load took, so a later selection in exp1_1 does not
+        ' change the list that deletes and adds work on.
         r1.Open(" select code,name from subx where mcode = " & _
-                Val(exp1_1.dg2.Rows(exp1_1.dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & _
+                xmcode & _
                 " Order By code", db, 2, 3)
 
             ii = 0

@@ -135,18 +135,18 @@ Public Class exp_rep
                      "' and expdate <='" & xdat2 & "')"
 
         ' A filter is added only when its box shows text, and it uses the code stored for the
-        ' selected index.
+        ' selected index, or 0 for typed text that matches no item.
         If ComboBox1.Text <> "" Then
-            sql = sql + " And dailyexp.mcode = " & VB6.GetItemData(ComboBox1, ComboBox1.SelectedIndex)
+            sql = sql + " And dailyexp.mcode = " & If(ComboBox1.SelectedIndex = -1, 0, VB6.GetItemData(ComboBox1, ComboBox1.SelectedIndex))
 
         End If
         If ComboBox2.Text <> "" Then
-            sql = sql + " And dailyexp.scode = " & VB6.GetItemData(ComboBox2, ComboBox2.SelectedIndex)
+            sql = sql + " And dailyexp.scode = " & If(ComboBox2.SelectedIndex = -1, 0, VB6.GetItemData(ComboBox2, ComboBox2.SelectedIndex))
 
         End If
         If ComboBox3.Text <> "" Then
             ' Choosing a cash box also limits rows to stcode = 1.
-            sql = sql + " And stcode = 1 and cash_n = " & VB6.GetItemData(ComboBox3, ComboBox3.SelectedIndex)
+            sql = sql + " And stcode = 1 and cash_n = " & If(ComboBox3.SelectedIndex = -1, 0, VB6.GetItemData(ComboBox3, ComboBox3.SelectedIndex))
 
         End If
         ' Outer joins keep an expense listed even when its user, cash box or category has no
@@ -158,7 +158,7 @@ Public Class exp_rep
 
         dg2.Rows.Clear()
         ' This is local, so the total restarts at zero on every refill.
-        Dim s11 As Single
+        Dim s11 As Double
         While Not r2.EOF
             dg2.Rows.Add()
 
