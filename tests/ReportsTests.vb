@@ -68,6 +68,18 @@ Public Class ReportsTests
                    Assert.Equal("2033/04/10" & vbTab & "حقنة" & vbTab & "12.00" & vbTab & "2.50" & vbTab & "30.00" & vbTab & "مريض ت" & vbTab & "خزينة ت", IO.File.ReadAllLines(dir & "sevice_report.xls")(1))
                    Assert.Equal({"تم تصدير التقرير الي ملف " & My.Application.Info.DirectoryPath & "\Gen_report\clinic_report.xls",
                                  "تم تصدير التقرير الي ملف " & My.Application.Info.DirectoryPath & "\Gen_report\sevice_report.xls"}, Ui.Messages.ToArray())
+                   ' An export that cannot replace the old file fails and leaves the running culture as it was.
+                   IO.File.Delete(dir & "sevice_report.xls")
+                   IO.Directory.CreateDirectory(dir & "sevice_report.xls")
+                   Dim c = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                   Try
+                       Assert.ThrowsAny(Of Exception)(Sub() g.Button2.PerformClick())
+                       Assert.Equal("en-GB", Threading.Thread.CurrentThread.CurrentCulture.Name)
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = c
+                       IO.Directory.Delete(dir & "sevice_report.xls")
+                   End Try
                    g.Close()
                    F.MDIParent1.Close()
                End Sub)
@@ -80,6 +92,7 @@ Public Class ReportsTests
                    Ui.Exec("insert into deprat (code, name) values (97, 'رمد ت'); insert into patient (pcode, pname) values (9701, 'مريض و'); insert into cash1 (ccode, cname) values (97, 'خزينة و'), (98, 'خزينة ز')")
                    Ui.Exec("insert into shift (scode, cash_no, s_date, e_date) values (97, 97, '2033-05-10 09:00', '2033-05-10 12:00')")
                    Ui.Exec("insert into test_data (serial, pcode, rdate, price, stat, r_type, csh_code) values (9701, 9701, '2033-05-10 10:00', 80, 1, 97, 97), (9702, 9701, '2033-05-10 13:00', 90, 1, 97, 97), (9703, 9701, '2033-05-10 11:00', 60, 1, 97, 98)")
+                   Ui.Exec("insert into items (code, iname) values (97, 'قطرة'); insert into srv_data (icode, serial, price, quan) values (97, 9701, 15, 1)")
                    F.MDIParent1.Show()
                    F.MDIParent1.ClinicReportToolStripMenuItem.PerformClick()
                    Dim g = F.gen_rep
@@ -90,6 +103,13 @@ Public Class ReportsTests
                    g.DG2.CurrentCell = g.DG2.Rows(0).Cells(0)
                    ' Only the visit inside the shift's hours and of its cash box.
                    Assert.Equal({"2033/05/10|رمد ت|80.00||مريض و|خزينة و|10:00 AM|", "|الاجمالي|80.00|||||"}, grid(g.Dg3))
+                   ' Services of the shift, then with its cell deselected: no shift, so nothing is listed.
+                   g.RadioButton2.Checked = True
+                   Assert.Equal({"2033/05/10|قطرة|1.00|15.00|15.00|مريض و|خزينة و", "|الاجمالي|||15.00||"}, grid(g.DG6))
+                   ' Mono raises no SelectionChanged for ClearSelection; Windows does, as for a Ctrl+click.
+                   g.DG2.ClearSelection()
+                   GetType(gen_rep).GetMethod("DG2_SelectionChanged", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(g, {g.DG2, EventArgs.Empty})
+                   Assert.Equal({"|الاجمالي|||0.00||"}, grid(g.DG6))
                    g.Close()
                    F.MDIParent1.Close()
                End Sub)
@@ -104,6 +124,7 @@ Public Class ReportsTests
                    Ui.Exec("insert into shift (scode, cash_no, s_date) values (81, 81, '" & t & "')")
                    ' Today's open shift holds 8101 and 8102; 8103 is yesterday's, 8104 another cash box's.
                    Ui.Exec("insert into test_data (serial, pcode, rdate, price, stat, r_type, drcode, csh_code) values (8101, 8101, '" & t & "', 120, 1, 81, 81, 81), (8102, 8101, '" & t & "', 80, 1, 82, 82, 81), (8103, 8101, '" & y & "', 300, 1, 81, 81, 81), (8104, 8101, '" & t & "', 250, 1, 81, 81, 82)")
+                   Ui.Exec("insert into items (code, iname) values (81, 'ضماد'); insert into srv_data (icode, serial, price, quan) values (81, 8101, 5, 2), (81, 8102, 7, 1)")
                    F.MDIParent1.Show()
                    F.MDIParent1.ClinicReportToolStripMenuItem.PerformClick()
                    Dim g = F.gen_rep
@@ -114,6 +135,11 @@ Public Class ReportsTests
                    g.ComboBox5.SelectedIndex = g.ComboBox5.FindStringExact("د. هدى")
                    Assert.Equal({d & "|أطفال ت|120.00|د. هدى|مريض ه|خزينة ه|12:00 AM|", "|الاجمالي|120.00|||||"}, grid(g.Dg3))
                    Assert.Equal({"أطفال ت|1|120.00"}, grid(g.Dg4))
+                   ' Another clinic too, then services: the summary sums the rows the list shows, the doctor's.
+                   g.ComboBox2.SelectedIndex = g.ComboBox2.FindStringExact("نسا ت")
+                   g.RadioButton2.Checked = True
+                   Assert.Equal({d & "|ضماد|2.00|5.00|10.00|مريض ه|خزينة ه", "|الاجمالي|||10.00||"}, grid(g.DG6))
+                   Assert.Equal({"ضماد|2|10.00"}, grid(g.Dg4))
                    g.Close()
                    F.MDIParent1.Close()
                End Sub)
@@ -123,20 +149,30 @@ Public Class ReportsTests
     Public Sub Doc_rep_shares_and_bonus_drill_down_to_days_and_print()
         Ui.Run(Sub()
                    Ui.Login()
-                   Ui.Exec("update basic set test_n = 1, test_p = 5; insert into deprat (code, name) values (92, 'جلدية ت'); insert into patient (pcode, pname) values (9201, 'مريض د')")
-                   Ui.Exec("insert into dr_data (drcode, drname, dr_type, pers, pers2, salery, day_per) values (92, 'د. منى', 1, 20, 10, 0, 0), (93, 'د. هاني', 0, 0, 0, 1000, 0), (96, 'د. عادل', 0, 0, 0, 300, 1)")
+                   Ui.Exec("update basic set test_n = 1, test_p = 5; insert into deprat (code, name) values (92, 'جلدية ت'), (90, 'أسنان ت'); insert into patient (pcode, pname) values (9201, 'مريض د')")
+                   Ui.Exec("insert into dr_data (drcode, drname, dr_type, pers, pers2, salery, day_per) values (92, 'د. منى', 1, 20, 10, 0, 0), (93, 'د. هاني', 0, 0, 0, 1000, 0), (96, 'د. عادل', 0, 0, 0, 300, 1), (97, 'د. سعد', 0, 0, 0, null, 1)")
                    ' 92: inside shares at 10% (in_out 0 or null), outside at 20%; the visit not done is not counted.
                    Ui.Exec("insert into test_data (serial, pcode, rdate, price, r_type, drcode, done, in_out) values (9201, 9201, '2034-05-03 10:00', 200, 92, 92, 1, 0), (9202, 9201, '2034-05-03 11:00', 300, 92, 92, 1, 1), (9203, 9201, '2034-05-04 11:00', 100, 92, 92, 1, null), (9204, 9201, '2034-05-04 12:00', 500, 92, 92, 0, 0)")
                    ' 93: 3 visits on the 3rd and 1 on the 4th, over test_n = 1: (2 + 0) x 5. 96: days with at least one visit x 300.
-                   Ui.Exec("insert into test_data (serial, pcode, rdate, price, r_type, drcode, done) values (9211, 9201, '2034-05-03 10:00', 50, 92, 93, 1), (9212, 9201, '2034-05-03 11:00', 50, 92, 93, 1), (9213, 9201, '2034-05-03 12:00', 50, 92, 93, 1), (9214, 9201, '2034-05-04 12:00', 50, 92, 93, 1), (9221, 9201, '2034-05-04 12:00', 40, 92, 96, 1)")
+                   Ui.Exec("insert into test_data (serial, pcode, rdate, price, r_type, drcode, done) values (9211, 9201, '2034-05-03 10:00', 50, 92, 93, 1), (9212, 9201, '2034-05-03 11:00', 50, 92, 93, 1), (9213, 9201, '2034-05-03 12:00', 50, 92, 93, 1), (9214, 9201, '2034-05-04 12:00', 50, 92, 93, 1), (9221, 9201, '2034-05-04 12:00', 40, 92, 96, 1), (9231, 9201, '2034-05-03 12:00', 40, 92, 97, 1)")
                    F.MDIParent1.Show()
                    F.MDIParent1.DoctorReportToolStripMenuItem.PerformClick()
                    Dim d = F.doc_rep
                    d.D1.Value = New Date(2034, 5, 3)
                    d.D2.Value = New Date(2034, 5, 4)
-                   Assert.Equal({"92|د. منى|اخصائي|3|600| | |30|60| | |", "93|د. هاني|ممارس|4|200|1000|10| | | | |", "96|د. عادل|ممارس|1|40| | | | |1|300|"}, grid(d.Dg3).OrderBy(Function(x) x).ToArray())
+                   ' 97 is paid by the day with no salary set: its days are shown and nothing is due.
+                   Assert.Equal({"92|د. منى|اخصائي|3|600| | |30|60| | |", "93|د. هاني|ممارس|4|200|1000|10| | | | |", "96|د. عادل|ممارس|1|40| | | | |1|300|", "97|د. سعد|ممارس|1|40| | | | |1|0|"}, grid(d.Dg3).OrderBy(Function(x) x).ToArray())
                    d.ComboBox2.SelectedValue = 92
                    Assert.Equal({"92|د. منى|اخصائي|3|600| | |30|60| | |"}, grid(d.Dg3))
+                   ' A department (the box unticked) keeps the doctor's visits in it; typed text that names none lists nothing.
+                   d.ComboBox5.SelectedIndex = d.ComboBox5.FindStringExact("جلدية ت")
+                   Assert.Equal({"92|د. منى|اخصائي|3|600| | |30|60| | |"}, grid(d.Dg3))
+                   d.ComboBox5.SelectedIndex = d.ComboBox5.FindStringExact("أسنان ت")
+                   Assert.Empty(grid(d.Dg3))
+                   d.ComboBox5.SelectedIndex = -1
+                   d.ComboBox5.Text = "عيون"
+                   Assert.Empty(grid(d.Dg3))
+                   d.ComboBox5.Text = ""
 
                    d.Dg3.CurrentCell = d.Dg3.Rows(0).Cells(1)
                    GetType(doc_rep).GetMethod("Dg3_CellDoubleClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, {d.Dg3, New DataGridViewCellEventArgs(1, 0)})
@@ -162,6 +198,31 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Doc_rep_counts_bonus_and_days_in_a_day_first_culture()
+        Ui.Run(Sub()
+                   Ui.Login()
+                   Ui.Exec("update basic set test_n = 1, test_p = 5; insert into deprat (code, name) values (92, 'جلدية ت'); insert into patient (pcode, pname) values (9201, 'مريض د')")
+                   Ui.Exec("insert into dr_data (drcode, drname, dr_type, pers, pers2, salery, day_per) values (93, 'د. هاني', 0, 0, 0, 1000, 0), (96, 'د. عادل', 0, 0, 0, 300, 1)")
+                   Ui.Exec("insert into test_data (serial, pcode, rdate, price, r_type, drcode, done) values (9211, 9201, '2034-05-20 10:00', 50, 92, 93, 1), (9212, 9201, '2034-05-20 11:00', 50, 92, 93, 1), (9213, 9201, '2034-05-20 12:00', 50, 92, 93, 1), (9221, 9201, '2034-05-20 12:00', 40, 92, 96, 1), (9222, 9201, '2034-05-21 12:00', 40, 92, 96, 1)")
+                   Dim c = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                   Try
+                       F.MDIParent1.Show()
+                       F.MDIParent1.DoctorReportToolStripMenuItem.PerformClick()
+                       Dim d = F.doc_rep
+                       d.D1.Value = New Date(2034, 5, 20)
+                       d.D2.Value = New Date(2034, 5, 21)
+                       Assert.Equal({"93|د. هاني|ممارس|3|150|1000|10| | | | |", "96|د. عادل|ممارس|2|80| | | | |2|600|"}, grid(d.Dg3).OrderBy(Function(x) x).ToArray())
+                       d.Close()
+                       F.MDIParent1.Close()
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = c
+                   End Try
+                   Ui.Exec("update basic set test_n = null, test_p = null")
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Clinc_report_totals_done_visits_by_clinic_and_filters_one()
         Ui.Run(Sub()
                    Ui.Login()
@@ -175,6 +236,10 @@ Public Class ReportsTests
                    Assert.Equal({"|قلب ت||2|220|", "|صدر ت||1|90|", "|الاجمالي||3|310|"}, grid(c.Dg3).OrderBy(Function(x) x.Contains("الاجمالي")).ThenBy(Function(x) x.Contains("صدر")).ToArray())
                    c.ComboBox5.SelectedIndex = c.ComboBox5.FindStringExact("صدر ت")
                    Assert.Equal({"|صدر ت||1|90|", "|الاجمالي||1|90|"}, grid(c.Dg3))
+                   ' Typed text that names no clinic lists nothing.
+                   c.ComboBox5.SelectedIndex = -1
+                   c.ComboBox5.Text = "عيون"
+                   Assert.Equal({"|الاجمالي||0|0|"}, grid(c.Dg3))
                    c.Close()
                    F.MDIParent1.Close()
                End Sub)

@@ -109,10 +109,10 @@ Public Class clinc_report
         ' visits only.
         str1 = " And (rdate >='" & Format(D1.Value.Date, "yyyy/MM/dd 00:00:00") & "' and rdate <= '" & Format(D2.Value.Date, "yyyy/MM/dd 23:59:59") & "' )"
 
-        ' An empty patient box means no patient filter. Otherwise Val turns the selected pcode
-        ' into a number.
+        ' An empty box means no filter. Otherwise Val turns the selected pcode into a number, and
+        ' text typed into a box that matches no item filters on code 0.
         If ComboBox2.Text <> "" Then str1 = str1 & " and test_data.pcode = " & Val(ComboBox2.SelectedValue)
-        If ComboBox5.Text <> "" Then str1 = str1 & " and test_data.r_type = " & GetItemData(ComboBox5, ComboBox5.SelectedIndex)
+        If ComboBox5.Text <> "" Then str1 = str1 & " and test_data.r_type = " & If(ComboBox5.SelectedIndex = -1, 0, GetItemData(ComboBox5, ComboBox5.SelectedIndex))
 
 
         rs = New ADODB.Recordset

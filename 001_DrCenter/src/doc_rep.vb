@@ -141,20 +141,17 @@ Public Class doc_rep
 
         Dim cmd22 As String
         Dim rdd As Boolean
-        ' These conditions are appended after GROUP BY, so they form a HAVING clause. rdd records
-        ' that "Having" has already been written, so a second condition is joined with "and".
+        ' The doctor condition is appended after GROUP BY, so it forms a HAVING clause. The
+        ' department is not grouped, so its condition joins the WHERE conditions in ss_where.
+        ' Text typed into a box that matches no item filters on code 0.
         If ComboBox2.Text <> "" Then
-            cmd22 = " Having test_data.drcode = " & ComboBox2.SelectedValue
+            cmd22 = " Having test_data.drcode = " & Val(ComboBox2.SelectedValue)
             rdd = True
         End If
 
         If CheckBox1.Checked = False Then
             If ComboBox5.Text <> "" Then
-                If rdd = True Then
-                    cmd22 = cmd22 & " and test_data.r_type = " & GetItemData(ComboBox5, ComboBox5.SelectedIndex)
-                Else
-                    cmd22 = cmd22 & " Having test_data.r_type = " & GetItemData(ComboBox5, ComboBox5.SelectedIndex)
-                End If
+                ss_where = ss_where & " and test_data.r_type = " & If(ComboBox5.SelectedIndex = -1, 0, GetItemData(ComboBox5, ComboBox5.SelectedIndex))
             End If
         End If
 
@@ -197,7 +194,7 @@ Public Class doc_rep
                     Dg3.Rows(i).Cells(6).Value = calc_per(IIf(IsDBNull(ser.Fields("drcode").Value), 0, ser.Fields("drcode").Value))
                 Else
                     Dg3.Rows(i).Cells(9).Value = calc_per2(IIf(IsDBNull(ser.Fields("drcode").Value), 0, ser.Fields("drcode").Value))
-                    Dg3.Rows(i).Cells(10).Value = calc_per2(IIf(IsDBNull(ser.Fields("drcode").Value), 0, ser.Fields("drcode").Value)) * IIf(IsDBNull(ser.Fields("salery").Value), "", ser.Fields("salery").Value)
+                    Dg3.Rows(i).Cells(10).Value = calc_per2(IIf(IsDBNull(ser.Fields("drcode").Value), 0, ser.Fields("drcode").Value)) * IIf(IsDBNull(ser.Fields("salery").Value), 0, ser.Fields("salery").Value)
                 End If
             Else
                 Dg3.Rows(i).Cells(7).Value = ser.Fields("pp").Value
@@ -256,13 +253,17 @@ Public Class doc_rep
         t_per = IIf(IsDBNull(rdfin.Fields("test_p").Value), 0, rdfin.Fields("test_p").Value)
         rdfin.Close()
         ' Dates are compared by calendar day through convert(date, ...), so any time within D1 or
-        ' D2 counts.
-        Dim hh As String = " having (convert(date,test_data.rdate) >='" & D1.Value.Date & "' and convert(date,test_data.rdate) <= '" & D2.Value.Date & "' ) and test_data.drcode = " & xdr_c
-
-        rdfin.Open("SELECT  test_data.drcode,convert(date,test_data.rdate) ,COUNT(test_data.serial) AS Expr1 FROM test_data LEFT OUTER JOIN " & _
+        ' D2 counts. They go as parameters, D1 then D2, so the client's date format plays no part.
+        Dim hh As String = " having (convert(date,test_data.rdate) >= ? and convert(date,test_data.rdate) <= ? ) and test_data.drcode = " & xdr_c
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.CommandText = "SELECT  test_data.drcode,convert(date,test_data.rdate) ,COUNT(test_data.serial) AS Expr1 FROM test_data LEFT OUTER JOIN " & _
                       "deprat ON test_data.r_type = deprat.code LEFT OUTER JOIN " & _
                       "dr_data ON test_data.drcode = dr_data.drcode WHERE(test_data.done = 1) and test_data.drcode <> 0  and isnull(dr_data.dr_type,0) = 0 " & _
-                      " GROUP BY test_data.drcode,convert(date,test_data.rdate) " & hh, db)
+                      " GROUP BY test_data.drcode,convert(date,test_data.rdate) " & hh
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBDate, ADODB.ParameterDirectionEnum.adParamInput, 0, D1.Value.Date))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBDate, ADODB.ParameterDirectionEnum.adParamInput, 0, D2.Value.Date))
+        rdfin.Open(cmd)
         While rdfin.EOF = False
             If rdfin.Fields("expr1").Value > t_num Then
                 q = q + (rdfin.Fields("expr1").Value - t_num)
@@ -288,13 +289,18 @@ Public Class doc_rep
         t_num = IIf(IsDBNull(rdfin.Fields("test_n").Value), 0, rdfin.Fields("test_n").Value)
         t_per = IIf(IsDBNull(rdfin.Fields("test_p").Value), 0, rdfin.Fields("test_p").Value)
         rdfin.Close()
-        Dim hh As String = " having (convert(date,test_data.rdate) >='" & D1.Value.Date & "' and convert(date,test_data.rdate) <= '" & D2.Value.Date & "' ) and test_data.drcode = " & xdr_c & " and COUNT(test_data.serial) >=" & t_num
+        ' D1 and D2 go as parameters, as in calc_per.
+        Dim hh As String = " having (convert(date,test_data.rdate) >= ? and convert(date,test_data.rdate) <= ? ) and test_data.drcode = " & xdr_c & " and COUNT(test_data.serial) >=" & t_num
 
-
-        rdfin.Open("SELECT  test_data.drcode,convert(date,test_data.rdate) ,COUNT(test_data.serial) AS Expr1 FROM test_data LEFT OUTER JOIN " & _
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.CommandText = "SELECT  test_data.drcode,convert(date,test_data.rdate) ,COUNT(test_data.serial) AS Expr1 FROM test_data LEFT OUTER JOIN " & _
                       "deprat ON test_data.r_type = deprat.code LEFT OUTER JOIN " & _
                       "dr_data ON test_data.drcode = dr_data.drcode WHERE(test_data.done = 1) and test_data.drcode <> 0  and isnull(dr_data.dr_type,0) = 0 " & _
-                      " GROUP BY test_data.drcode,convert(date,test_data.rdate) " & hh, db)
+                      " GROUP BY test_data.drcode,convert(date,test_data.rdate) " & hh
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBDate, ADODB.ParameterDirectionEnum.adParamInput, 0, D1.Value.Date))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBDate, ADODB.ParameterDirectionEnum.adParamInput, 0, D2.Value.Date))
+        rdfin.Open(cmd)
         calc_per2 = rdfin.RecordCount
         rdfin.Close()
 

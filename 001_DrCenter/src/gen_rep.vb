@@ -384,8 +384,9 @@ Public Class gen_rep
                     rs0.Open("select * from shift where ( s_date >='" & xd1 & "' and s_date <='" & xd2 & "') order by s_date", db)
                     f1 = rs0.Fields("s_date").Value
                     rs0.Close()
-                    ' Ordered by e_date here, so MoveLast picks the row with the greatest e_date.
-                    rs0.open("select * from shift where ( s_date >='" & xd1 & "' and s_date <='" & xd2 & "') order by e_date", db)
+                    ' Ordered by e_date with open shifts (null e_date) last, so MoveLast picks an
+                    ' open shift, else the row with the greatest e_date.
+                    rs0.open("select * from shift where ( s_date >='" & xd1 & "' and s_date <='" & xd2 & "') order by case when e_date is null then 1 else 0 end, e_date", db)
                     rs0.MoveLast()
                     f2 = IIf(IsDBNull(rs0("e_date").Value), Now(), rs0("e_date").Value)
                     rs0.close()
@@ -430,9 +431,11 @@ Public Class gen_rep
                 End If
             End If
         Else
+            On Error Resume Next
             If DG2.Rows.Count > 0 Then
                 sql &= " and test_data.csh_code = " & Val(DG2.Rows(DG2.SelectedCells(0).RowIndex).Cells(5).Value.ToString)
             End If
+            On Error GoTo 0
         End If
 
         Dim rs As New Recordset
@@ -631,8 +634,12 @@ Public Class gen_rep
         Dim fld1 As String
         Dim rs As ADODB.Recordset
         Dim sql As String = " WHERE (rdate >='" & yd1 & "' and rdate <= '" & yd2 & "' ) and stat = 1 "
-        If ComboBox2.Text <> "" Then
-            sql &= " and test_data.r_type = " & Val(Me.ComboBox2.SelectedValue)
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        ' The doctor filter of put_sd1's list, so the totals are those of the rows it shows.
+        If ComboBox5.Text <> "" Then
+            sql &= " and test_data.drcode = ?"
+            cmd.Parameters.Append(cmd.CreateParameter("drcode", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, Val(Me.ComboBox5.SelectedValue)))
         End If
         If Me.CheckBox2.Checked Then
             If Me.CheckBox1.Checked Then
@@ -643,13 +650,16 @@ Public Class gen_rep
                 End If
             End If
         Else
+            On Error Resume Next
             If DG2.Rows.Count > 0 Then
                 sql &= " and test_data.csh_code = " & Val(DG2.Rows(DG2.SelectedCells(0).RowIndex).Cells(5).Value.ToString)
             End If
+            On Error GoTo 0
         End If
         rs = New ADODB.Recordset
         ' Grouped by item code as well, so items sharing a name stay on separate rows.
-        rs.Open("SELECT SUM(srv_data.quan) AS Expr1, SUM(srv_data.quan * srv_data.price) AS Expr2, items.iname FROM srv_data LEFT OUTER JOIN items ON srv_data.icode = items.code LEFT OUTER JOIN test_data ON srv_data.serial = test_data.serial " & sql & " GROUP BY srv_data.icode, items.iname" & fld1, db)
+        cmd.CommandText = "SELECT SUM(srv_data.quan) AS Expr1, SUM(srv_data.quan * srv_data.price) AS Expr2, items.iname FROM srv_data LEFT OUTER JOIN items ON srv_data.icode = items.code LEFT OUTER JOIN test_data ON srv_data.serial = test_data.serial " & sql & " GROUP BY srv_data.icode, items.iname" & fld1
+        rs.Open(cmd)
         Dim i As Integer
         i = 0
         Dg4.DataSource = table7
@@ -750,8 +760,8 @@ Public Class gen_rep
             Exit Sub
         End If
         ' Excel automation can fail when the thread culture differs from Excel's language, so
-        ' en-US is used until the workbook is closed. An exception before the restore below leaves
-        ' en-US set.
+        ' en-US is used until the workbook is closed. Finally restores it and quits Excel even when
+        ' deleting or saving the old file throws.
         Dim CultureInfo As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
         Dim mybook As Object = x1.Workbooks.Add
@@ -770,68 +780,71 @@ Public Class gen_rep
         Else
             expth = exdir & "\sevice_report.xls"
         End If
-        ' The old file is deleted so SaveAs does not stop at Excel's overwrite prompt.
-        If Dir(expth) <> "" Then
-            Kill(expth)
-        End If
-        ' Saved empty first to fix the path; the Close below writes the data to it.
-        mybook.SaveAs(expth)
+        Try
+            ' The old file is deleted so SaveAs does not stop at Excel's overwrite prompt.
+            If Dir(expth) <> "" Then
+                Kill(expth)
+            End If
+            ' Saved empty first to fix the path; the Close below writes the data to it.
+            mybook.SaveAs(expth)
 
-        mysheet = mybook.Sheets.Add()
-        mysheet.Name = "General Report"
-        Dim i As Integer
+            mysheet = mybook.Sheets.Add()
+            mysheet.Name = "General Report"
+            Dim i As Integer
 
-        Dim j As Integer
-        Dim cell As Integer
-        i = 1
-        cell = 1
-        If RadioButton2.Checked Then
-            mysheet.Cells(i, 1) = "التاريخ"
-            mysheet.Cells(i, 2) = "اسم الخدمه / مستلوم"
-            mysheet.Cells(i, 3) = "الكميه"
-            mysheet.Cells(i, 4) = "السعر"
-            mysheet.Cells(i, 5) = "الاجمالي"
-            mysheet.Cells(i, 6) = "اسم المريض"
-            mysheet.Cells(i, 7) = "الخزينه"
-            ' Header goes in row 1, data from row 2. AllowUserToAddRows is False, so RowCount
-            ' includes no blank new-row line.
-            For i = 0 To DG6.RowCount - 1
-                cell = 1
+            Dim j As Integer
+            Dim cell As Integer
+            i = 1
+            cell = 1
+            If RadioButton2.Checked Then
+                mysheet.Cells(i, 1) = "التاريخ"
+                mysheet.Cells(i, 2) = "اسم الخدمه / مستلوم"
+                mysheet.Cells(i, 3) = "الكميه"
+                mysheet.Cells(i, 4) = "السعر"
+                mysheet.Cells(i, 5) = "الاجمالي"
+                mysheet.Cells(i, 6) = "اسم المريض"
+                mysheet.Cells(i, 7) = "الخزينه"
+                ' Header goes in row 1, data from row 2. AllowUserToAddRows is False, so RowCount
+                ' includes no blank new-row line.
+                For i = 0 To DG6.RowCount - 1
+                    cell = 1
 
-                For j = 0 To 6
-                    mysheet.Cells(i + 2, cell) = DG6.Rows(i).Cells(j).Value
-                    cell += 1
+                    For j = 0 To 6
+                        mysheet.Cells(i + 2, cell) = DG6.Rows(i).Cells(j).Value
+                        cell += 1
+                    Next
                 Next
-            Next
-        Else
-            mysheet.Cells(i, 1) = "التاريخ"
-            mysheet.Cells(i, 2) = "العياده"
-            mysheet.Cells(i, 3) = "القيمه"
-            mysheet.Cells(i, 4) = "اسم الطبيب"
-            mysheet.Cells(i, 5) = "اسم المريض"
-            mysheet.Cells(i, 6) = "الخزينه"
-            mysheet.Cells(i, 7) = "الوقت"
-            For i = 0 To Dg3.RowCount - 1
-                cell = 1
+            Else
+                mysheet.Cells(i, 1) = "التاريخ"
+                mysheet.Cells(i, 2) = "العياده"
+                mysheet.Cells(i, 3) = "القيمه"
+                mysheet.Cells(i, 4) = "اسم الطبيب"
+                mysheet.Cells(i, 5) = "اسم المريض"
+                mysheet.Cells(i, 6) = "الخزينه"
+                mysheet.Cells(i, 7) = "الوقت"
+                For i = 0 To Dg3.RowCount - 1
+                    cell = 1
 
-                ' Only columns 0-6 are copied, so the paid column is not exported.
-                For j = 0 To 6
-                    mysheet.Cells(i + 2, cell) = Dg3.Rows(i).Cells(j).Value
-                    cell += 1
+                    ' Only columns 0-6 are copied, so the paid column is not exported.
+                    For j = 0 To 6
+                        mysheet.Cells(i + 2, cell) = Dg3.Rows(i).Cells(j).Value
+                        cell += 1
+                    Next
                 Next
-            Next
 
-        End If
-
-
-        mybook.Close(SaveChanges:=True)
-        System.Threading.Thread.CurrentThread.CurrentCulture = CultureInfo
+            End If
 
 
-        x1.Quit()
-        releaseObject(mysheet)
-        releaseObject(mybook)
-        releaseObject(x1)
+            mybook.Close(SaveChanges:=True)
+        Finally
+            System.Threading.Thread.CurrentThread.CurrentCulture = CultureInfo
+
+
+            x1.Quit()
+            releaseObject(mysheet)
+            releaseObject(mybook)
+            releaseObject(x1)
+        End Try
 
 
         MsgBox("تم تصدير التقرير الي ملف " & expth)
