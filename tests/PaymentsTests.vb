@@ -70,6 +70,23 @@ Public Class PaymentsTests
     End Sub
 
     <Fact>
+    Public Sub A_receipt_is_saved_for_a_patient_numbered_above_32767()
+        Ui.Run(Sub()
+                   setup()
+                   Ui.Exec("insert into patient (pcode, pname) select g, 'Patient ' || g from generate_series(1, 32768) g where g <> 501")
+                   open_pay1("32768", False)
+                   F.MDIParent1.ToolStripButton5.PerformClick()
+                   F.pay2.RadioButton1.PerformClick()   ' a click on Patient loads the list again
+                   F.pay2.ComboBox4.Text = "Patient 32768"
+                   F.pay2.TextBox3.Text = "20"
+                   F.pay2.Button3.PerformClick()
+                   Assert.Equal("32768;0;0;1;20;3;1", payments(32768))
+                   F.pay1.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub A_company_receipt_is_saved_as_a_company_payment()
         Ui.Run(Sub()
                    setup()
@@ -120,6 +137,41 @@ Public Class PaymentsTests
                    Assert.Empty(Ui.Messages)
                    Assert.Equal("9501;95;2;it's corrected;2026-01-10", Ui.Scalar("select concat_ws(';', id, aml, ccode, note, p_date::date) from payment where pcode = 501"))
                    Assert.Equal("95.00", F.pay1.Dg2.Rows(0).Cells(2).Value)
+                   F.pay1.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_receipt_of_a_nameless_patient_opens_for_edit()
+        Ui.Run(Sub()
+                   setup()
+                   Ui.Exec("update patient set pname = null where pcode = 501;
+                            insert into payment (id, pcode, ccode, aml, p_date, pay_t, type, cat) values (9503, 501, 1, 70, '2026-01-10 09:00', 0, 0, 3)")
+                   open_pay1("501", False)
+                   F.pay1.Dg2.CurrentCell = F.pay1.Dg2.Rows(0).Cells(0)
+                   F.MDIParent1.ToolStripButton6.PerformClick()
+                   Assert.Equal("", F.pay2.ComboBox4.Text)
+                   Assert.Equal("70.00", F.pay2.TextBox3.Text)
+                   F.pay2.Close()
+                   F.pay1.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_receipt_for_a_name_not_in_the_list_is_not_saved()
+        Ui.Run(Sub()
+                   setup()
+                   open_pay1("501", False)
+                   F.MDIParent1.ToolStripButton5.PerformClick()
+                   F.pay2.RadioButton2.PerformClick()
+                   F.pay2.ComboBox4.Text = "Pay Compny"   ' typed, not picked from the list
+                   F.pay2.TextBox3.Text = "150"
+                   F.pay2.Button3.PerformClick()
+                   Assert.Equal({"ادخل اسم المريض/الشركة"}, Ui.Messages.ToArray())
+                   Assert.Equal("", payments(601))
+                   F.pay2.Close()
                    F.pay1.Close()
                    F.MDIParent1.Close()
                End Sub)
@@ -204,14 +256,15 @@ Public Class PaymentsTests
                    Ui.Exec("insert into company (ccode, cname, db) values (602, 'Statement Company', 5);
                             delete from test_data where cocode = 602;
                             insert into test_data (serial, pcode, cocode, date, price, pat_p, stat) values
-                              (9701, 501, 602, '" & d0 & " 10:00', 100, 30, 1), (9702, 501, 602, '" & d1 & " 10:00', 200, 50, 1);
+                              (9701, 501, 602, '" & d0 & " 10:00', 100, 30, 1), (9702, 501, 602, '" & d1 & " 10:00', 200, 50, 1),
+                              (9703, 501, 602, '" & d0 & " 11:00', 500, 0, 2), (9704, 501, 602, '" & d1 & " 11:00', 500, 0, 2);
                             insert into payment (id, pcode, ccode, aml, p_date, pay_t, type, cat) values (9701, 602, 1, 100, '" & d1 & " 12:00', 1, 0, 3)")
                    F.MDIParent1.CompanyReportToolStripMenuItem.PerformClick()
                    F.acc.RadioButton2.PerformClick()
                    F.acc.D1.Value = Today.AddDays(-30)
                    F.acc.D2.Value = Today
                    F.acc.TextBox1.Text = "602"
-                   ' Before the period: 5 opening + 100 - 30 that the patient paid.
+                   ' Before the period: 5 opening + 100 - 30 that the patient paid; cancelled visits are not charged.
                    Assert.EndsWith("مدين ب 75.00", F.acc.Label2.Text)
                    Assert.Equal(2, F.acc.dg2.RowCount)
                    Assert.Contains("| 150.00 |  | الرصيد مدين ب 225.00 |", cells(F.acc.dg2, 0))
@@ -286,6 +339,55 @@ Public Class PaymentsTests
                    Assert.Equal("Pay Patient", F.pay2.ComboBox4.Text)
                    Assert.Equal("0", F.pay2.TextBox3.Text)
                    F.pay2.Close()
+                   F.acc.TextBox1.Text = "Nobody"   ' nothing found: the button opens no receipt
+                   F.acc.Button1.PerformClick()
+                   Assert.False(Application.OpenForms.OfType(Of pay2)().Any())
+                   F.acc.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_statement_and_its_payment_keep_the_cents_of_large_amounts()
+        Ui.Run(Sub()
+                   setup()
+                   Ui.Exec("insert into patient (pcode, pname) values (502, 'Statement Patient');
+                            insert into test_data (serial, pcode, date, pat_p, stat) values (9901, 502, localtimestamp(0), 300000.15, 1)")
+                   F.MDIParent1.CompanyReportToolStripMenuItem.PerformClick()
+                   F.acc.TextBox1.Text = "502"
+                   Assert.Equal("الرصيد مدين ب 300000.15", F.acc.dg2.Rows(0).Cells(3).Value)
+                   F.acc.Button1.PerformClick()
+                   Assert.Equal("300000.15", F.pay2.TextBox3.Text)
+                   F.pay2.Close()
+                   F.acc.Close()
+                   F.MDIParent1.Close()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_statement_reads_its_dates_alike_on_a_day_first_workstation()
+        Ui.Run(Sub()
+                   setup()
+                   Ui.Exec("insert into patient (pcode, pname) values (502, 'Statement Patient');
+                            insert into test_data (serial, pcode, date, pat_p, stat) values (9901, 502, '2026-01-05 10:00', 40, 1), (9902, 502, '2026-01-20 18:00', 60, 1)")
+                   Dim c = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                   Try
+                       F.MDIParent1.CompanyReportToolStripMenuItem.PerformClick()
+                       F.acc.D1.Value = New Date(2026, 1, 13)
+                       F.acc.D2.Value = New Date(2026, 1, 20)
+                       F.acc.TextBox1.Text = "502"
+                       Assert.EndsWith("مدين ب 40.00", F.acc.Label2.Text)
+                       Assert.Equal(1, F.acc.dg2.RowCount)
+                       Assert.EndsWith("مدين ب 100.00", F.acc.Label3.Text)
+                       F.acc.Button1.PerformClick()
+                       F.pay2.D1.Value = New Date(2026, 1, 20, 19, 0, 0)
+                       F.pay2.Button3.PerformClick()
+                       Assert.Equal("2026-01-20 19:00:00", Ui.Scalar("select to_char(p_date, 'YYYY-MM-DD HH24:MI:SS') from payment where pcode = 502"))
+                       Assert.EndsWith(" = 0", F.acc.Label3.Text)
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = c
+                   End Try
                    F.acc.Close()
                    F.MDIParent1.Close()
                End Sub)

@@ -132,8 +132,8 @@ Public Class acc
         put_account()
     End Sub
     Sub put_account()
-        Dim xtot_db As Single = 0, xtot_cr As Single = 0
-        Dim xbal As Single
+        Dim xtot_db As Double = 0, xtot_cr As Double = 0
+        Dim xbal As Double
         Dim fdate As Date
         Dim tdate As Date
         Dim i As Integer
@@ -155,18 +155,22 @@ Public Class acc
         cmd.ActiveConnection = db
         cmd.Parameters.Append(cmd.CreateParameter("code", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString)))
         cmd.Parameters.Append(cmd.CreateParameter("fdate", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, fdate))
+        cmd.Parameters.Append(cmd.CreateParameter("tdate", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, tdate.Date.AddDays(1)))
         If pp = 0 Then
             r1.Open("select * from patient where pcode = " & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString), db)
             xtot_db = IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             xtot_cr = IIf(IsDBNull(r1.Fields("cr").Value), 0, r1.Fields("cr").Value)
             r1.Close()
-            r1.Open("select sum(pat_p+isnull(tot_serv,0)) as db from test_data where stat <> 2 and  pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            cmd.CommandText = "select sum(pat_p+isnull(tot_serv,0)) as db from test_data where stat <> 2 and  pcode = ? and date < ?"
+            r1.Open(cmd)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
-            r1.Open("select sum(prs_pat) as db from skin where pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            cmd.CommandText = "select sum(prs_pat) as db from skin where pcode = ? and date < ?"
+            r1.Open(cmd)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
-            r1.Open("select sum(prs_pat) as db from blasma where pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            cmd.CommandText = "select sum(prs_pat) as db from blasma where pcode = ? and date < ?"
+            r1.Open(cmd)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
             cmd.CommandText = "select sum(prs_pat) as db from (select pcode, date, prs_pat from blood where type = 1 union all select pcode, date, prs_pat from subcut union all select pcode, date, prs_pat from subling) x where pcode = ? and date < ?"
@@ -178,19 +182,24 @@ Public Class acc
             xtot_db = IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             xtot_cr = IIf(IsDBNull(r1.Fields("cr").Value), 0, r1.Fields("cr").Value)
             r1.Close()
-            r1.Open("select sum(price-isnull(pat_p,0)) as db from test_data where  cocode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            cmd.CommandText = "select sum(price-isnull(pat_p,0)) as db from test_data where stat <> 2 and cocode = ? and date < ?"
+            r1.Open(cmd)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
-            r1.Open("select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from skin where cocode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            cmd.CommandText = "select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from skin where cocode = ? and date < ?"
+            r1.Open(cmd)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
-            r1.Open("select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from blasma where cocode  =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            cmd.CommandText = "select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from blasma where cocode = ? and date < ?"
+            r1.Open(cmd)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
-            r1.Open("select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from subcut where cocode  =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            cmd.CommandText = "select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from subcut where cocode = ? and date < ?"
+            r1.Open(cmd)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
-            r1.Open("select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from subling where cocode  =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and date <'" & fdate & "'", db)
+            cmd.CommandText = "select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from subling where cocode = ? and date < ?"
+            r1.Open(cmd)
             xtot_db += IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             r1.Close()
             cmd.CommandText = "select sum((price*(100- isnull(disc,0))/100)-isnull(prs_pat,0)) as db from blood where type = 1 and cocode = ? and date < ?"
@@ -199,11 +208,13 @@ Public Class acc
             r1.Close()
         End If
 
-        r1.Open("select sum(aml) as cr from payment where isnull(type,0) = 0 and pay_t = " & pp & " and pcode=" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and P_date <'" & fdate & "'", db)
+        cmd.CommandText = "select sum(aml) as cr from payment where isnull(type,0) = 0 and pay_t = " & pp & " and pcode = ? and P_date < ?"
+        r1.Open(cmd)
         xtot_cr += IIf(IsDBNull(r1.Fields("cr").Value), 0, r1.Fields("cr").Value)
         r1.Close()
 
-        r1.Open("select sum(aml) as cr from payment where isnull(type,0) = 1 and pay_t = " & pp & " and pcode=" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and P_date <'" & fdate & "'", db)
+        cmd.CommandText = "select sum(aml) as cr from payment where isnull(type,0) = 1 and pay_t = " & pp & " and pcode = ? and P_date < ?"
+        r1.Open(cmd)
         xtot_cr -= IIf(IsDBNull(r1.Fields("cr").Value), 0, r1.Fields("cr").Value)
         r1.Close()
 
@@ -230,23 +241,39 @@ Public Class acc
       
         db.Execute("delete from tmp_acc1")
         If pp = 0 Then
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,type) select date,pat_p+isnull(tot_serv,0),ltrim(name) + ' مسلسل : ' + ltrim(str(serial)) ,0 from  test_data LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code where stat <> 2 and pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (date >='" & fdate & "' and date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,type) select date,prs_pat,'Skin Test Serial ' + ltrim(str(serial)) ,0 from skin where  pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (date >='" & fdate & "' and date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,type) select date,prs_pat,'Blasma sessions Serial ' + ltrim(str(ser)) ,0 from blasma  where  pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (date >='" & fdate & "' and date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,type) select date,prs_pat,'Blood Test Serial ' + ltrim(str(serial)) ,0 from blood  where type = 1 and pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (date >='" & fdate & "' and date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,type) select date,prs_pat,'Subcutaneous Serial ' + ltrim(str(ser)) ,0 from subcut  where  pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (date >='" & fdate & "' and date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,type) select date,prs_pat,'Sublingual Test Serial ' + ltrim(str(ser)) ,0 from subling  where  pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (date >='" & fdate & "' and date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,cr,note1,note2,type) select P_date,aml,'مدفوعات ايصال رقم : ' + ltrim(str(Id)),note,1 from payment where isnull(type,0) = 0 and pay_t = 0 and pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (p_date >='" & fdate & "' and p_date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,note2,type) select P_date,aml,'مرتجع ايصال رقم : ' + ltrim(str(Id)),note,1 from payment where isnull(type,0) = 1 and pay_t = 0 and pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (p_date >='" & fdate & "' and p_date <='" & tdate & "')")
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,pat_p+isnull(tot_serv,0),ltrim(name) + ' مسلسل : ' + ltrim(str(serial)) ,0 from  test_data LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code where stat <> 2 and pcode = ? and (date >= ? and date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,prs_pat,'Skin Test Serial ' + ltrim(str(serial)) ,0 from skin where  pcode = ? and (date >= ? and date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,prs_pat,'Blasma sessions Serial ' + ltrim(str(ser)) ,0 from blasma  where  pcode = ? and (date >= ? and date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,prs_pat,'Blood Test Serial ' + ltrim(str(serial)) ,0 from blood  where type = 1 and pcode = ? and (date >= ? and date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,prs_pat,'Subcutaneous Serial ' + ltrim(str(ser)) ,0 from subcut  where  pcode = ? and (date >= ? and date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,prs_pat,'Sublingual Test Serial ' + ltrim(str(ser)) ,0 from subling  where  pcode = ? and (date >= ? and date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,cr,note1,note2,type) select P_date,aml,'مدفوعات ايصال رقم : ' + ltrim(str(Id)),note,1 from payment where isnull(type,0) = 0 and pay_t = 0 and pcode = ? and (p_date >= ? and p_date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,note2,type) select P_date,aml,'مرتجع ايصال رقم : ' + ltrim(str(Id)),note,1 from payment where isnull(type,0) = 1 and pay_t = 0 and pcode = ? and (p_date >= ? and p_date < ?)"
+            cmd.Execute()
         Else
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,type) select date,price-isnull(pat_p,0),ltrim(name) + ' مسلسل : ' + ltrim(str(serial)) ,0 from test_data LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code where cocode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (date >='" & fdate & "' and date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,type) select date,(price*(100- isnull(disc,0))/100)-isnull(prs_pat,0),'Skin Test Serial ' + ltrim(str(serial)) ,0 from skin where  cocode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (date >='" & fdate & "' and date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,type) select date,(price*(100- isnull(disc,0))/100)-isnull(prs_pat,0),'Blasma sessions Serial ' + ltrim(str(ser)) ,0 from blasma  where  cocode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (date >='" & fdate & "' and date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,type) select date,(price*(100- isnull(disc,0))/100)-isnull(prs_pat,0),'Blood Test Serial ' + ltrim(str(serial)) ,0 from blood  where  type = 1 and cocode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (date >='" & fdate & "' and date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,type) select date,(price*(100- isnull(disc,0))/100)-isnull(prs_pat,0),'Sublingual Serial ' + ltrim(str(ser)) ,0 from subling  where  cocode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (date >='" & fdate & "' and date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,type) select date,(price*(100- isnull(disc,0))/100)-isnull(prs_pat,0),'Subcutaneous Serial ' + ltrim(str(ser)) ,0 from subcut  where  cocode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (date >='" & fdate & "' and date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,cr,note1,note2,type) select P_date,aml,'مدفوعات رقم :' + ltrim(str(Id)),note,1 from payment where isnull(type,0) = 0 and pay_t = 1 and pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (p_date >='" & fdate & "' and p_date <='" & tdate & "')")
-            db.Execute("Insert Into tmp_acc1 (adate,db,note1,note2,type) select P_date,aml,'مرتجع رقم : ' + ltrim(str(Id)),note,1 from payment where isnull(type,0) = 1 and pay_t = 1 and pcode =" & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString) & " and (p_date >='" & fdate & "' and p_date <='" & tdate & "')")
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,price-isnull(pat_p,0),ltrim(name) + ' مسلسل : ' + ltrim(str(serial)) ,0 from test_data LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code where stat <> 2 and cocode = ? and (date >= ? and date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,(price*(100- isnull(disc,0))/100)-isnull(prs_pat,0),'Skin Test Serial ' + ltrim(str(serial)) ,0 from skin where  cocode = ? and (date >= ? and date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,(price*(100- isnull(disc,0))/100)-isnull(prs_pat,0),'Blasma sessions Serial ' + ltrim(str(ser)) ,0 from blasma  where  cocode = ? and (date >= ? and date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,(price*(100- isnull(disc,0))/100)-isnull(prs_pat,0),'Blood Test Serial ' + ltrim(str(serial)) ,0 from blood  where  type = 1 and cocode = ? and (date >= ? and date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,(price*(100- isnull(disc,0))/100)-isnull(prs_pat,0),'Sublingual Serial ' + ltrim(str(ser)) ,0 from subling  where  cocode = ? and (date >= ? and date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,(price*(100- isnull(disc,0))/100)-isnull(prs_pat,0),'Subcutaneous Serial ' + ltrim(str(ser)) ,0 from subcut  where  cocode = ? and (date >= ? and date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,cr,note1,note2,type) select P_date,aml,'مدفوعات رقم :' + ltrim(str(Id)),note,1 from payment where isnull(type,0) = 0 and pay_t = 1 and pcode = ? and (p_date >= ? and p_date < ?)"
+            cmd.Execute()
+            cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,note2,type) select P_date,aml,'مرتجع رقم : ' + ltrim(str(Id)),note,1 from payment where isnull(type,0) = 1 and pay_t = 1 and pcode = ? and (p_date >= ? and p_date < ?)"
+            cmd.Execute()
         End If
         r1.Open("select * from tmp_acc1 order by adate", db)
         i = 0
@@ -316,6 +343,7 @@ Public Class acc
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+        If Dg3.SelectedCells.Count = 0 Then Exit Sub
         pay2.xnew_ = True
 
 

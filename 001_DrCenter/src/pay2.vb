@@ -8,7 +8,7 @@ Public Class pay2
     ''' </summary>
     Public xid As Long, xnew_ As Boolean, xpat_com As Short
     Public xp_name As String
-    Public xaml As Single = 0
+    Public xaml As Double = 0
     Dim r2, r1, r3 As Recordset
     Dim xopen As Short
     Dim xan_ser As Long
@@ -135,7 +135,7 @@ Public Class pay2
             TextBox1.Text = r1.Fields("id").Value
             ' pay_t 1 marks a company receipt, so Expr1 (the company name) is shown. Any other
             ' value shows Expr2 (the patient name).
-            ComboBox4.Text = Trim(IIf(r1.Fields("pay_t").Value = 1, r1.Fields("expr1").Value, r1.Fields("expr2").Value))
+            ComboBox4.Text = Trim(IIf(r1.Fields("pay_t").Value = 1, r1.Fields("expr1").Value, r1.Fields("expr2").Value) & "")
             ComboBox2.Text = Trim(IIf(IsDBNull(r1.Fields("expr3").Value), "", r1.Fields("expr3").Value))
             ' Setting SelectedValue after Text makes the cash box code, not the typed name, decide
             ' the selection.
@@ -160,7 +160,7 @@ Public Class pay2
     ''' kind and the selection is cleared, so a name must be picked again.
     ''' </summary>
     Private Sub RadioButton1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton1.Click, RadioButton2.Click
-        Dim xc As Short
+        Dim xc As Long
 
         If RadioButton1.Checked = True Then
             r2.Open("select * from patient ", db)
@@ -197,9 +197,9 @@ Public Class pay2
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim xcashier As Short, xnm As Short
+        Dim xcashier As Short, xnm As Integer
         Dim xpay_t As Byte, xtype As Byte
-        If ComboBox4.Text = "" Then
+        If ComboBox4.Text = "" OrElse ComboBox4.SelectedIndex = -1 Then
             MsgBox("ادخل اسم المريض/الشركة", , xapp)
             ComboBox4.Focus()
             Return
@@ -237,13 +237,18 @@ Public Class pay2
         ' in the type column.
         xtype = IIf(RadioButton1.Checked = True, 0, 1)
         xpay_t = IIf(RadioButton3.Checked = True, 0, 1)
+        Dim cm As New SqlClient.SqlCommand("", cnn)
+        cm.Parameters.AddWithValue("@p_date", D1.Value)
         If xnew_ = True Then
             ' cat is always 3, and time_ is saved as a 24-hour "HH:mm" value, for example "14:05".
             ' Single quotes in the note are doubled.
-            db.Execute("insert Into payment (id,aml,ccode,pcode,p_date,note,pay_t,type,cat,user_,time_) select " & Val(TextBox1.Text) & "," & Val(TextBox3.Text) & "," & xcashier & "," & xnm & ",'" & D1.Value.ToString & "','" & Replace(TextBox4.Text, "'", "''") & "'," & xtype & "," & xpay_t & ",3," & xuser_code & ",'" & Format(Now, "HH:mm") & "'")
+            cm.CommandText = "insert Into payment (id,aml,ccode,pcode,p_date,note,pay_t,type,cat,user_,time_) select " & Val(TextBox1.Text) & "," & Val(TextBox3.Text) & "," & xcashier & "," & xnm & ",@p_date,'" & Replace(TextBox4.Text, "'", "''") & "'," & xtype & "," & xpay_t & ",3," & xuser_code & ",'" & Format(Now, "HH:mm") & "'"
         Else
-            db.Execute("Update payment set an_serial = " & xan_ser & ",aml =" & Val(TextBox3.Text) & ", ccode = " & xcashier & ", pcode = " & xnm & ",p_date= '" & D1.Value.ToString & "',note='" & Replace(TextBox4.Text, "'", "''") & "',pay_t = " & xtype & ",type = " & xpay_t & ",user_=" & xuser_code & " where  id=" & xid)
+            cm.CommandText = "Update payment set an_serial = " & xan_ser & ",aml =" & Val(TextBox3.Text) & ", ccode = " & xcashier & ", pcode = " & xnm & ",p_date= @p_date,note='" & Replace(TextBox4.Text, "'", "''") & "',pay_t = " & xtype & ",type = " & xpay_t & ",user_=" & xuser_code & " where  id=" & xid
         End If
+        cnn.Open()
+        cm.ExecuteNonQuery()
+        cnn.Close()
         Me.Close()
         ' The form closes first, then the list that opened it (pay1 when xplc is 0, otherwise acc)
         ' is refreshed.
