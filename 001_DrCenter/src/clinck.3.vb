@@ -62,7 +62,7 @@ Partial Public Class clinck
         Dim cmd As New Command
         cmd.ActiveConnection = db
         cmd.CommandText = "Update test_data set done = " & IIf(CheckBox2.Checked = False, 1, 0) & ", hng = " & IIf(CheckBox2.Checked = False, 0, 1) & " , tdate = ? where serial = " & xr_ser
-        cmd.Parameters.Append(cmd.CreateParameter("tdate", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, Date1.Value))
+        cmd.Parameters.Append(cmd.CreateParameter("tdate", DataTypeEnum.adDBTimeStamp, ParameterDirectionEnum.adParamInput, 0, Date1.Value))
         cmd.Execute()
 
         ' Doctor, doctor percentage and visit number are written to the test row only on the first

@@ -86,11 +86,11 @@ Public Class f_c_rep
                 r1.Close()
             End If
         End If
-        ' The two dates are the parameters of every query below, in a form read the same in any culture.
+        ' The two dates are the parameters of every query below, so they read the same in any culture.
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
-        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, xd1.ToString("s")))
-        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, xd2.ToString("s")))
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xd1))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xd2))
         det1 = " Where  (p_date >=? and p_date <=?) "
         tex = " Where (expdate >=? and expdate <=?) "
         tew = " Where  (cdate >=? and cdate <=?) "
@@ -235,8 +235,8 @@ Public Class f_c_rep
         ' it ends.
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
-        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, xd1.ToString("s")))
-        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, xd2.ToString("s")))
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xd1))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xd2))
         cmd.CommandText = "select * from shift where  cash_no = " & xcash_no & " and ( s_date >=? and s_date <=?)"
         r2.Open(cmd)
         With F2

@@ -201,11 +201,11 @@ Public Class shift1
         Dim xs_date1, xe_date1 As Date
         xs_date1 = xs_date
         xe_date1 = xe_date
-        ' The two dates are the parameters of the three queries below, in a form read the same in any culture.
+        ' The two dates are the parameters of the three queries below, so they read the same in any culture.
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
-        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, xs_date1.ToString("s")))
-        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, xe_date1.ToString("s")))
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xs_date1))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xe_date1))
 
         ' Payments are rows where type is null or 0. The left joins keep payments with no matching
         ' test or department, which then group under a null name. The vbTab only separates the

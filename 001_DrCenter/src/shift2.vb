@@ -161,11 +161,11 @@ Public Class shift2
 
         dxs_date = xs_date
         dxe_date = xe_date
-        ' The two dates are the parameters of the three queries below, in a form read the same in any culture.
+        ' The two dates are the parameters of the three queries below, so they read the same in any culture.
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
-        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, dxs_date.ToString("s")))
-        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, dxe_date.ToString("s")))
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, dxs_date))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, dxe_date))
 
         ' The vbTab is the only whitespace between the cash number and "and". Removing it joins
         ' them into invalid SQL.

@@ -50,17 +50,17 @@ Public Class shift3
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        ' The worker and the times are parameters: no worker chosen saves none, and the times are in a form
-        ' read the same in any culture.
+        ' The worker and the times are parameters: no worker chosen saves none, and the times read the
+        ' same in any culture.
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
         cmd.Parameters.Append(cmd.CreateParameter("man_", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, IIf(ComboBox2.SelectedValue Is Nothing, DBNull.Value, ComboBox2.SelectedValue)))
-        cmd.Parameters.Append(cmd.CreateParameter("s_date", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, D2.Value.ToString("s")))
+        cmd.Parameters.Append(cmd.CreateParameter("s_date", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, D2.Value))
         If D3.Enabled = False Then
             cmd.CommandText = "Update shift set  man_ = ?,s_date =? where scode = " & Val(TextBox1.Text) & " and cash_no = " & xcash_no
         Else
             cmd.CommandText = "Update shift set  man_ = ?,s_date =? ,e_date=?  where scode = " & TextBox1.Text & " and cash_no = " & xcash_no
-            cmd.Parameters.Append(cmd.CreateParameter("e_date", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, D3.Value.ToString("s")))
+            cmd.Parameters.Append(cmd.CreateParameter("e_date", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, D3.Value))
         End If
         cmd.Execute()
 
@@ -70,12 +70,12 @@ Public Class shift3
         cmd = New ADODB.Command
         cmd.ActiveConnection = db
         cmd.CommandText = "Update shift set e_date =? where scode = " & Val(TextBox1.Text) - 1 & " and cash_no = " & xcash_no
-        cmd.Parameters.Append(cmd.CreateParameter("e_date", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, D2.Value.ToString("s")))
+        cmd.Parameters.Append(cmd.CreateParameter("e_date", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, D2.Value))
         cmd.Execute()
         cmd = New ADODB.Command
         cmd.ActiveConnection = db
         cmd.CommandText = "Update shift set s_date =? where scode = " & Val(TextBox1.Text) + 1 & " and cash_no = " & xcash_no
-        cmd.Parameters.Append(cmd.CreateParameter("s_date", ADODB.DataTypeEnum.adVarWChar, ADODB.ParameterDirectionEnum.adParamInput, 19, D3.Value.ToString("s")))
+        cmd.Parameters.Append(cmd.CreateParameter("s_date", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, D3.Value))
         cmd.Execute()
 
 
