@@ -93,7 +93,7 @@ Public Class SessionTests
                End Sub)
     End Sub
 
-    <Theory, InlineData("subcut"), InlineData("blasma")>
+    <Theory, InlineData("subling"), InlineData("subcut"), InlineData("blasma")>
     Public Sub A_day_first_culture_lists_the_same_dates(ByVal k As String)
         Ui.Run(Sub()
                    setup(k, "insert into " & k & " (ser, pcode, date, type) values (1, 9101, '2024-01-10', '1'), (2, 9102, '2024-01-20', '2')")

@@ -89,7 +89,7 @@ Public Class subling1
         myd1 = D1.Value.ToString
         myd2 = D2.Value.ToString
         Dim x As Integer = 0
-        Dim sql As String = " where ( date >='" & D1.Value.Date & "' and date <='" & D2.Value.Date & "')"
+        Dim sql As String = " where ( date >= ? and date <= ?)"
 
 
         Dim type As Short
@@ -121,7 +121,12 @@ Public Class subling1
         r1 = New Recordset
         ' Outer joins keep test records that have no matching patient or conc row; pname and vln
         ' are then null in those rows.
-        r1.Open("SELECT subling.*, conc.vln, patient.pname  FROM subling LEFT OUTER JOIN patient ON subling.pcode = patient.pcode LEFT OUTER JOIN conc ON subling.type = conc.vlc " & sql, db)
+        Dim cmd As New Command
+        cmd.ActiveConnection = db
+        cmd.CommandText = "SELECT subling.*, conc.vln, patient.pname  FROM subling LEFT OUTER JOIN patient ON subling.pcode = patient.pcode LEFT OUTER JOIN conc ON subling.type = conc.vlc " & sql
+        cmd.Parameters.Append(cmd.CreateParameter("d1", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, D1.Value.Date))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, D2.Value.Date))
+        r1.Open(cmd)
         x = 0
         ' Rows are cleared first so x, which starts at 0, indexes the row just added.
         Dg3.Rows.Clear()
