@@ -781,69 +781,69 @@ Public Class gen_rep
             expth = exdir & "\sevice_report.xls"
         End If
         Try
-            ' The old file is deleted so SaveAs does not stop at Excel's overwrite prompt.
-            If Dir(expth) <> "" Then
-                Kill(expth)
-            End If
-            ' Saved empty first to fix the path; the Close below writes the data to it.
-            mybook.SaveAs(expth)
+        ' The old file is deleted so SaveAs does not stop at Excel's overwrite prompt.
+        If Dir(expth) <> "" Then
+            Kill(expth)
+        End If
+        ' Saved empty first to fix the path; the Close below writes the data to it.
+        mybook.SaveAs(expth)
 
-            mysheet = mybook.Sheets.Add()
-            mysheet.Name = "General Report"
-            Dim i As Integer
+        mysheet = mybook.Sheets.Add()
+        mysheet.Name = "General Report"
+        Dim i As Integer
 
-            Dim j As Integer
-            Dim cell As Integer
-            i = 1
-            cell = 1
-            If RadioButton2.Checked Then
-                mysheet.Cells(i, 1) = "التاريخ"
-                mysheet.Cells(i, 2) = "اسم الخدمه / مستلوم"
-                mysheet.Cells(i, 3) = "الكميه"
-                mysheet.Cells(i, 4) = "السعر"
-                mysheet.Cells(i, 5) = "الاجمالي"
-                mysheet.Cells(i, 6) = "اسم المريض"
-                mysheet.Cells(i, 7) = "الخزينه"
-                ' Header goes in row 1, data from row 2. AllowUserToAddRows is False, so RowCount
-                ' includes no blank new-row line.
-                For i = 0 To DG6.RowCount - 1
-                    cell = 1
+        Dim j As Integer
+        Dim cell As Integer
+        i = 1
+        cell = 1
+        If RadioButton2.Checked Then
+            mysheet.Cells(i, 1) = "التاريخ"
+            mysheet.Cells(i, 2) = "اسم الخدمه / مستلوم"
+            mysheet.Cells(i, 3) = "الكميه"
+            mysheet.Cells(i, 4) = "السعر"
+            mysheet.Cells(i, 5) = "الاجمالي"
+            mysheet.Cells(i, 6) = "اسم المريض"
+            mysheet.Cells(i, 7) = "الخزينه"
+            ' Header goes in row 1, data from row 2. AllowUserToAddRows is False, so RowCount
+            ' includes no blank new-row line.
+            For i = 0 To DG6.RowCount - 1
+                cell = 1
 
-                    For j = 0 To 6
-                        mysheet.Cells(i + 2, cell) = DG6.Rows(i).Cells(j).Value
-                        cell += 1
-                    Next
+                For j = 0 To 6
+                    mysheet.Cells(i + 2, cell) = DG6.Rows(i).Cells(j).Value
+                    cell += 1
                 Next
-            Else
-                mysheet.Cells(i, 1) = "التاريخ"
-                mysheet.Cells(i, 2) = "العياده"
-                mysheet.Cells(i, 3) = "القيمه"
-                mysheet.Cells(i, 4) = "اسم الطبيب"
-                mysheet.Cells(i, 5) = "اسم المريض"
-                mysheet.Cells(i, 6) = "الخزينه"
-                mysheet.Cells(i, 7) = "الوقت"
-                For i = 0 To Dg3.RowCount - 1
-                    cell = 1
+            Next
+        Else
+            mysheet.Cells(i, 1) = "التاريخ"
+            mysheet.Cells(i, 2) = "العياده"
+            mysheet.Cells(i, 3) = "القيمه"
+            mysheet.Cells(i, 4) = "اسم الطبيب"
+            mysheet.Cells(i, 5) = "اسم المريض"
+            mysheet.Cells(i, 6) = "الخزينه"
+            mysheet.Cells(i, 7) = "الوقت"
+            For i = 0 To Dg3.RowCount - 1
+                cell = 1
 
-                    ' Only columns 0-6 are copied, so the paid column is not exported.
-                    For j = 0 To 6
-                        mysheet.Cells(i + 2, cell) = Dg3.Rows(i).Cells(j).Value
-                        cell += 1
-                    Next
+                ' Only columns 0-6 are copied, so the paid column is not exported.
+                For j = 0 To 6
+                    mysheet.Cells(i + 2, cell) = Dg3.Rows(i).Cells(j).Value
+                    cell += 1
                 Next
+            Next
 
-            End If
+        End If
 
 
-            mybook.Close(SaveChanges:=True)
+        mybook.Close(SaveChanges:=True)
         Finally
-            System.Threading.Thread.CurrentThread.CurrentCulture = CultureInfo
+        System.Threading.Thread.CurrentThread.CurrentCulture = CultureInfo
 
 
-            x1.Quit()
-            releaseObject(mysheet)
-            releaseObject(mybook)
-            releaseObject(x1)
+        x1.Quit()
+        releaseObject(mysheet)
+        releaseObject(mybook)
+        releaseObject(x1)
         End Try
 
 
