@@ -146,6 +146,44 @@ Public Class ReportsTests
     End Sub
 
     <Fact>
+    Public Sub Gen_rep_lists_visits_and_services_by_dates_and_by_shift_in_a_day_first_culture()
+        Ui.Run(Sub()
+                   Ui.Login()
+                   Ui.Exec("insert into deprat (code, name) values (86, 'عظام ت'); insert into patient (pcode, pname) values (8601, 'مريض ع'); insert into cash1 (ccode, cname) values (86, 'خزينة ع'); insert into items (code, iname) values (86, 'جبس')")
+                   Ui.Exec("insert into shift (scode, cash_no, s_date, e_date) values (86, 86, '2033-06-14 09:00', '2033-06-14 12:00')")
+                   ' 8601 is on the 13th (no shift); 8602 is inside the 14th's shift, 8603 after it.
+                   Ui.Exec("insert into test_data (serial, pcode, rdate, price, stat, r_type, csh_code) values (8601, 8601, '2033-06-13 10:00', 40, 1, 86, 86), (8602, 8601, '2033-06-14 10:00', 60, 1, 86, 86), (8603, 8601, '2033-06-14 13:00', 90, 1, 86, 86)")
+                   Ui.Exec("insert into srv_data (icode, serial, price, quan) values (86, 8601, 5, 1), (86, 8602, 7, 2); insert into payment (an_serial, aml, p_date, ccode) values (8602, 60, '2033-06-14 10:05', 86)")
+                   Dim c = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                   Try
+                       F.MDIParent1.Show()
+                       F.MDIParent1.ClinicReportToolStripMenuItem.PerformClick()
+                       Dim g = F.gen_rep
+                       pump(500)
+                       Dim t = Format(New Date(2033, 6, 13, 10, 0, 0), "hh:mm tt")
+                       g.D2.Value = New Date(2033, 6, 13)
+                       g.D1.Value = New Date(2033, 6, 13)
+                       Assert.Equal({"2033/06/13|عظام ت|40.00||مريض ع|خزينة ع|" & t & "|", "|الاجمالي|40.00|||||"}, grid(g.Dg3))
+                       Assert.Equal({"عظام ت|1|40.00"}, grid(g.Dg4))
+                       ' The 14th: its shift's hours, read back from the shift list's cells.
+                       g.D2.Value = New Date(2033, 6, 14)
+                       g.D1.Value = New Date(2033, 6, 14)
+                       Assert.Equal(1, g.DG2.Rows.Count)
+                       Assert.Equal({"2033/06/14|عظام ت|60.00||مريض ع|خزينة ع|" & t & "|60", "|الاجمالي|60.00|||||"}, grid(g.Dg3))
+                       Assert.Equal({"عظام ت|1|60.00"}, grid(g.Dg4))
+                       g.RadioButton2.Checked = True
+                       Assert.Equal({"2033/06/14|جبس|2.00|7.00|14.00|مريض ع|خزينة ع", "|الاجمالي|||14.00||"}, grid(g.DG6))
+                       Assert.Equal({"جبس|2|14.00"}, grid(g.Dg4))
+                       g.Close()
+                       F.MDIParent1.Close()
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = c
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Doc_rep_shares_and_bonus_drill_down_to_days_and_print()
         Ui.Run(Sub()
                    Ui.Login()

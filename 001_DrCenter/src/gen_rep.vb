@@ -253,8 +253,9 @@ Public Class gen_rep
                 f2 = Format(D2.Value.Date, "yyyy/MM/dd 23:59:59")
             Else
                 ' Single selected shift. Errors are ignored here, so with no selected cell the
-                ' reads fail and f1 and f2 keep their default Date value. An empty end cell means
-                ' an open shift, and the period ends now.
+                ' reads fail, f1 keeps the earliest date the server holds and f2 becomes now. An
+                ' empty end cell means an open shift, and the period ends now.
+                f1 = #1/1/1753#
                 On Error Resume Next
                 f1 = DG2.Rows(DG2.SelectedCells(0).RowIndex).Cells(1).Value.ToString
                 If DG2.Rows(DG2.SelectedCells(0).RowIndex).Cells(2).Value.ToString = "" Then
@@ -265,13 +266,18 @@ Public Class gen_rep
                 On Error GoTo 0
             End If
         End If
-        ' f1 and f2 become SQL text through the thread culture's date format, so the server must
-        ' read that format. Rows with stat 2 are left out.
-        Dim sql As String = " where ( rdate >='" & f1 & "' and rdate <='" & f2 & "') and stat <> 2"
+        ' f1 and f2 are the parameters of the two queries below, so they read the same in any
+        ' culture. Rows with stat 2 are left out.
+        Dim sql As String = " where ( rdate >=? and rdate <=?) and stat <> 2"
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.Parameters.Append(cmd.CreateParameter("f1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, f1))
+        cmd.Parameters.Append(cmd.CreateParameter("f2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, f2))
         ' tmp_pay is emptied and refilled on each run. tot therefore holds only payments dated
         ' inside this period, summed per visit serial.
         db.Execute("delete from tmp_pay")
-        db.Execute("Insert Into tmp_pay (serial,tot) select an_serial,sum(aml) from payment where ( p_date >='" & f1 & "' and p_date <='" & f2 & "') group by an_serial ")
+        cmd.CommandText = "Insert Into tmp_pay (serial,tot) select an_serial,sum(aml) from payment where ( p_date >=? and p_date <=?) group by an_serial "
+        cmd.Execute()
 
         If ComboBox2.Text <> "" Then
             sql &= " and r_type = " & Val(Me.ComboBox2.SelectedValue)
@@ -300,7 +306,8 @@ Public Class gen_rep
         End If
 
         rs = New ADODB.Recordset
-        rs.Open("SELECT test_data.*,tmp_pay.tot,deprat.name as dname,drname, patient.pname AS pname,cname FROM  test_data LEFT OUTER JOIN tmp_pay ON test_data.serial = tmp_pay.serial LEFT OUTER JOIN dr_data ON test_data.drcode = dr_data.drcode LEFT OUTER JOIN cash1 ON test_data.csh_code = cash1.ccode LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code LEFT OUTER JOIN patient ON test_data.pcode = patient.pcode " & sql & " Order By rdate", db)
+        cmd.CommandText = "SELECT test_data.*,tmp_pay.tot,deprat.name as dname,drname, patient.pname AS pname,cname FROM  test_data LEFT OUTER JOIN tmp_pay ON test_data.serial = tmp_pay.serial LEFT OUTER JOIN dr_data ON test_data.drcode = dr_data.drcode LEFT OUTER JOIN cash1 ON test_data.csh_code = cash1.ccode LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code LEFT OUTER JOIN patient ON test_data.pcode = patient.pcode " & sql & " Order By rdate"
+        rs.Open(cmd)
         i = 0
         Dim rw As DataRow
         ' Single keeps about 7 significant digits. From 1,048,576 up the step is 0.125, so the
@@ -406,6 +413,7 @@ Public Class gen_rep
                 f1 = Format(D1.Value.Date, "yyyy/MM/dd 00:00:00")
                 f2 = Format(D2.Value.Date, "yyyy/MM/dd 23:59:59")
             Else
+                f1 = #1/1/1753#
                 On Error Resume Next
                 f1 = DG2.Rows(DG2.SelectedCells(0).RowIndex).Cells(1).Value.ToString
                 If DG2.Rows(DG2.SelectedCells(0).RowIndex).Cells(2).Value.ToString = "" Then
@@ -417,7 +425,11 @@ Public Class gen_rep
             End If
         End If
 
-        Dim sql As String = " where ( rdate >='" & f1 & "' and rdate <='" & f2 & "') and stat <> 2"
+        Dim sql As String = " where ( rdate >=? and rdate <=?) and stat <> 2"
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.Parameters.Append(cmd.CreateParameter("f1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, f1))
+        cmd.Parameters.Append(cmd.CreateParameter("f2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, f2))
 
         If ComboBox5.Text <> "" Then
             sql &= " and test_data.drcode = " & Val(Me.ComboBox5.SelectedValue)
@@ -440,7 +452,8 @@ Public Class gen_rep
 
         Dim rs As New Recordset
         ' Rows with a null d_ser sort as 1000, then by serial.
-        rs.Open("SELECT srv_data.*, test_data.rdate ,cash1.cname, items.iname, patient.pname FROM patient RIGHT OUTER JOIN test_data ON patient.pcode = test_data.pcode LEFT OUTER JOIN cash1 ON test_data.csh_code = cash1.ccode RIGHT OUTER JOIN srv_data LEFT OUTER JOIN items ON srv_data.icode = items.code ON test_data.serial = srv_data.serial " & sql & " Order By isnull(d_ser,1000),serial", db)
+        cmd.CommandText = "SELECT srv_data.*, test_data.rdate ,cash1.cname, items.iname, patient.pname FROM patient RIGHT OUTER JOIN test_data ON patient.pcode = test_data.pcode LEFT OUTER JOIN cash1 ON test_data.csh_code = cash1.ccode RIGHT OUTER JOIN srv_data LEFT OUTER JOIN items ON srv_data.icode = items.code ON test_data.serial = srv_data.serial " & sql & " Order By isnull(d_ser,1000),serial"
+        rs.Open(cmd)
         i = 0
         Dim rw As DataRow
         Dim sum As Single
@@ -561,10 +574,12 @@ Public Class gen_rep
     End Sub
     Sub put_d2(ByVal yd1 As DateTime, ByVal yd2 As DateTime)
         Dim rs As ADODB.Recordset
-        Dim sql As String = " WHERE (rdate >='" & yd1 & "' and rdate <= '" & yd2 & "' ) and stat <> 2 "
+        Dim sql As String = " WHERE (rdate >=? and rdate <= ? ) and stat <> 2 "
         Dim fld1 As String
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
+        cmd.Parameters.Append(cmd.CreateParameter("yd1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, yd1))
+        cmd.Parameters.Append(cmd.CreateParameter("yd2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, yd2))
         If ComboBox2.Text <> "" Then
             sql &= " and test_data.r_type = " & Val(Me.ComboBox2.SelectedValue)
         End If
@@ -633,9 +648,11 @@ Public Class gen_rep
     Sub put_sd2(ByVal yd1 As DateTime, ByVal yd2 As DateTime)
         Dim fld1 As String
         Dim rs As ADODB.Recordset
-        Dim sql As String = " WHERE (rdate >='" & yd1 & "' and rdate <= '" & yd2 & "' ) and stat = 1 "
+        Dim sql As String = " WHERE (rdate >=? and rdate <= ? ) and stat = 1 "
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
+        cmd.Parameters.Append(cmd.CreateParameter("yd1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, yd1))
+        cmd.Parameters.Append(cmd.CreateParameter("yd2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, yd2))
         ' The doctor filter of put_sd1's list, so the totals are those of the rows it shows.
         If ComboBox5.Text <> "" Then
             sql &= " and test_data.drcode = ?"
