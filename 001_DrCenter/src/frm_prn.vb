@@ -33,6 +33,11 @@ Public Class frm_prn
 
     End Sub
 
+    ' The report Load opened is closed with the form; the next Load opens a new one.
+    Private Sub frm_prn_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+        If TypeOf CrystalReportViewer1.ReportSource Is ReportDocument Then CType(CrystalReportViewer1.ReportSource, ReportDocument).Close()
+    End Sub
+
     ''' <summary>
     ''' Every case except 2 logs each table of its report on to the database named by xsqldata.
     ''' Cases 4 and 5 read their headings from the report1 form and case 6 from doc_rep, so that

@@ -49,6 +49,10 @@ Namespace CrystalDecisions.CrystalReports.Engine
         Public Sub Refresh()
         End Sub
 
+        ' Nothing is held open: no engine, no temporary file.
+        Public Sub Close()
+        End Sub
+
         ' Appends the report as one block of text to the print log.
         Public Sub PrintToPrinter(nCopies As Integer, collated As Boolean, startPageN As Integer, endPageN As Integer)
             Dim logPath = Environment.GetEnvironmentVariable("CRYSTAL_PRINT_LOG")
