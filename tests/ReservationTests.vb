@@ -64,6 +64,16 @@ Public Class ReservationTests
         Return F.reserv2
     End Function
 
+    ''' <summary>The older reservation form over reser1's list: reservation ser, or a new one when ser is 0.</summary>
+    Private Shared Function open_old(ByVal ser As Integer) As reserv
+        F.MDIParent1.ToolStripButton9.PerformClick()
+        F.reserv.xnew = (ser = 0)
+        F.reserv.xser = ser
+        F.reserv.MdiParent = F.MDIParent1
+        F.reserv.Show()
+        Return F.reserv
+    End Function
+
     Private Shared Sub close_all()
         If F.reserv2.Visible Then F.reserv2.Close()
         F.reser1.Close()
@@ -417,6 +427,8 @@ Public Class ReservationTests
                    Assert.Equal({"1", "2", "3"}, serials())
                    l.D1.Value = Today.AddDays(-3)
                    Assert.Equal({"1", "2", "3", "4"}, serials())
+                   l.ComboBox5.Text = "باط"                                ' typed, no clinic taken yet
+                   Assert.Equal({"1", "2", "3", "4"}, serials())
                    l.ComboBox5.Text = "باطنة"
                    Assert.Equal({"1", "2", "4"}, serials())
                    l.RadioButton2.Checked = True
@@ -424,6 +436,184 @@ Public Class ReservationTests
                    l.TextBox1.Text = "منير"
                    Assert.Equal({"2"}, serials())
                    Assert.Equal("تأكيد", l.Dg3(4, 0).Value)
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_list_in_English_shows_its_rows_and_marks_a_cancelled_one()
+        Ui.Run(Sub()
+                   setup()
+                   stored_reservation(150)
+                   Ui.Exec("update test_data set stat = 2")
+                   Module1.xar_en = 0
+                   Try
+                       F.MDIParent1.ToolStripButton9.PerformClick()
+                       Assert.Equal("7|إلغاء", F.reser1.Dg3(0, 0).Value & "|" & F.reser1.Dg3(4, 0).Value)
+                       Assert.Equal(Drawing.Color.Pink, F.reser1.Dg3.Rows(0).DefaultCellStyle.BackColor)
+                       close_all()
+                   Finally
+                       Module1.xar_en = 1
+                   End Try
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub Under_a_day_first_culture_the_list_and_a_save_read_the_20th_as_the_20th()
+        Ui.Run(Sub()
+                   setup()
+                   Ui.Exec("insert into test_data (serial, pcode, date, rdate, stat, r_type, csh_code, bed_no, pat_lev) values (1, 1, '2026-01-20', '2026-01-20 10:00', 0, 1, 1, 3, false)")
+                   Dim culture = Threading.Thread.CurrentThread.CurrentCulture
+                   Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+                   Try
+                       F.MDIParent1.ToolStripButton9.PerformClick()
+                       F.reser1.D1.Value = New Date(2026, 1, 20)
+                       F.reser1.D2.Value = New Date(2026, 1, 20)
+                       Assert.Equal({"1"}, Ui.Column(F.reser1.Dg3, 0))
+                       Dim r = open_new(0)
+                       r.TextBox1.Text = "1"
+                       handler(r, "TextBox1_Validated")
+                       r.d3.Value = New Date(2026, 1, 20, 11, 0, 0)
+                       r.TextBox19.Text = "3"
+                       handler(r, "TextBox19_Validated")
+                       r.RadioButton2.Checked = True
+                       cash("150")
+                       r.Button3.PerformClick()
+                       Assert.Equal({"هذا السرير محجوز لمريض اخر ", "يوجد حجز سابق لهذا العميل في نفس اليوم .. هل تريد الاستمرار؟"}, Ui.Messages.ToArray())
+                       Assert.Equal("2|311", Ui.Scalar("select concat_ws('|', serial, d_ser) from test_data where serial = 2"))
+                   Finally
+                       Threading.Thread.CurrentThread.CurrentCulture = culture
+                   End Try
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_clinic_and_a_doctor_typed_that_match_no_item_are_saved_without_codes_numbered_and_printed()
+        Dim log = IO.Path.GetTempFileName()
+        Environment.SetEnvironmentVariable("CRYSTAL_PRINT_LOG", log)
+        Dim drawer = IO.Directory.CreateDirectory(IO.Path.Combine(Environment.CurrentDirectory, "c:"))
+        Try
+            Ui.Run(Sub()
+                       setup()
+                       Ui.Exec("update basic set d_ser_w = 1")               ' a day numbering per clinic
+                       F.MDIParent1.ReservationToolStripMenuItem.PerformClick()
+                       F.MDIParent1.ToolStripButton5.PerformClick()
+                       Dim r = F.reserv2
+                       r.TextBox1.Text = "1"
+                       handler(r, "TextBox1_Validated")
+                       r.ComboBox5.Text = "عيادة خارجية"
+                       r.ComboBox6.Text = "طبيب زائر"
+                       r.TextBox9.Text = "100"
+                       handler(r, "TextBox9_Validated")
+                       r.RadioButton2.Checked = True
+                       cash("100")
+                       r.Button2.PerformClick()
+                       Assert.Equal("1|-1|0|311|100", Ui.Scalar("select concat_ws('|', serial, coalesce(r_type, -1), drcode, d_ser, payed) from test_data"))
+                       Assert.Equal("311", Ui.Scalar("select f10 from print1"))
+                       close_all()
+                   End Sub)
+        Finally
+            drawer.Delete(True)
+            Environment.SetEnvironmentVariable("CRYSTAL_PRINT_LOG", Nothing)
+            IO.File.Delete(log)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub A_new_patient_taken_back_is_refused_as_not_present_and_the_form_still_saves()
+        Ui.Run(Sub()
+                   setup()
+                   Dim r = open_new(0)
+                   r.CheckBox1.Checked = True
+                   r.TextBox2.Text = "سعيد محمود"
+                   r.CheckBox1.Checked = False                              ' code 2 stays: no such patient
+                   cash("150")
+                   r.Button3.PerformClick()
+                   Assert.Equal("Patients not present", Ui.Messages.Last())
+                   Assert.Equal(0L, Ui.Scalar("select count(*) from test_data"))
+                   r.CheckBox1.Checked = True
+                   r.TextBox2.Text = "سعيد محمود"
+                   cash("150")
+                   r.Button3.PerformClick()
+                   Assert.Equal("1|2|سعيد محمود", Ui.Scalar("select concat_ws('|', serial, test_data.pcode, pname) from test_data join patient on patient.pcode = test_data.pcode"))
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub A_service_added_after_one_was_removed_is_the_one_that_its_row_removes()
+        Ui.Run(Sub()
+                   setup()
+                   Dim r = open_new(0)
+                   r.TextBox21.Text = "قلب"
+                   r.Button5.PerformClick()
+                   r.TextBox21.Text = "سكر"
+                   r.Button5.PerformClick()
+                   r.Dg3.CurrentCell = r.Dg3(0, 0)
+                   r.Button6.PerformClick()
+                   r.TextBox21.Text = "قلب"
+                   r.Button5.PerformClick()
+                   r.Dg3.CurrentCell = r.Dg3(0, 1)
+                   r.Button6.PerformClick()
+                   Assert.Equal({"2"}, Ui.Column(r.Dg3, 0))
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_older_form_stays_open_with_what_was_entered_when_its_save_is_refused()
+        Ui.Run(Sub()
+                   setup()
+                   Dim r = open_old(0)
+                   r.d3.Value = New Date(2026, 1, 20, 22, 45, 0)
+                   Assert.Contains("10:45", r.d3.Text)
+                   r.TextBox14.Text = "100"
+                   r.ComboBox3.Text = ""
+                   r.Button3.PerformClick()
+                   Assert.Equal("ادخل الخزينة", Ui.Messages.Last())
+                   Assert.True(r.Visible)
+                   r.ComboBox3.Text = "خزينة 1"
+                   r.TextBox1.Text = "5"                                   ' no such patient
+                   r.Button3.PerformClick()
+                   Assert.Equal("Patients not present", Ui.Messages.Last())
+                   Assert.True(r.Visible)
+                   r.TextBox1.Text = "1"
+                   r.Button3.PerformClick()
+                   Assert.False(r.Visible)
+                   Assert.Equal("1|1|100|1", Ui.Scalar("select concat_ws('|', serial, pcode, payed, pay_id) from test_data"))
+                   Assert.Equal(100.0, Ui.Scalar("select aml from payment where id = 1"))
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_older_form_keeps_the_amount_paid_on_an_edit_and_re_saves_a_cancellation_without_a_second_refund()
+        Ui.Run(Sub()
+                   setup()
+                   stored_reservation(150)
+                   open_old(7).Button3.PerformClick()
+                   Assert.Equal(150.0, Ui.Scalar("select aml from payment where id = 1"))
+                   Ui.Exec("update test_data set stat = 2; insert into payment (id, an_serial, pay_t, ccode, pcode, aml, p_date, type, cat) values (2, 7, 0, 1, 1, 150, now(), 1, 2)")
+                   Dim r = open_old(7)
+                   Assert.True(r.RadioButton3.Checked)
+                   r.Button3.PerformClick()
+                   Assert.Equal("1=150=0|2=150=1", Ui.Scalar("select string_agg(concat_ws('=', id, aml, type), '|' order by id) from payment"))
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub The_older_form_cancels_with_no_cash_box_and_refunds_what_was_paid()
+        Ui.Run(Sub()
+                   setup()
+                   stored_reservation(150)
+                   Ui.Exec("update test_data set csh_code = null, payed = 0")  ' paid later, from the list
+                   Dim r = open_old(7)
+                   r.ComboBox3.SelectedIndex = -1                           ' no cash box
+                   r.RadioButton3.Checked = True
+                   r.Button3.PerformClick()
+                   Assert.Equal("2|150|0|1|2", Ui.Scalar("select concat_ws('|', id, aml, ccode, type, cat) from payment where id = 2"))
                    close_all()
                End Sub)
     End Sub

@@ -53,16 +53,16 @@ Public Class reser1
             RadioButton3.Text = "إلغــــاء حجــز"
         End If
         ' Column order matters, because put_data finds the State text at index 4. Only columns 0
-        ' to 7 get fonts, widths and headers here.
-        table.Columns.Add(IIf(xar_en = 1, "مسلسل", "Serial"), GetType(String))
-        table.Columns.Add(IIf(xar_en = 1, "الاسم", "Name"), GetType(String))
-        table.Columns.Add(IIf(xar_en = 1, "التاريخ", "Date"), GetType(Date))
-        table.Columns.Add(IIf(xar_en = 1, "الوقت", "Time"), GetType(String))
-        table.Columns.Add(IIf(xar_en = 1, "الحاله", "State"), GetType(String))
-        table.Columns.Add(IIf(xar_en = 1, "العياده", "Type"), GetType(String))
-        table.Columns.Add(IIf(xar_en = 1, "يومي", "d_ser"), GetType(String))
-        table.Columns.Add(IIf(xar_en = 1, "سرير", "bed"), GetType(String))
-        table.Columns.Add(IIf(xar_en = 1, "خزينه", "cash"), GetType(String))
+        ' to 7 get fonts and widths here, and 0 to 8 headers.
+        table.Columns.Add("مسلسل", GetType(String))
+        table.Columns.Add("الاسم", GetType(String))
+        table.Columns.Add("التاريخ", GetType(Date))
+        table.Columns.Add("الوقت", GetType(String))
+        table.Columns.Add("الحاله", GetType(String))
+        table.Columns.Add("العياده", GetType(String))
+        table.Columns.Add("يومي", GetType(String))
+        table.Columns.Add("سرير", GetType(String))
+        table.Columns.Add("خزينه", GetType(String))
         Dg3.DataSource = table
         Dg3.DefaultCellStyle.BackColor = Color.White
         Dg3.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -96,6 +96,7 @@ Public Class reser1
         Dg3.Columns(5).HeaderText = IIf(xar_en = 1, "العياده", "Type")
         Dg3.Columns(6).HeaderText = IIf(xar_en = 1, "م يومي", "d_ser")
         Dg3.Columns(7).HeaderText = IIf(xar_en = 1, "سرير", "bed")
+        Dg3.Columns(8).HeaderText = IIf(xar_en = 1, "خزينه", "cash")
 
         Dg3.Columns(0).ReadOnly = True
         Dg3.Columns(1).ReadOnly = True
@@ -232,7 +233,7 @@ Public Class reser1
             tab = 3
         End If
         Dim t2 As String
-        t2 = " where ( date >='" & date_from & "' and date <='" & date_to & "')"
+        t2 = " where ( date >= @date_from and date <= @date_to)"
 
         If tab = 3 Then
         Else
@@ -248,15 +249,18 @@ Public Class reser1
                 pname_filter = TextBox1.Text
             End If
         End If
-        If ComboBox5.Text <> "" Then
-            ' The department code comes from the item data stored at the same index in Load.
+        If ComboBox5.SelectedIndex <> -1 Then
+            ' The department code comes from the item data stored at the same index in Load; a
+            ' name still being typed filters nothing.
             t2 = t2 & " and r_type = " & VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex)
         End If
 
         ' Fill matches result columns to table's columns by name. The Arabic aliases equal the
-        ' names Load gives when xar_en = 1. Rows with a null d_ser sort as 1000, so after daily
+        ' names Load gives. Rows with a null d_ser sort as 1000, so after daily
         ' serials below 1000.
         Dim sda As New SqlDataAdapter("select test_data.serial as مسلسل, patient.pname as الاسم, convert(varchar, test_data.rdate, 111) as التاريخ,convert(varchar, test_data.rdate, 8) as الوقت, case when  stat = 0 then 'حجز' else case when stat = 1  then 'تأكيد' else 'إلغاء' end end as الحاله, deprat.name as العياده, d_ser as يومي,  test_data.bed_no as سرير, test_data.csh_code as خزينه FROM test_data LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code LEFT OUTER JOIN patient ON test_data.pcode = patient.pcode  " + t2 + " Order By isnull(d_ser,1000),serial", cnn)
+        sda.SelectCommand.Parameters.AddWithValue("@date_from", date_from)
+        sda.SelectCommand.Parameters.AddWithValue("@date_to", date_to)
         If pname_filter IsNot Nothing Then
             ' The % on both sides makes the name filter match anywhere in the name.
             sda.SelectCommand.Parameters.AddWithValue("@pname", "%" & pname_filter & "%")

@@ -97,7 +97,7 @@ Public Class reserv
             RadioButton2.Text = "تأكيد الحجز"
             RadioButton3.Text = "إلغــاء الحجــز"
         End If
-        ' Column 0 holds pcode at zero width and column 1 the name. The selection handlers read
+        ' Column 0 holds pcode at minimum width and column 1 the name. The selection handlers read
         ' both cells.
         d1.ColumnCount = 3
         d1.DefaultCellStyle.BackColor = Color.White
@@ -106,7 +106,7 @@ Public Class reserv
         'Set the column header style.
         d1.ColumnHeadersDefaultCellStyle.Font = New Font("tahoma", 8, FontStyle.Bold)
         d1.ColumnHeadersDefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
-        d1.Columns(0).Width = 0
+        d1.Columns(0).Width = d1.Columns(0).MinimumWidth
         d1.Columns(1).Width = 250
         d1.Columns(2).Visible = False
         d1.Columns(0).HeaderText = "Code"
@@ -251,10 +251,11 @@ Public Class reserv
                 yid = IIf(IsDBNull(r4.Fields("pay_id").Value), 0, r4.Fields("pay_id").Value)
             End If
             r4.Close()
-            ' Total paid so far for this serial across all its payment rows. The Pay button
-            ' subtracts it from the patient share.
-            r4.Open("select sum(aml) as xtot from payment where  an_serial = " & xser, db)
+            ' Total paid so far for this serial across its payment rows, less its refund row, whose
+            ' id a cancellation's save updates. The Pay button subtracts it from the patient share.
+            r4.Open("select sum(case when type = 1 then 0 else aml end) as xtot, max(case when type = 1 then id end) as xcan from payment where  an_serial = " & xser, db)
             TextBox17.Text = Format(IIf(IsDBNull(r4.Fields("xtot").Value), 0, r4.Fields("xtot").Value), "0.00")
+            xcan_id = IIf(IsDBNull(r4.Fields("xcan").Value), 0, r4.Fields("xcan").Value)
             TextBox14.Enabled = False
             r4.Close()
         End If
@@ -635,26 +636,26 @@ Public Class reserv
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        save_res()
+        If Not save_res() Then Exit Sub
         reser1.put_data()
         Me.Close()
     End Sub
     ''' <summary>
     ''' Writes the patient, then the reservation, then any payment. A nonzero Payed needs a cashier
-    ''' because the payment row stores its code.
+    ''' because the payment row stores its code. Returns False when a check stops it before writing.
     ''' </summary>
-    Sub save_res()
+    Function save_res() As Boolean
         'record payment
         If Val(TextBox14.Text) <> 0 Then
             If ComboBox3.Text = "" Then
                 MsgBox("ادخل الخزينة", , xapp)
                 ComboBox3.Focus()
-                Exit Sub
+                Return False
             End If
         End If
         ' The patient is saved first so that a new patient's code is in TextBox1 before the
         ' reservation and the payment use it.
-        If Not save_pat() Then Exit Sub
+        If Not save_pat() Then Return False
 
         If xnew Then
             r2.Open("select max(serial) as ls from test_data", db)
@@ -760,7 +761,7 @@ Public Class reserv
                     r10.AddNew()
                     r10.Fields("an_serial").Value = Val(TextBox15.Text)
                     r10.Fields("pay_t").Value = 0
-                    r10.Fields("ccode").Value = VB6.GetItemData(ComboBox3, ComboBox3.SelectedIndex)
+                    r10.Fields("ccode").Value = xtyp
                     r10.Fields("pcode").Value = Val(TextBox1.Text)
                     r10.Fields("id").Value = xcan_id
                     ' The cancellation row carries the total already paid, from TextBox17.
@@ -772,19 +773,21 @@ Public Class reserv
                     r10.Close()
                 Else
                     ' type is 0 for Reservation and Confirmed and 1 for Canceled.
-                    db.Execute("Update payment set aml =" & Val(TextBox12.Text) & ",ccode=" & xtyp & ",type =" & IIf(RadioButton1.Checked, 0, IIf(RadioButton2.Checked, 0, 1)) & " where id = " & xcan_id)
+                    db.Execute("Update payment set aml =" & Val(TextBox17.Text) & ",ccode=" & xtyp & ",type =" & IIf(RadioButton1.Checked, 0, IIf(RadioButton2.Checked, 0, 1)) & " where id = " & xcan_id)
                 End If
             Else
-                db.Execute("Update payment set aml =" & Val(TextBox12.Text) & ",ccode=" & xtyp & ",type =" & IIf(RadioButton1.Checked, 0, IIf(RadioButton2.Checked, 0, 1)) & " where id = " & yid)
+                db.Execute("Update payment set aml =" & Val(TextBox14.Text) & ",ccode=" & xtyp & ",type =" & IIf(RadioButton1.Checked, 0, IIf(RadioButton2.Checked, 0, 1)) & " where id = " & yid)
             End If
         End If
         ' Written last, once the payment id for a new reservation is known.
         r2.Fields("pay_id").Value = yid
         r2.Update()
         r2.Close()
-    End Sub
+        Return True
+    End Function
     ''' <summary>
-    ''' Returns False without writing when a new patient has no name or an existing one has no code.
+    ''' Returns False without writing when a new patient has no name or an existing one has no code
+    ''' or no row.
     ''' Otherwise it inserts or updates the patient row and returns True.
     ''' </summary>
     Function save_pat() As Boolean
@@ -812,6 +815,7 @@ Public Class reserv
 
             End If
             r2.Open("select * from patient where  pcode = " & Val(TextBox1.Text), db, 2, 3)
+            If r2.EOF Then r2.Close() : MsgBox("Patients not present") : Return False
         End If
 
         r2.Fields("pcode").Value = Val(Trim(TextBox1.Text))

@@ -45,7 +45,11 @@ Partial Public Class reserv2
         Dim rst As New ADODB.Recordset
         ' Only the date part of rdate is compared, and the reservation being saved is not its own
         ' match. A match only warns, and the user may continue.
-        rst.Open("select * from test_data where pcode = " & Val(TextBox1.Text) & " and convert(date,[rdate]) = '" & d3.Value.Date & "' and serial <> " & Val(TextBox15.Text), db)
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.CommandText = "select * from test_data where pcode = " & Val(TextBox1.Text) & " and convert(date,[rdate]) = ? and serial <> " & Val(TextBox15.Text)
+        cmd.Parameters.Append(cmd.CreateParameter("rdate", ADODB.DataTypeEnum.adDBDate, ADODB.ParameterDirectionEnum.adParamInput, 0, d3.Value.Date))
+        rst.Open(cmd)
         If rst.RecordCount > 0 Then
             Dim yu As Integer = MsgBox("يوجد حجز سابق لهذا العميل في نفس اليوم .. هل تريد الاستمرار؟", MsgBoxStyle.YesNo)
             If yu = MsgBoxResult.No Then
@@ -128,7 +132,7 @@ Partial Public Class reserv2
         If xsrv = 1 Then
             r2.Fields("drcode").Value = 0
         Else
-            r2.Fields("drcode").Value = VB6.GetItemData(ComboBox6, ComboBox6.SelectedIndex)
+            r2.Fields("drcode").Value = dr_Code
         End If
         ' done is only ever set to 1 here. Otherwise the column keeps its existing or default
         ' value.
@@ -181,7 +185,7 @@ Partial Public Class reserv2
         ' The visit row is saved before the payment so that the payment id can be written into
         ' pay_id afterwards.
         r2.Update()
-        writ_res_log(r2.Fields("serial").Value, r2.Fields("pcode").Value, r2.Fields("drcode").Value, IIf(xnew = True, "اضافه", "تعديل "), r2.Fields("r_type").Value, r2.Fields("stat").Value, r2.Fields("price").Value, Val(TextBox25.Text), ComboBox3.Text)
+        writ_res_log(r2.Fields("serial").Value, r2.Fields("pcode").Value, r2.Fields("drcode").Value, IIf(xnew = True, "اضافه", "تعديل "), IIf(IsDBNull(r2.Fields("r_type").Value), 0, r2.Fields("r_type").Value), r2.Fields("stat").Value, r2.Fields("price").Value, Val(TextBox25.Text), ComboBox3.Text)
         ''''''''''''''''''''''''create payment
         Dim rst_pay As Object
         rst_pay = New ADODB.Recordset
@@ -291,14 +295,20 @@ Partial Public Class reserv2
         If RadioButton2.Checked = True Then
             If xd_Ser = 0 Then
                 rst_max = New ADODB.Recordset
+                cmd = New ADODB.Command
+                cmd.ActiveConnection = db
                 ' When xres_way is 0, numbering is shared by all clinics. Otherwise each clinic,
-                ' taken from the r_type of ComboBox5, has its own sequence.
+                ' taken from the r_type of ComboBox5 (code 0 when the typed name is no list item),
+                ' has its own sequence.
                 If xres_way = 0 Then
-                    rst_max.Open("select max(d_ser) as mx  from test_data where convert(date,[rdate]) = '" & Now.Date & "'", db)
+                    cmd.CommandText = "select max(d_ser) as mx  from test_data where convert(date,[rdate]) = ?"
                 Else
-
-                    rst_max.Open("select max(d_ser) as mx  from test_data where r_type = " & VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex) & " and convert(date,[rdate]) = '" & Now.Date & "'", db)
+                    Dim xdep_code As Integer
+                    If ComboBox5.SelectedIndex <> -1 Then xdep_code = VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex)
+                    cmd.CommandText = "select max(d_ser) as mx  from test_data where r_type = " & xdep_code & " and convert(date,[rdate]) = ?"
                 End If
+                cmd.Parameters.Append(cmd.CreateParameter("rdate", ADODB.DataTypeEnum.adDBDate, ADODB.ParameterDirectionEnum.adParamInput, 0, Now.Date))
+                rst_max.Open(cmd)
 
                 If rst_max.RecordCount = 0 Then
                     xd_Ser = 310

@@ -4,7 +4,8 @@ Partial Public Class reserv2
 
     ''' <summary>
     ''' Adds a patient when CheckBox1 is checked and otherwise updates the one whose code is in
-    ''' TextBox1. It returns False without writing anything when the required field is empty.
+    ''' TextBox1. It returns False without writing anything when the required field is empty or
+    ''' that code names no patient.
     ''' </summary>
     Function save_pat() As Boolean
 
@@ -37,6 +38,7 @@ Partial Public Class reserv2
 
             ' The update path writes to whatever row this query returns for Val(TextBox1.Text).
             r2.Open("select * from patient where  pcode = " & Val(TextBox1.Text), db, 2, 3)
+            If r2.EOF Then r2.Close() : MsgBox("Patients not present") : Return False
 
         End If
 
@@ -357,12 +359,13 @@ Partial Public Class reserv2
             db.Execute("delete from print1")
 
             ' With xres_way 0 the queue covers every department. Otherwise it covers only the
-            ' department chosen in ComboBox5.
+            ' department chosen in ComboBox5 (code 0 when the typed name is no list item).
             If xres_way = 0 Then
                 ryp.Open("SELECT test_data.* from test_data  where  stat = 1 and isnull(done,0) <> 1  Order By isnull(d_ser,1000),serial", db)
             Else
-
-                ryp.Open("SELECT test_data.* from test_data  where  r_type = " & VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex) & " and stat = 1 and isnull(done,0) <> 1  Order By isnull(d_ser,1000),serial", db)
+                Dim xdep_code As Integer
+                If ComboBox5.SelectedIndex <> -1 Then xdep_code = VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex)
+                ryp.Open("SELECT test_data.* from test_data  where  r_type = " & xdep_code & " and stat = 1 and isnull(done,0) <> 1  Order By isnull(d_ser,1000),serial", db)
 
             End If
 
@@ -527,7 +530,11 @@ Partial Public Class reserv2
 
         ' The bed counts as taken if any entry on the d3 date uses it and pat_lev is NULL or 0.
         ' The field is then cleared.
-        rr.Open("select * from test_data where convert(date,[rdate]) = '" & d3.Value.Date & "' and bed_no = " & Val(TextBox19.Text) & " and isnull(pat_lev,0) = 0 ", db)
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = db
+        cmd.CommandText = "select * from test_data where convert(date,[rdate]) = ? and bed_no = " & Val(TextBox19.Text) & " and isnull(pat_lev,0) = 0 "
+        cmd.Parameters.Append(cmd.CreateParameter("rdate", ADODB.DataTypeEnum.adDBDate, ADODB.ParameterDirectionEnum.adParamInput, 0, d3.Value.Date))
+        rr.Open(cmd)
 
         If rr.RecordCount > 0 Then
             MsgBox("هذا السرير محجوز لمريض اخر ", , xapp)

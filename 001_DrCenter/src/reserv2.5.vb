@@ -204,8 +204,9 @@ Partial Public Class reserv2
         row(3) = TextBox23.Text
         ' Line total is price times quantity, for example 12.50 × 2 gives 25.00.
         row(4) = Format(Val(TextBox22.Text) * Val(TextBox23.Text), "0.00")
-        ' Button6 uses this index column to find the row to remove.
-        row(5) = Dg3.Rows.Count + 1
+        ' Button6 uses this index column to find the row to remove, so it is one above the last row's.
+        row(5) = 1
+        If table1.Rows.Count > 0 Then row(5) = Val(table1.Rows(table1.Rows.Count - 1)(5)) + 1
         table1.Rows.Add(row)
         TextBox21.Text = ""
         TextBox22.Text = ""
