@@ -604,6 +604,22 @@ Public Class ReservationTests
     End Sub
 
     <Fact>
+    Public Sub A_cancelled_reservation_saved_again_keeps_its_one_refund()
+        Ui.Run(Sub()
+                   setup()
+                   stored_reservation(150)
+                   Ui.Exec("update test_data set stat = 2; insert into payment (id, an_serial, pay_t, ccode, pcode, aml, p_date, type, cat) values (2, 7, 0, 1, 1, 150, now(), 1, 2)")
+                   Dim r = open_edit()
+                   Assert.True(r.RadioButton3.Checked)
+                   Assert.Equal("150.00", r.TextBox17.Text)
+                   cash("0")
+                   r.Button3.PerformClick()
+                   Assert.Equal("1=150=0|2=150=1", Ui.Scalar("select string_agg(concat_ws('=', id, aml, type), '|' order by id) from payment"))
+                   close_all()
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub The_older_form_cancels_with_no_cash_box_and_refunds_what_was_paid()
         Ui.Run(Sub()
                    setup()

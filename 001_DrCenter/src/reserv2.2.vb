@@ -518,12 +518,13 @@ Partial Public Class reserv2
 
             r4.Close()
 
-            ' The amount paid comes from the payment rows, not the payed field. The remaining
-            ' amount is the patient share minus that sum. For example, a share of 150 with 100
-            ' paid shows 50.00.
-            r4.Open("select sum(aml) as xtot from payment where  an_serial = " & xser, db)
+            ' The amount paid comes from the payment rows, not the payed field, less the refund row,
+            ' whose id a cancellation's save updates. The remaining amount is the patient share
+            ' minus that sum. For example, a share of 150 with 100 paid shows 50.00.
+            r4.Open("select sum(case when type = 1 then 0 else aml end) as xtot, max(case when type = 1 then id end) as xcan from payment where  an_serial = " & xser, db)
 
             TextBox17.Text = Format(IIf(IsDBNull(r4.Fields("xtot").Value), 0, r4.Fields("xtot").Value), "0.00")
+            xcan_id = IIf(IsDBNull(r4.Fields("xcan").Value), 0, r4.Fields("xcan").Value)
             TextBox25.Text = Format(Val(TextBox10.Text) - IIf(IsDBNull(r4.Fields("xtot").Value), 0, r4.Fields("xtot").Value), "0.00")
             ' In edit mode the paid box is locked, so the paid figure shown is the sum from the
             ' payment rows.

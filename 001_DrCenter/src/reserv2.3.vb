@@ -264,7 +264,7 @@ Partial Public Class reserv2
                     rst_pay.Update()
                     rst_pay.Close()
                 Else
-                    db.Execute("Update payment set aml =" & Val(TextBox12.Text) & ",ccode=" & yy & ",note='" & Replace(ComboBox5.Text, "'", "''") & "',type =" & IIf(RadioButton1.Checked = True, 0, IIf(RadioButton2.Checked = True, 0, 1)) & " where id = " & xcan_id)
+                    db.Execute("Update payment set aml =" & Val(TextBox17.Text) & ",ccode=" & yy & ",note='" & Replace(ComboBox5.Text, "'", "''") & "',type =" & IIf(RadioButton1.Checked = True, 0, IIf(RadioButton2.Checked = True, 0, 1)) & " where id = " & xcan_id)
                 End If
             End If
         End If

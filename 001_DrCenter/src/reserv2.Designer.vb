@@ -172,7 +172,7 @@ Partial Class reserv2
         '
         'd3
         '
-        Me.d3.CustomFormat = " tt mm:hh  yyyy/MM/dd "
+        Me.d3.CustomFormat = " tt hh:mm  yyyy/MM/dd "
         Me.d3.Font = New System.Drawing.Font("Tahoma", 10.0!, System.Drawing.FontStyle.Bold)
         Me.d3.Format = System.Windows.Forms.DateTimePickerFormat.Custom
         Me.d3.Location = New System.Drawing.Point(120, 259)
