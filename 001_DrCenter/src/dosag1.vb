@@ -123,7 +123,7 @@ Public Class dosag1
     Sub delete_dr()
         Dim xx As Short
         If D2.SelectedCells.Count = 0 Then Exit Sub
-        xx = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذا الطبيب ؟", "Do you want to Delete this doctor?"), MsgBoxStyle.Critical Or MsgBoxStyle.YesNo)
+        xx = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذه الجرعة ؟", "Do you want to Delete this dosage?"), MsgBoxStyle.Critical Or MsgBoxStyle.YesNo)
         ' Only Yes deletes; the list is then reloaded.
         If xx = vbYes Then
             db.Execute("Delete from dosage where  code = " & Val(D2.Rows(D2.SelectedCells(0).RowIndex).Cells(0).Value.ToString))
