@@ -323,39 +323,48 @@ Public Class ReservationTests
                End Sub)
     End Sub
 
-    <Fact>
-    Public Sub The_receipt_and_the_doctors_slip_go_to_the_printer_with_what_the_code_hands_them()
+    ''' <summary>
+    ''' Runs body with the Crystal stand-in's print log in a temporary file and the cash drawer's folder:
+    ''' Mono finds the code's "c:\escapes.txt" in a folder "c:" of the working directory; the system's
+    ''' print command then sends nothing anywhere. Returns what was printed and what went to the drawer.
+    ''' </summary>
+    Private Shared Function printing(ByVal body As Action) As String()
         Dim log = IO.Path.GetTempFileName()
         Environment.SetEnvironmentVariable("CRYSTAL_PRINT_LOG", log)
-        ' The cash drawer: Mono finds the code's "c:\escapes.txt" in a folder "c:" of the working
-        ' directory; the system's print command then sends nothing anywhere.
         Dim drawer = IO.Directory.CreateDirectory(IO.Path.Combine(Environment.CurrentDirectory, "c:"))
         Try
-            Ui.Run(Sub()
-                       setup()
-                       Dim r = open_new(0)
-                       r.TextBox1.Text = "1"
-                       handler(r, "TextBox1_Validated")
-                       r.RadioButton2.Checked = True
-                       cash("150")
-                       r.Button2.PerformClick()
-                       Assert.Equal("1|علي حسن|311|1|test", Ui.Scalar("select concat_ws('|', f1, f2, f10, user_c, f15) from print1"))
-                       r.Button8.PerformClick()
-                       Assert.False(r.Button8.Enabled)
-                       close_all()
-                   End Sub)
-            Dim text = IO.File.ReadAllText(log)
-            Assert.Contains("CrystalReport11.rpt" & vbLf & "logon.database=" & Trim(Module1.xsqldata) & vbLf & "logon.user=sa" & vbLf & "xuser=1", text.Replace(vbCr, ""))
-            Assert.Contains("prn2.rpt", text)
-            Assert.Contains("text9=علي حسن", text)
-            Assert.Contains("text1=" & CStr(Today), text)
-            Assert.Contains("text3=سامي", text)
-            Assert.StartsWith(Chr(27) & "p" & Chr(0), IO.File.ReadAllText(IO.Path.Combine(drawer.FullName, "escapes.txt")))
+            Ui.Run(body)
+            Dim escapes = IO.Path.Combine(drawer.FullName, "escapes.txt")
+            Return {IO.File.ReadAllText(log), If(IO.File.Exists(escapes), IO.File.ReadAllText(escapes), "")}
         Finally
             drawer.Delete(True)
             Environment.SetEnvironmentVariable("CRYSTAL_PRINT_LOG", Nothing)
             IO.File.Delete(log)
         End Try
+    End Function
+
+    <Fact>
+    Public Sub The_receipt_and_the_doctors_slip_go_to_the_printer_with_what_the_code_hands_them()
+        Dim out = printing(Sub()
+                   setup()
+                   Dim r = open_new(0)
+                   r.TextBox1.Text = "1"
+                   handler(r, "TextBox1_Validated")
+                   r.RadioButton2.Checked = True
+                   cash("150")
+                   r.Button2.PerformClick()
+                   Assert.Equal("1|علي حسن|311|1|test", Ui.Scalar("select concat_ws('|', f1, f2, f10, user_c, f15) from print1"))
+                   r.Button8.PerformClick()
+                   Assert.False(r.Button8.Enabled)
+                   close_all()
+               End Sub)
+        Dim text = out(0)
+        Assert.Contains("CrystalReport11.rpt" & vbLf & "logon.database=" & Trim(Module1.xsqldata) & vbLf & "logon.user=sa" & vbLf & "xuser=1", text.Replace(vbCr, ""))
+        Assert.Contains("prn2.rpt", text)
+        Assert.Contains("text9=علي حسن", text)
+        Assert.Contains("text1=" & CStr(Today), text)
+        Assert.Contains("text3=سامي", text)
+        Assert.StartsWith(Chr(27) & "p" & Chr(0), out(1))
     End Sub
 
     <Fact>
@@ -490,34 +499,25 @@ Public Class ReservationTests
 
     <Fact>
     Public Sub A_clinic_and_a_doctor_typed_that_match_no_item_are_saved_without_codes_numbered_and_printed()
-        Dim log = IO.Path.GetTempFileName()
-        Environment.SetEnvironmentVariable("CRYSTAL_PRINT_LOG", log)
-        Dim drawer = IO.Directory.CreateDirectory(IO.Path.Combine(Environment.CurrentDirectory, "c:"))
-        Try
-            Ui.Run(Sub()
-                       setup()
-                       Ui.Exec("update basic set d_ser_w = 1")               ' a day numbering per clinic
-                       F.MDIParent1.ReservationToolStripMenuItem.PerformClick()
-                       F.MDIParent1.ToolStripButton5.PerformClick()
-                       Dim r = F.reserv2
-                       r.TextBox1.Text = "1"
-                       handler(r, "TextBox1_Validated")
-                       r.ComboBox5.Text = "عيادة خارجية"
-                       r.ComboBox6.Text = "طبيب زائر"
-                       r.TextBox9.Text = "100"
-                       handler(r, "TextBox9_Validated")
-                       r.RadioButton2.Checked = True
-                       cash("100")
-                       r.Button2.PerformClick()
-                       Assert.Equal("1|-1|0|311|100", Ui.Scalar("select concat_ws('|', serial, coalesce(r_type, -1), drcode, d_ser, payed) from test_data"))
-                       Assert.Equal("311", Ui.Scalar("select f10 from print1"))
-                       close_all()
-                   End Sub)
-        Finally
-            drawer.Delete(True)
-            Environment.SetEnvironmentVariable("CRYSTAL_PRINT_LOG", Nothing)
-            IO.File.Delete(log)
-        End Try
+        printing(Sub()
+                   setup()
+                   Ui.Exec("update basic set d_ser_w = 1")               ' a day numbering per clinic
+                   F.MDIParent1.ReservationToolStripMenuItem.PerformClick()
+                   F.MDIParent1.ToolStripButton5.PerformClick()
+                   Dim r = F.reserv2
+                   r.TextBox1.Text = "1"
+                   handler(r, "TextBox1_Validated")
+                   r.ComboBox5.Text = "عيادة خارجية"
+                   r.ComboBox6.Text = "طبيب زائر"
+                   r.TextBox9.Text = "100"
+                   handler(r, "TextBox9_Validated")
+                   r.RadioButton2.Checked = True
+                   cash("100")
+                   r.Button2.PerformClick()
+                   Assert.Equal("1|-1|0|311|100", Ui.Scalar("select concat_ws('|', serial, coalesce(r_type, -1), drcode, d_ser, payed) from test_data"))
+                   Assert.Equal("311", Ui.Scalar("select f10 from print1"))
+                   close_all()
+               End Sub)
     End Sub
 
     <Fact>
