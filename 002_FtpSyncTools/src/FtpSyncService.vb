@@ -36,13 +36,11 @@ Public Class FtpSyncService
         Dim byteFile() As Byte = System.IO.File.ReadAllBytes(filetoupload)
         reqFTP.ContentLength = byteFile.Length
         ' upload file
-        Dim strz As String
         Using fs As Stream = reqFTP.GetRequestStream()
             fs.Write(byteFile, 0, byteFile.Length)
             fs.Close()
         End Using
-        strz = "ok"
-        Return strz
+        Return "ok"
     End Function
     Public cloud_folder As String = "SyncCloud"
     Public tmk_user As String = "folders@files.example"
@@ -207,9 +205,7 @@ L1:
         get_file = False
     End Function
     Function get_mac() As String
-        Dim xx As String
-        xx = GetMACAll()
-        MsgBox(xx)
+        MsgBox(GetMACAll())
 
     End Function
     Function GetMACAll() As String
@@ -514,20 +510,17 @@ L1:
         End Try
     End Function
     Function down_updl(ByVal xsec_f As String, ByVal down_p As String, ByVal xserver As String, ByVal xuser_n As String, ByVal xpass As String) As Boolean
-        Dim acsv As String
-
-        acsv = xsec_f
         Dim client As New WebClient
         Dim proxy As WebProxy = WebProxy.GetDefaultProxy
         client.Proxy = proxy
         client.Credentials = New NetworkCredential(xuser_n, xpass)
 
-        If Not IsWithinFolder(down_p, down_p & acsv) Then
+        If Not IsWithinFolder(down_p, down_p & xsec_f) Then
             Return False
         End If
-        Dim W As Byte() = client.DownloadData(xserver + "\" + acsv)
+        Dim W As Byte() = client.DownloadData(xserver + "\" + xsec_f)
         Try
-            Dim FS As FileStream = File.Create(down_p & acsv)
+            Dim FS As FileStream = File.Create(down_p & xsec_f)
             FS.Write(W, 0, W.Length)
             FS.Close()
         Catch ex As Exception
@@ -537,21 +530,18 @@ L1:
     End Function
 
     Function down_upd(ByVal xsec_f As String, ByVal down_p As String) As Boolean
-        Dim acsv As String
-
-        acsv = xsec_f
         Dim client As New WebClient
         Dim proxy As WebProxy = WebProxy.GetDefaultProxy
         client.Proxy = proxy
         client.Credentials = New NetworkCredential(upd_user, upd_pass)
 
 
-        If Not IsWithinFolder(down_p, down_p & acsv) Then
+        If Not IsWithinFolder(down_p, down_p & xsec_f) Then
             Return False
         End If
-        Dim W As Byte() = client.DownloadData(files_server & "/" & acsv)
+        Dim W As Byte() = client.DownloadData(files_server & "/" & xsec_f)
         Try
-            Dim FS As FileStream = File.Create(down_p & acsv)
+            Dim FS As FileStream = File.Create(down_p & xsec_f)
             FS.Write(W, 0, W.Length)
             FS.Close()
         Catch ex As Exception
@@ -573,15 +563,13 @@ L1:
     Function new_upload(ByVal FtpLink As String, ByVal CompleteLocalPath As String, ByVal new_name As String, _
                         Optional UName As String = "", Optional ByVal PWD As String = "") As Boolean
         Dim updating As New fast_up
-        Dim xt As Boolean
         PFtpLink = FtpLink
         pCompleteLocalPath = CompleteLocalPath
         pnew_name = new_name
         pUName = UName
         pPWD = PWD
         updating.ShowDialog()
-        xt = xresult
-        new_upload = xt
+        new_upload = xresult
     End Function
 
     Function network_ad_enab(ByVal nicId As Integer, _
@@ -841,10 +829,9 @@ L1:     get_updateL = "XXX" & up_file
         get_pub_ip = new_ip
     End Function
     Function get_ip(ByVal Nhostname As String) As String
-        Dim hostname As String = Nhostname
         Dim Dns_name As String
         Try
-            Dns_name = CType(System.Net.Dns.GetHostByName(hostname).AddressList.GetValue(0), System.Net.IPAddress).ToString
+            Dns_name = CType(System.Net.Dns.GetHostByName(Nhostname).AddressList.GetValue(0), System.Net.IPAddress).ToString
         Catch e As Exception
             Dns_name = "Not Found"
         End Try
@@ -902,17 +889,13 @@ L1:     get_updateL = "XXX" & up_file
 
         Try
             Dim newEmail As New MailMessage
-            Dim xx As String
-            Dim yy As String
-            xx = from_addr
-            yy = from_pass
 
             ' Set email subject.
             newEmail.Subject = ysubject
             ' Add receiver.
             newEmail.To.Add(to_addr)
             ' Set sender.
-            newEmail.From = New MailAddress(xx)
+            newEmail.From = New MailAddress(from_addr)
             newEmail.Attachments.Add(New System.Net.Mail.Attachment(xatt))
 
             ' Set email body.
@@ -921,7 +904,7 @@ L1:     get_updateL = "XXX" & up_file
 
             client.EnableSsl = True
 
-            client.Credentials = New Net.NetworkCredential(xx, yy)
+            client.Credentials = New Net.NetworkCredential(from_addr, from_pass)
 
             client.Port = smtp_port
 
