@@ -140,7 +140,7 @@ Public Class FtpSyncService
                         If bytes > 0 Then
                             rs.Write(e, 0, bytes)
                         End If
-                        i += CType(1, Short)
+                        i += 1S
                     Loop While bytes > 0
                 End Using
             End Using
@@ -496,7 +496,7 @@ L1:
             Using reader As New StreamReader(ftpStream)
                 Dim line2 = reader.ReadLine()
                 Do While line2 IsNot Nothing
-                    Dirlist.Add(CType(line2, String))
+                    Dirlist.Add(line2)
                     line2 = reader.ReadLine()
                     dirlist_count += 1
                 Loop
@@ -764,7 +764,7 @@ L1:     get_updateL = "XXX" & up_file
         End Try
     End Function
     Function creat_folder(ByRef filepathinftp As String, ByRef password As String, ByRef username As String, ByRef xport As String)
-        Dim ftpreq As FtpWebRequest = CType(WebRequest.Create(CType(folder_server & ":" & Trim(xport) & "/" & filepathinftp, String)), FtpWebRequest)
+        Dim ftpreq As FtpWebRequest = CType(WebRequest.Create(folder_server & ":" & Trim(xport) & "/" & filepathinftp), FtpWebRequest)
         Try
             ftpreq.Credentials = New NetworkCredential(username, password)
 
@@ -839,7 +839,7 @@ L1:     get_updateL = "XXX" & up_file
 
     End Function
     Function GetPrimaryNic(ByVal xmac As String) As String
-        GetPrimaryNic = CType("False", String)
+        GetPrimaryNic = "False"
 
         Dim sb As New Collection()
         GetPrimaryNic = CType(False, String)
@@ -876,7 +876,7 @@ L1:     get_updateL = "XXX" & up_file
                         ' so provide a default if nothing was returned to us.
                         Dim wmiProps As IPv4InterfaceProperties = adapter.GetIPProperties().GetIPv4Properties()
                         If wmiProps IsNot Nothing Then
-                            GetPrimaryNic = CType(wmiProps.IsDhcpEnabled.ToString(), String)
+                            GetPrimaryNic = wmiProps.IsDhcpEnabled.ToString()
                         End If
 
                     End If
@@ -920,7 +920,7 @@ L1:     get_updateL = "XXX" & up_file
     End Function
 
     Function chk_folder(ByRef filepathinftp As String, ByRef password As String, ByRef username As String, ByRef xport As String) As Boolean
-        Dim requestDir As Object = DirectCast(WebRequest.Create(CType(folder_server & ":" & Trim(xport) & "/" & filepathinftp, [String])), FtpWebRequest)
+        Dim requestDir As Object = DirectCast(WebRequest.Create(folder_server & ":" & Trim(xport) & "/" & filepathinftp), FtpWebRequest)
         Try
 
             requestDir.Credentials = New NetworkCredential(username, password)
@@ -939,7 +939,7 @@ L1:     get_updateL = "XXX" & up_file
         End Try
     End Function
     Function deletefile(ByRef filepathinftp As String, ByRef password As String, ByRef username As String)
-        Dim ftpreq As FtpWebRequest = CType(WebRequest.Create(CType(filepathinftp, String)), FtpWebRequest)
+        Dim ftpreq As FtpWebRequest = CType(WebRequest.Create(filepathinftp), FtpWebRequest)
         Try
             ftpreq.Credentials = New NetworkCredential(username, password)
 
@@ -1107,7 +1107,7 @@ L1:
                         If bytes > 0 Then
                             rs.Write(e, 0, bytes)
                         End If
-                        i += CType(1, Short)
+                        i += 1S
                     Loop While bytes > 0
                 End Using
             End Using
