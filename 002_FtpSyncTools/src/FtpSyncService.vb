@@ -1516,7 +1516,7 @@ L1:
                             rs.Close()
                         End If
 
-                        rs.Open("select * from sales_tbl order by id", cnb, 2, 3)
+                        rs.Open("select * from sales_tbl order by id", cnb, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
                         While Not prs.EOF
                             rs.AddNew()
@@ -1545,7 +1545,7 @@ L1:
                 If rs.State = 1 Then
                     rs.Close()
                 End If
-                rs.Open("select * from sales_tbl", cnb, 2, 3)
+                rs.Open("select * from sales_tbl", cnb, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                 Dim v1 As String
                 Dim v2 As String
                 Dim v3 As String
@@ -1569,7 +1569,7 @@ L1:
                 Try
                     cnbs.CursorLocation = ADODB.CursorLocationEnum.adUseClient
                     cnbs.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & todbs & ";")
-                    nrs.Open("select * from sales_tbl", cnbs, 2, 3)
+                    nrs.Open("select * from sales_tbl", cnbs, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                     nrs.AddNew()
                     nrs.Fields("val1").Value = v1
                     nrs.Fields("val5").Value = v5
@@ -1583,7 +1583,7 @@ L1:
                 write_log("table rec zzzzzz " & Err.Description)
                 cnb.CursorLocation = ADODB.CursorLocationEnum.adUseClient
                 cnb.Open("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & todbs & ";")
-                nrs.Open("select * from sales_tbl", cnb, 2, 3)
+                nrs.Open("select * from sales_tbl", cnb, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                 If nrs.RecordCount = 0 Then
                     nrs.AddNew()
                     nrs.Fields("val1").Value = encod_txt("99999")
