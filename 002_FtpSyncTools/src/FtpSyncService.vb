@@ -312,7 +312,6 @@ L1:
         xu_date = xdate
         Dim upf As my_date
         Dim fdate As Date
-        path = path
         If path.Substring((path.Length) - 1) <> "\" Then
             path = Trim(path & "\")
         End If
@@ -685,11 +684,9 @@ L1:
         xu_date = xdate
         Dim upf As my_date
         Dim fdate As Date
-        path = path
         If path.Substring((path.Length) - 1) <> "\" Then
             path = Trim(path & "\")
         End If
-        path = path
         Dim chk_file As Integer
         chk_file = FreeFile()
         If Dir$(path & "Update" & Trim(Str(prg)) & ".TAM") = "" Then
