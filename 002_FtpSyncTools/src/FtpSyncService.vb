@@ -211,7 +211,7 @@ L1:
     Function GetMACAll() As String
         Dim i As Integer = 0
         Dim Addresses(0) As String
-        Dim macAdd As String
+        Dim ipAdd As String
 
         For Each adapter As NetworkInterface In NetworkInterface.GetAllNetworkInterfaces()
 
@@ -225,13 +225,13 @@ L1:
                     Dim ipinfo As UnicastIPAddressInformationCollection = adapter.GetIPProperties.UnicastAddresses
                     Dim ipv4Props As IPInterfaceProperties = adapter.GetIPProperties
                     For Each ipinf As UnicastIPAddressInformation In ipinfoc
-                        macAdd = ipinf.Address.ToString
+                        ipAdd = ipinf.Address.ToString
                     Next
                 End If
             End If
             i += 1
         Next
-        Return macAdd
+        Return ipAdd
     End Function
     Public Function paper_size_a4() As Object
         Dim pd As New PrintDocument
