@@ -106,12 +106,12 @@ Public Class FtpSyncService
         Try
             Using stream As Stream = File.OpenRead(CompleteLocalPath)
                 Using rs As Stream = request.GetRequestStream()
-                    Dim e As Byte() = New Byte(10239) {}
+                    Dim buffer As Byte() = New Byte(10239) {}
                     Dim bytes As Integer
                     Do
-                        bytes = stream.Read(e, 0, e.Length)
+                        bytes = stream.Read(buffer, 0, buffer.Length)
                         If bytes > 0 Then
-                            rs.Write(e, 0, bytes)
+                            rs.Write(buffer, 0, bytes)
                         End If
                     Loop While bytes > 0
                 End Using
@@ -133,12 +133,12 @@ Public Class FtpSyncService
         Try
             Using stream As Stream = File.OpenRead(CompleteLocalPath)
                 Using rs As Stream = request.GetRequestStream()
-                    Dim e As Byte() = New Byte(10239) {}
+                    Dim buffer As Byte() = New Byte(10239) {}
                     Dim bytes As Integer
                     Do
-                        bytes = stream.Read(e, 0, e.Length)
+                        bytes = stream.Read(buffer, 0, buffer.Length)
                         If bytes > 0 Then
-                            rs.Write(e, 0, bytes)
+                            rs.Write(buffer, 0, bytes)
                         End If
                         i += 1S
                     Loop While bytes > 0
@@ -1097,12 +1097,12 @@ L1:
         Try
             Using stream As Stream = File.OpenRead(CompleteLocalPath)
                 Using rs As Stream = request.GetRequestStream()
-                    Dim e As Byte() = New Byte(10239) {}
+                    Dim buffer As Byte() = New Byte(10239) {}
                     Dim bytes As Integer
                     Do
-                        bytes = stream.Read(e, 0, e.Length)
+                        bytes = stream.Read(buffer, 0, buffer.Length)
                         If bytes > 0 Then
-                            rs.Write(e, 0, bytes)
+                            rs.Write(buffer, 0, bytes)
                         End If
                         i += 1S
                     Loop While bytes > 0
