@@ -785,7 +785,6 @@ L1:     get_updateL = "XXX" & up_file
         End Try
     End Function
     Function get_pub_ip_old() As String
-        Dim str As String = ""
         Dim client As System.Net.WebClient = New System.Net.WebClient()
         client.Headers.Add("user-agent", "Mozilla/4.0 (compatible; MSIE 6.0; Windows NT 5.2; .NET CLR1.0.3705;)")
         Dim request As System.IO.Stream
@@ -813,7 +812,6 @@ L1:     get_updateL = "XXX" & up_file
         get_pub_ip_old = new_ip
     End Function
     Function get_pub_ip() As String
-        Dim str As String = ""
         Dim pub_ip As String
         Dim client As New Net.WebClient
 
