@@ -43,7 +43,7 @@ Public Class frm_prn
     ''' Cases 4 and 5 read their headings from the report1 form and case 6 from doc_rep, so that
     ''' form must be open and filled in.
     ''' </summary>
-    Private Sub fm_prn_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frm_prn_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim rs As New ADODB.Recordset
         Select Case xtype
             Case 1
