@@ -442,7 +442,7 @@ Module Module2
                         End If
                     Case 16
                         If xalow(xuser_perm, 39) Then
-                            depart1.delete_cash()
+                            depart1.delete_depart()
                         Else
                             MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp)
                         End If

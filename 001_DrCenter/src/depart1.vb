@@ -66,7 +66,7 @@ Public Class depart1
     ''' <summary>
     ''' Deletes the clinic of the selected row unless a reservation (test_data.r_type) names it.
     ''' </summary>
-    Public Sub delete_cash()
+    Public Sub delete_depart()
         If dg2.RowCount = 0 Then Exit Sub
         Dim xdel_msg As Short
         Dim xcon As Boolean = False
