@@ -238,7 +238,7 @@ Module Module1
         ' payments refunds 0.
         xtot = Format(IIf(IsDBNull(rs1.Fields("xtot").Value), 0, rs1.Fields("xtot").Value), "0.00")
         rs1.Close()
-        rs1.Open("select * from test_data where serial = " & sewt, db, 2, 3)
+        rs1.Open("select * from test_data where serial = " & sewt, db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         rs.Open("Select max(id) as lcode from payment ", db)
         If rs.RecordCount = 0 Then
             ycash_no = 1
@@ -260,7 +260,7 @@ Module Module1
         End Try
         FileClose(xx)
 
-        rs.Open("Select * from payment ", db, 2, 3)
+        rs.Open("Select * from payment ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         rs.AddNew()
         rs.Fields("an_serial").Value = sewt
         rs.Fields("pay_t").Value = 0
@@ -336,7 +336,7 @@ Module Module1
         ' State 0 means closed. The shared recordset is opened on first use and stays open, so
         ' each call only appends and saves one row.
         If res_log.State = 0 Then
-            res_log.Open("select * from res_log ", db, 2, 3)
+            res_log.Open("select * from res_log ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         End If
         res_log.AddNew()
         res_log.Fields("serial").Value = xserial

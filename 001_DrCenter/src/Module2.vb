@@ -116,10 +116,9 @@ Module Module2
                             FileClose(xf1)
                             ucash = cash.xcash
                             Dim rsb1 As New ADODB.Recordset
-                            ' Cursor 2 and lock 3 are the ADO dynamic cursor and optimistic lock
-                            ' values. Rows are ordered by scode, so MoveLast lands on the latest
-                            ' shift of this cash desk.
-                            rsb1.Open("select * from shift where   cash_no = " & ucash & " order by scode ", db, 2, 3)
+                            ' Rows are ordered by scode, so MoveLast lands on the latest shift of
+                            ' this cash desk.
+                            rsb1.Open("select * from shift where   cash_no = " & ucash & " order by scode ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                             ' If this cash desk has no shift rows, the reservation still opens.
                             If rsb1.RecordCount = 0 Then
                             Else

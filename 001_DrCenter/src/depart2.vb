@@ -65,7 +65,7 @@ Public Class depart2
         cmd.ActiveConnection = db
         cmd.CommandText = "select * from deprat where code = ?"
         cmd.Parameters.Append(cmd.CreateParameter("code", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, xccode))
-        r1.Open(cmd, , 2, 3)
+        r1.Open(cmd, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -78,7 +78,7 @@ Public Class depart2
             r1.Open("Select max(code) as lcode from deprat ", db)
             Dim xi As Integer = IIf(IsDBNull(r1.Fields("lcode").Value), 0, r1.Fields("lcode").Value) + 1
             r1.Close()
-            r1.Open("select * from deprat ", db, 2, 3)
+            r1.Open("select * from deprat ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             r1.AddNew()
             r1.Fields("code").Value = xi
             r1.Fields("sort").Value = xi

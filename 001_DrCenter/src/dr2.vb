@@ -57,7 +57,7 @@ Public Class dr2
         cmd.ActiveConnection = db
         cmd.CommandText = "select * from dr_data where drcode = ?"
         cmd.Parameters.Append(cmd.CreateParameter("drcode", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, xccode))
-        r1.Open(cmd, , 2, 3)
+        r1.Open(cmd, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -70,7 +70,7 @@ Public Class dr2
             r1.Open("Select max(drcode) as lcode from dr_data ", db)
             Dim xi As Integer = IIf(IsDBNull(r1.Fields("lcode").Value), 0, r1.Fields("lcode").Value) + 1
             r1.Close()
-            r1.Open("select * from dr_data ", db, 2, 3)
+            r1.Open("select * from dr_data ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             r1.AddNew()
             r1.Fields("drcode").Value = xi
         Else

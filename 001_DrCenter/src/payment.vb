@@ -52,7 +52,7 @@ Public Class payment
         r.Open("Select max(id) as lcode from payment ", db)
         Dim xid As Integer = IIf(IsDBNull(r.Fields("lcode").Value), 0, r.Fields("lcode").Value) + 1
         r.Close()
-        r.Open("Select * from payment ", db, 2, 3)
+        r.Open("Select * from payment ", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         r.AddNew()
         r.Fields("id").Value = xid
         r.Fields("an_serial").Value = Val(xserial)
