@@ -217,8 +217,7 @@ Module Module1
         Dim xtot As Single
         Dim xx As Int32
         Dim res As Integer = MsgBox("هل تريد إلغاء هذا الحجز؟", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, xapp)
-        ' MsgBox returns 7 when the user answers No.
-        If res = 7 Then
+        If res = MsgBoxResult.No Then
             Exit Sub
         End If
         ' The id of the first selected cell's row identifies the booking, so a grid row must be
@@ -228,7 +227,7 @@ Module Module1
         ' A booking whose status column already shows the cancel text is refused, so it is never
         ' refunded twice.
         If reser1.Dg3.Rows(reser1.Dg3.SelectedCells(0).RowIndex).Cells(4).Value.ToString() = "إلغاء" Then
-            MsgBox("تم إلغاء هذا الكشف من قبل", 0, xapp)
+            MsgBox("تم إلغاء هذا الكشف من قبل", MsgBoxStyle.OkOnly, xapp)
             Exit Sub
         End If
         rs = New ADODB.Recordset

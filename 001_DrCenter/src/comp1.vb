@@ -74,10 +74,9 @@ Public Class comp1
     Public Sub delete_comp()
         Dim y As Short
 
-        ' 4 + 16 gives Yes/No buttons with a critical icon; 6 is the Yes result.
-        y = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذه الشركه ؟", "Do you want to delete this company ?"), 4 + 16)
+        y = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذه الشركه ؟", "Do you want to delete this company ?"), MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
         Dim b As Boolean = False
-        If y = 6 Then
+        If y = MsgBoxResult.Yes Then
             Dim exist As Short
             exist = 0
             ' r1 is reused for each check, so every Open must be followed by Close before the next

@@ -81,7 +81,7 @@ Public Class user1
 
     Sub delete_user()
         Dim v As Short = MsgBox("هل تريد إلغاء هذا المستخدم ؟ ", MsgBoxStyle.Critical + MsgBoxStyle.YesNo)
-        If v = 6 Then
+        If v = MsgBoxResult.Yes Then
             Dim cmd As New ADODB.Command
             cmd.ActiveConnection = db
             cmd.CommandText = "Delete from users where code = ?"
