@@ -98,7 +98,7 @@ Module Module1
         SetKbLayout = False
 
         ' Set up buffer to receive locale id.
-        strBuf = New String(Chr(0), 9)
+        strBuf = New String(Chr(0), KL_NAMELENGTH)
 
         ' First, let's see if the requested locale is already loaded.
         lngReturn = GetKeyboardLayoutName(strBuf)
@@ -112,10 +112,9 @@ Module Module1
         ' and make it the default for the process.
 
         'Reset buffer.
-        strBuf = New String(Chr(0), 9)
+        strBuf = New String(Chr(0), KL_NAMELENGTH)
 
-        ' Flag 1 is KLF_ACTIVATE, so the layout becomes active as it loads.
-        lngReturn = LoadKeyboardLayout(strLocaleId & Chr(0), 1)
+        lngReturn = LoadKeyboardLayout(strLocaleId & Chr(0), KLF_ACTIVATE)
 
         ' If we're unable to load it, then we just return current setting.
         If IsDBNull(lngReturn) Then
@@ -123,7 +122,7 @@ Module Module1
         End If
 
         ' Did we successfully load it?
-        strBuf = New String(Chr(0), 9)
+        strBuf = New String(Chr(0), KL_NAMELENGTH)
 
         lngReturn = GetKeyboardLayoutName(strBuf)
         ' Again, is the current locale the one we just 

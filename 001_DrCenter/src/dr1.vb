@@ -136,7 +136,7 @@ Public Class dr1
     End Sub
 
     Private Sub TextBox1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Enter
-        SetKbLayout("00000409")
+        SetKbLayout(LANG_EN_US)
     End Sub
 
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
