@@ -292,36 +292,34 @@ Module Module1
     ''' paid, 100 refunded, 50 spent, 30 sent and 20 received give 340.
     ''' </summary>
     Public Function calc_shift(ByVal xcash_n As Int32, ByVal xscode As Int32, ByVal xs_date As Date, ByVal xe_date As Date) As Double
-        Dim ycash_n As Int32
-        ycash_n = xcash_n
         ' The dates are the parameters of the queries below, so the database reads them the same
         ' in any culture.
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
         cmd.Parameters.Append(cmd.CreateParameter("s_d", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xs_date))
         cmd.Parameters.Append(cmd.CreateParameter("e_d", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xe_date))
-        Dim rs As ADODB.Recordset, xcr, xtot As Single
+        Dim rs As ADODB.Recordset, xcr As Single
         rs = New ADODB.Recordset
         xcr = 0
 
         ' The window excludes the start and includes the end, so a row stamped exactly at a shift
         ' boundary counts in the later shift only. A null sum counts as 0.
-        cmd.CommandText = "select sum(aml) as cr from payment where isnull(type,0) = 0 and ccode =" & ycash_n & " and (P_date > ? and P_date <= ?) " : rs.Open(cmd)
+        cmd.CommandText = "select sum(aml) as cr from payment where isnull(type,0) = 0 and ccode =" & xcash_n & " and (P_date > ? and P_date <= ?) " : rs.Open(cmd)
         xcr = xcr + IIf(IsDBNull(rs.Fields("cr").Value), 0, rs.Fields("cr").Value)
 
         rs.Close()
-        cmd.CommandText = "select sum(aml) as db from payment where isnull(type,0) = 1 and ccode =" & ycash_n & " and (P_date > ? and P_date <= ?) " : rs.Open(cmd)
+        cmd.CommandText = "select sum(aml) as db from payment where isnull(type,0) = 1 and ccode =" & xcash_n & " and (P_date > ? and P_date <= ?) " : rs.Open(cmd)
         xcr = xcr - IIf(IsDBNull(rs.Fields("db").Value), 0, rs.Fields("db").Value)
 
         rs.Close()
-        cmd.CommandText = " select sum(value) as xs from dailyexp where (expdate > ? and expdate <= ?) " & " And stcode = 1 and cash_n = " & ycash_n : rs.Open(cmd)
+        cmd.CommandText = " select sum(value) as xs from dailyexp where (expdate > ? and expdate <= ?) " & " And stcode = 1 and cash_n = " & xcash_n : rs.Open(cmd)
         xcr = xcr - IIf(IsDBNull(rs.Fields("xs").Value), 0, rs.Fields("xs").Value)
         rs.Close()
-        cmd.CommandText = "SELECT Sum(cach_t.caml) AS xs From cach_t WHERE  (cdate > ? and cdate <= ?) and cach_t.cash_nf = " & ycash_n : rs.Open(cmd)
+        cmd.CommandText = "SELECT Sum(cach_t.caml) AS xs From cach_t WHERE  (cdate > ? and cdate <= ?) and cach_t.cash_nf = " & xcash_n : rs.Open(cmd)
         xcr = xcr - Format(IIf(IsDBNull(rs.Fields("xs").Value), 0, rs.Fields("xs").Value), "0.00")
 
         rs.Close()
-        cmd.CommandText = "SELECT Sum(cach_t.caml) AS xs From cach_t WHERE (cdate > ? and cdate <= ?)  and cach_t.cash_nt = " & ycash_n : rs.Open(cmd)
+        cmd.CommandText = "SELECT Sum(cach_t.caml) AS xs From cach_t WHERE (cdate > ? and cdate <= ?)  and cach_t.cash_nt = " & xcash_n : rs.Open(cmd)
         xcr = xcr + Format(IIf(IsDBNull(rs.Fields("xs").Value), 0, rs.Fields("xs").Value), "0.00")
 
         rs.Close()

@@ -446,11 +446,10 @@ Module Module2
                             MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp)
                         End If
                     Case 18
-                        Dim xrx As Short, xx As Boolean
+                        Dim xrx As Short
                         ' xar_en = 1 picks the Arabic prompt; any other value picks the English
                         ' one.
                         xrx = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذه الخدمه/المستلزم؟", "Do you to Delete this depart?"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical)
-                        xx = False
                         If xrx = MsgBoxResult.Yes Then
                             ' Runs only on Yes. Whatever the answer, put_d below reloads the grid.
                             db.Execute("Delete from items where  code = " & Val(items1.dg1.Rows(items1.dg1.SelectedCells(0).RowIndex).Cells(0).Value.ToString))
@@ -464,9 +463,8 @@ Module Module2
 
                         ' With no loans in Dg2, nothing is asked and nothing is deleted.
                         If loan1.Dg2.RowCount > 0 Then
-                            Dim xrx As Short, xx As Boolean
+                            Dim xrx As Short
                             xrx = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذه السلفه؟", "Do you to Delete this depart?"), MsgBoxStyle.YesNo Or MsgBoxStyle.Critical)
-                            xx = False
                             If xrx = MsgBoxResult.Yes Then
                                 ' Deletes by lo_id, taken from column 3 of the selected Dg2 row,
                                 ' the same column used when editing.

@@ -10,7 +10,7 @@ Public Class cash1
         ' xopen makes the form jump to the top-left corner only on first activation; later
         ' activations keep where the user moved it.
         If (xopen = 0) Then
-            Me.Location = New Point(CShort(0), CShort(0))
+            Me.Location = New Point(0, 0)
             xopen = 1
         End If
     End Sub

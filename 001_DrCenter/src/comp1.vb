@@ -8,9 +8,7 @@ Public Class comp1
         ' The form is moved to the top-left corner only on its first activation, so later
         ' activations keep where the user moved it.
         If xopen = 0 Then
-            Dim x As Short = 0
-            Dim y As Short = 0
-            Me.Location = New System.Drawing.Point(x, y)
+            Me.Location = New Point(0, 0)
             xopen = 1
         End If
     End Sub
@@ -21,7 +19,6 @@ Public Class comp1
 
    
     Private Sub comp1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        Dim key As Short = e.KeyCode
         select_key(e.KeyCode)
     End Sub
 

@@ -44,7 +44,6 @@ Public Class frm_prn
     ''' form must be open and filled in.
     ''' </summary>
     Private Sub frm_prn_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim rs As New ADODB.Recordset
         Select Case xtype
             Case 1
 

@@ -64,7 +64,6 @@ Public Class loan1
     End Sub
     Sub put_loan()
         Dim rs As New Recordset
-        Dim i As Integer
         Dim filt As String = ""
         ' With no doctor row selected, the error jumps past table2.Clear, so the advances list
         ' keeps its previous rows.
@@ -72,7 +71,6 @@ Public Class loan1
         filt = " Where   drcode = " & Val(Dg1.Rows(Dg1.SelectedCells(0).RowIndex).Cells(0).Value.ToString)
         rs.Open("select * from loan  " & filt, db)
 
-        i = 0
         table2.Clear()
         Do While Not rs.EOF
             Dim reservations As DataRow = table2.NewRow()
@@ -90,7 +88,6 @@ L0:
     End Sub
     Sub put_data()
         Dim rs As New Recordset
-        Dim i As Integer
         Dim filt As String = ""
         ' Text that Val reads as 0 searches by name, and anything else by code. For example, "ali"
         ' and "0" match on name, while "15" and "15a" both give drcode = 15.
@@ -102,7 +99,6 @@ L0:
             filt = " Where  drcode =" & Val(TextBox1.Text)
         End If
         rs.Open("select * from dr_data " & filt, db)
-        i = 0
         table1.Clear()
 
         Do While Not rs.EOF

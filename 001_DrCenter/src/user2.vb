@@ -30,7 +30,7 @@ Public Class user2
         tbl.Columns.Add("code", GetType(Integer))
         tbl.Columns.Add("name", GetType(String))
         Dim r As New ADODB.Recordset
-        r.Open("select * from dr_data", db, , )
+        r.Open("select * from dr_data", db)
         While Not r.EOF
             tbl.Rows.Add(r.Fields("drcode").Value, r.Fields("drname").Value)
             r.MoveNext()
@@ -131,7 +131,6 @@ Public Class user2
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim x As Integer
         For i = 1 To 25
-            Dim ss As String = ""
             For x = 1 To 5
                 dg2.Rows(i - 1).Cells(x).Value = True
             Next
@@ -141,7 +140,6 @@ Public Class user2
     Private Sub F1_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim ii As Integer
         If TextBox1.Text = "" Then
             MsgBox("ادخل اسم المستخدم")
             TextBox1.Focus()
@@ -173,7 +171,6 @@ Public Class user2
         For i = 1 To 25
             For j = 1 To 5
                 ss &= IIf(dg2.Rows(i - 1).Cells(j).Value = False, 0, 1)
-                ii += 1
             Next
         Next
         r1.Open("select * from users where pass = '" & Replace(TextBox2.Text, "'", "''") & "' and code <> " & xi, db)
