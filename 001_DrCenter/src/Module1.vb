@@ -211,8 +211,8 @@ Module Module1
     End Sub
     Public Sub del_reserv()
         Dim rs, rs1 As ADODB.Recordset
-        Dim ycash_no As Long
-        Dim sewt As Int64
+        Dim xid As Long
+        Dim xserial As Int64
         Dim xtot As Single
         Dim xx As Int32
         Dim res As Integer = MsgBox("هل تريد إلغاء هذا الحجز؟", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, xapp)
@@ -221,7 +221,7 @@ Module Module1
         End If
         ' The id of the first selected cell's row identifies the booking, so a grid row must be
         ' selected before this runs.
-        sewt = CLng(reser1.Dg3.Rows(reser1.Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString())
+        xserial = CLng(reser1.Dg3.Rows(reser1.Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString())
 
         ' A booking whose status column already shows the cancel text is refused, so it is never
         ' refunded twice.
@@ -231,40 +231,40 @@ Module Module1
         End If
         rs = New ADODB.Recordset
         rs1 = New ADODB.Recordset
-        rs1.Open("select sum(aml) as xtot from payment where  an_serial = " & sewt, db)
+        rs1.Open("select sum(aml) as xtot from payment where  an_serial = " & xserial, db)
         ' The total is rounded to two decimals before it is stored as a Single. A booking with no
         ' payments refunds 0.
         xtot = Format(IIf(IsDBNull(rs1.Fields("xtot").Value), 0, rs1.Fields("xtot").Value), "0.00")
         rs1.Close()
-        rs1.Open("select * from test_data where serial = " & sewt, db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        rs1.Open("select * from test_data where serial = " & xserial, db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         rs.Open("Select max(id) as lcode from payment ", db)
         If rs.RecordCount = 0 Then
-            ycash_no = 1
+            xid = 1
         Else
             ' On an empty table max(id) is null, so the first id becomes 0 + 1 = 1. Two machines
             ' cancelling at the same moment can read the same max.
-            ycash_no = IIf(IsDBNull(rs.Fields("lcode").Value), 0, rs.Fields("lcode").Value) + 1
+            xid = IIf(IsDBNull(rs.Fields("lcode").Value), 0, rs.Fields("lcode").Value) + 1
         End If
         rs.Close()
-        Dim wx_as As cash_t
+        Dim x_cash As cash_t
         xx = FreeFile()
         ' Record length is Len(cash_t), which is 4 bytes. If record 1 cannot be read, the refund
         ' is booked to cashier 0.
-        FileOpen(xx, My.Application.Info.DirectoryPath & "\cash_def.stk", OpenMode.Random, , , Len(wx_as))
+        FileOpen(xx, My.Application.Info.DirectoryPath & "\cash_def.stk", OpenMode.Random, , , Len(x_cash))
         Try
-            FileGet(xx, wx_as, 1)
+            FileGet(xx, x_cash, 1)
         Catch
-            wx_as.xcash = 0
+            x_cash.xcash = 0
         End Try
         FileClose(xx)
 
         rs.Open("Select * from payment ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         rs.AddNew()
-        rs.Fields("an_serial").Value = sewt
+        rs.Fields("an_serial").Value = xserial
         rs.Fields("pay_t").Value = 0
-        rs.Fields("ccode").Value = wx_as.xcash
+        rs.Fields("ccode").Value = x_cash.xcash
         rs.Fields("pcode").Value = rs1.Fields("pcode").Value
-        rs.Fields("id").Value = ycash_no
+        rs.Fields("id").Value = xid
         rs.Fields("aml").Value = xtot
         rs.Fields("p_date").Value = Now
         ' Type 1 is the refund type, so calc_shift subtracts this row from the cashier's shift.
@@ -281,7 +281,7 @@ Module Module1
         ' saved, and before the log entry that records the new stat.
         rs1.Fields("stat").Value = 2
         rs1.Update()
-        writ_res_log(rs1.Fields("serial").Value, rs1.Fields("pcode").Value, rs1.Fields("drcode").Value, "إلغاء ", rs1.Fields("r_type").Value, rs1.Fields("stat").Value, rs1.Fields("price").Value, IIf(IsDBNull(rs1.Fields("price").Value), 0, rs1.Fields("price").Value) + IIf(IsDBNull(rs1.Fields("tot_serv").Value), 0, rs1.Fields("tot_serv").Value), wx_as.xcash)
+        writ_res_log(rs1.Fields("serial").Value, rs1.Fields("pcode").Value, rs1.Fields("drcode").Value, "إلغاء ", rs1.Fields("r_type").Value, rs1.Fields("stat").Value, rs1.Fields("price").Value, IIf(IsDBNull(rs1.Fields("price").Value), 0, rs1.Fields("price").Value) + IIf(IsDBNull(rs1.Fields("tot_serv").Value), 0, rs1.Fields("tot_serv").Value), x_cash.xcash)
         rs1.Close()
         reser1.put_data()
 
