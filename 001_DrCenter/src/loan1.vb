@@ -73,14 +73,14 @@ Public Class loan1
 
         table2.Clear()
         Do While Not rs.EOF
-            Dim reservations As DataRow = table2.NewRow()
+            Dim row As DataRow = table2.NewRow()
             ' Dates are stored as year-first text, so sorting the text matches date order.
-            reservations(0) = Format(rs("ldate").Value, "yyyy/MM/dd")
-            reservations(1) = rs("aml").Value
-            reservations(2) = rs("note").Value
+            row(0) = Format(rs("ldate").Value, "yyyy/MM/dd")
+            row(1) = rs("aml").Value
+            row(2) = rs("note").Value
             ' lo_id goes into the hidden fourth column.
-            reservations(3) = rs("lo_id").Value
-            table2.Rows.Add(reservations)
+            row(3) = rs("lo_id").Value
+            table2.Rows.Add(row)
             rs.MoveNext()
         Loop
         rs.Close()
@@ -102,10 +102,10 @@ L0:
         table1.Clear()
 
         Do While Not rs.EOF
-            Dim reservations As DataRow = table1.NewRow()
-            reservations(0) = rs("drcode").Value
-            reservations(1) = rs("drname").Value
-            table1.Rows.Add(reservations)
+            Dim row As DataRow = table1.NewRow()
+            row(0) = rs("drcode").Value
+            row(1) = rs("drname").Value
+            table1.Rows.Add(row)
             rs.MoveNext()
         Loop
         rs.Close()
