@@ -72,7 +72,6 @@ Public Class comp1
         Dim y As Short
 
         y = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذه الشركه ؟", "Do you want to delete this company ?"), MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
-        Dim b As Boolean = False
         If y = MsgBoxResult.Yes Then
             Dim exist As Short
             exist = 0

@@ -52,7 +52,6 @@ Public Class frm_prn
                 Dim aa As New ReportDocument
                 aa.Load(My.Application.Info.DirectoryPath & "\prn1.rpt")
 
-                Dim crTableLogoninfos As New TableLogOnInfos
                 Dim crTableLogoninfo As New TableLogOnInfo
                 Dim crConnectionInfo As New ConnectionInfo
                 With crConnectionInfo
@@ -106,7 +105,6 @@ Public Class frm_prn
 
                 Dim aa As New ReportDocument
                 aa.Load(My.Application.Info.DirectoryPath & "\CrystalReport11.rpt")
-                Dim crTableLogoninfos_1a As New TableLogOnInfos
                 Dim crTableLogoninfo_1a As New TableLogOnInfo
                 Dim crConnectionInfo_1a As New ConnectionInfo
                 With crConnectionInfo_1a
@@ -139,7 +137,6 @@ Public Class frm_prn
 
                 Dim aa As New ReportDocument
                 aa.Load(My.Application.Info.DirectoryPath & "\rep_1.rpt")
-                Dim crTableLogoninfos_1 As New TableLogOnInfos
                 Dim crTableLogoninfo_1 As New TableLogOnInfo
                 Dim crConnectionInfo_1 As New ConnectionInfo
                 With crConnectionInfo_1
@@ -156,8 +153,6 @@ Public Class frm_prn
                     crTableLogoninfo_1.ConnectionInfo = crConnectionInfo_1
                     CrTable_1.ApplyLogOnInfo(crTableLogoninfo_1)
                 Next
-                Dim arParams As New ParameterValues
-                Dim discreteParam As New ParameterDiscreteValue
 
                 Dim t21 As TextObject = aa.ReportDefinition.ReportObjects("text7")
 
@@ -214,7 +209,6 @@ Public Class frm_prn
 
 
                 aa.Load(My.Application.Info.DirectoryPath & "\rep_2.rpt")
-                Dim crTableLogoninfos_2 As New TableLogOnInfos
                 Dim crTableLogoninfo_2 As New TableLogOnInfo
                 Dim crConnectionInfo_2 As New ConnectionInfo
                 With crConnectionInfo_2
@@ -231,9 +225,6 @@ Public Class frm_prn
                     crTableLogoninfo_2.ConnectionInfo = crConnectionInfo_2
                     CrTable_2.ApplyLogOnInfo(crTableLogoninfo_2)
                 Next
-
-                Dim arParams As New ParameterValues
-                Dim discreteParam As New ParameterDiscreteValue
 
                 Dim t21 As TextObject = aa.ReportDefinition.ReportObjects("text7")
 
@@ -297,7 +288,6 @@ Public Class frm_prn
 
                 Dim aa As New ReportDocument
                 aa.Load(My.Application.Info.DirectoryPath & "\rep_3.rpt")
-                Dim crTableLogoninfos_1 As New TableLogOnInfos
                 Dim crTableLogoninfo_1 As New TableLogOnInfo
                 Dim crConnectionInfo_1 As New ConnectionInfo
                 With crConnectionInfo_1
