@@ -5,7 +5,7 @@ Imports Microsoft.Win32
 Module Module3
 
     'DSN constant values, you can use the
-    'vbApiNuuL value for the Null value
+    'vbAPINull value for the Null value
     Const vbAPINull As Int32 = 0
     'The long value for creating a new DSN
     Const ODBC_ADD_DSN As Int16 = 1
