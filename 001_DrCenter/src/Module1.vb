@@ -98,7 +98,7 @@ Module Module1
         SetKbLayout = False
 
         ' Set up buffer to receive locale id.
-        strBuf = New String(Chr(0), 9)
+        strBuf = New String(Chr(0), KL_NAMELENGTH)
 
         ' First, let's see if the requested locale is already loaded.
         lngReturn = GetKeyboardLayoutName(strBuf)
@@ -112,10 +112,9 @@ Module Module1
         ' and make it the default for the process.
 
         'Reset buffer.
-        strBuf = New String(Chr(0), 9)
+        strBuf = New String(Chr(0), KL_NAMELENGTH)
 
-        ' Flag 1 is KLF_ACTIVATE, so the layout becomes active as it loads.
-        lngReturn = LoadKeyboardLayout(strLocaleId & Chr(0), 1)
+        lngReturn = LoadKeyboardLayout(strLocaleId & Chr(0), KLF_ACTIVATE)
 
         ' If we're unable to load it, then we just return current setting.
         If IsDBNull(lngReturn) Then
@@ -123,7 +122,7 @@ Module Module1
         End If
 
         ' Did we successfully load it?
-        strBuf = New String(Chr(0), 9)
+        strBuf = New String(Chr(0), KL_NAMELENGTH)
 
         lngReturn = GetKeyboardLayoutName(strBuf)
         ' Again, is the current locale the one we just 
@@ -212,61 +211,60 @@ Module Module1
     End Sub
     Public Sub del_reserv()
         Dim rs, rs1 As ADODB.Recordset
-        Dim ycash_no As Long
-        Dim sewt As Int64
+        Dim xid As Long
+        Dim xserial As Int64
         Dim xtot As Single
         Dim xx As Int32
         Dim res As Integer = MsgBox("هل تريد إلغاء هذا الحجز؟", MsgBoxStyle.YesNo + MsgBoxStyle.Critical, xapp)
-        ' MsgBox returns 7 when the user answers No.
-        If res = 7 Then
+        If res = MsgBoxResult.No Then
             Exit Sub
         End If
         ' The id of the first selected cell's row identifies the booking, so a grid row must be
         ' selected before this runs.
-        sewt = CLng(reser1.Dg3.Rows(reser1.Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString())
+        xserial = CLng(reser1.Dg3.Rows(reser1.Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString())
 
         ' A booking whose status column already shows the cancel text is refused, so it is never
         ' refunded twice.
         If reser1.Dg3.Rows(reser1.Dg3.SelectedCells(0).RowIndex).Cells(4).Value.ToString() = "إلغاء" Then
-            MsgBox("تم إلغاء هذا الكشف من قبل", 0, xapp)
+            MsgBox("تم إلغاء هذا الكشف من قبل", MsgBoxStyle.OkOnly, xapp)
             Exit Sub
         End If
         rs = New ADODB.Recordset
         rs1 = New ADODB.Recordset
-        rs1.Open("select sum(aml) as xtot from payment where  an_serial = " & sewt, db)
+        rs1.Open("select sum(aml) as xtot from payment where  an_serial = " & xserial, db)
         ' The total is rounded to two decimals before it is stored as a Single. A booking with no
         ' payments refunds 0.
         xtot = Format(IIf(IsDBNull(rs1.Fields("xtot").Value), 0, rs1.Fields("xtot").Value), "0.00")
         rs1.Close()
-        rs1.Open("select * from test_data where serial = " & sewt, db, 2, 3)
+        rs1.Open("select * from test_data where serial = " & xserial, db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         rs.Open("Select max(id) as lcode from payment ", db)
         If rs.RecordCount = 0 Then
-            ycash_no = 1
+            xid = 1
         Else
             ' On an empty table max(id) is null, so the first id becomes 0 + 1 = 1. Two machines
             ' cancelling at the same moment can read the same max.
-            ycash_no = IIf(IsDBNull(rs.Fields("lcode").Value), 0, rs.Fields("lcode").Value) + 1
+            xid = IIf(IsDBNull(rs.Fields("lcode").Value), 0, rs.Fields("lcode").Value) + 1
         End If
         rs.Close()
-        Dim wx_as As cash_t
+        Dim x_cash As cash_t
         xx = FreeFile()
         ' Record length is Len(cash_t), which is 4 bytes. If record 1 cannot be read, the refund
         ' is booked to cashier 0.
-        FileOpen(xx, My.Application.Info.DirectoryPath & "\cash_def.stk", OpenMode.Random, , , Len(wx_as))
+        FileOpen(xx, My.Application.Info.DirectoryPath & "\cash_def.stk", OpenMode.Random, , , Len(x_cash))
         Try
-            FileGet(xx, wx_as, 1)
+            FileGet(xx, x_cash, 1)
         Catch
-            wx_as.xcash = 0
+            x_cash.xcash = 0
         End Try
         FileClose(xx)
 
-        rs.Open("Select * from payment ", db, 2, 3)
+        rs.Open("Select * from payment ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         rs.AddNew()
-        rs.Fields("an_serial").Value = sewt
+        rs.Fields("an_serial").Value = xserial
         rs.Fields("pay_t").Value = 0
-        rs.Fields("ccode").Value = wx_as.xcash
+        rs.Fields("ccode").Value = x_cash.xcash
         rs.Fields("pcode").Value = rs1.Fields("pcode").Value
-        rs.Fields("id").Value = ycash_no
+        rs.Fields("id").Value = xid
         rs.Fields("aml").Value = xtot
         rs.Fields("p_date").Value = Now
         ' Type 1 is the refund type, so calc_shift subtracts this row from the cashier's shift.
@@ -283,7 +281,7 @@ Module Module1
         ' saved, and before the log entry that records the new stat.
         rs1.Fields("stat").Value = 2
         rs1.Update()
-        writ_res_log(rs1.Fields("serial").Value, rs1.Fields("pcode").Value, rs1.Fields("drcode").Value, "إلغاء ", rs1.Fields("r_type").Value, rs1.Fields("stat").Value, rs1.Fields("price").Value, IIf(IsDBNull(rs1.Fields("price").Value), 0, rs1.Fields("price").Value) + IIf(IsDBNull(rs1.Fields("tot_serv").Value), 0, rs1.Fields("tot_serv").Value), wx_as.xcash)
+        writ_res_log(rs1.Fields("serial").Value, rs1.Fields("pcode").Value, rs1.Fields("drcode").Value, "إلغاء ", rs1.Fields("r_type").Value, rs1.Fields("stat").Value, rs1.Fields("price").Value, IIf(IsDBNull(rs1.Fields("price").Value), 0, rs1.Fields("price").Value) + IIf(IsDBNull(rs1.Fields("tot_serv").Value), 0, rs1.Fields("tot_serv").Value), x_cash.xcash)
         rs1.Close()
         reser1.put_data()
 
@@ -294,36 +292,34 @@ Module Module1
     ''' paid, 100 refunded, 50 spent, 30 sent and 20 received give 340.
     ''' </summary>
     Public Function calc_shift(ByVal xcash_n As Int32, ByVal xscode As Int32, ByVal xs_date As Date, ByVal xe_date As Date) As Double
-        Dim ycash_n As Int32
-        ycash_n = xcash_n
         ' The dates are the parameters of the queries below, so the database reads them the same
         ' in any culture.
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
         cmd.Parameters.Append(cmd.CreateParameter("s_d", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xs_date))
         cmd.Parameters.Append(cmd.CreateParameter("e_d", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xe_date))
-        Dim rs As ADODB.Recordset, xcr, xtot As Single
+        Dim rs As ADODB.Recordset, xcr As Single
         rs = New ADODB.Recordset
         xcr = 0
 
         ' The window excludes the start and includes the end, so a row stamped exactly at a shift
         ' boundary counts in the later shift only. A null sum counts as 0.
-        cmd.CommandText = "select sum(aml) as cr from payment where isnull(type,0) = 0 and ccode =" & ycash_n & " and (P_date > ? and P_date <= ?) " : rs.Open(cmd)
+        cmd.CommandText = "select sum(aml) as cr from payment where isnull(type,0) = 0 and ccode =" & xcash_n & " and (P_date > ? and P_date <= ?) " : rs.Open(cmd)
         xcr = xcr + IIf(IsDBNull(rs.Fields("cr").Value), 0, rs.Fields("cr").Value)
 
         rs.Close()
-        cmd.CommandText = "select sum(aml) as db from payment where isnull(type,0) = 1 and ccode =" & ycash_n & " and (P_date > ? and P_date <= ?) " : rs.Open(cmd)
+        cmd.CommandText = "select sum(aml) as db from payment where isnull(type,0) = 1 and ccode =" & xcash_n & " and (P_date > ? and P_date <= ?) " : rs.Open(cmd)
         xcr = xcr - IIf(IsDBNull(rs.Fields("db").Value), 0, rs.Fields("db").Value)
 
         rs.Close()
-        cmd.CommandText = " select sum(value) as xs from dailyexp where (expdate > ? and expdate <= ?) " & " And stcode = 1 and cash_n = " & ycash_n : rs.Open(cmd)
+        cmd.CommandText = " select sum(value) as xs from dailyexp where (expdate > ? and expdate <= ?) " & " And stcode = 1 and cash_n = " & xcash_n : rs.Open(cmd)
         xcr = xcr - IIf(IsDBNull(rs.Fields("xs").Value), 0, rs.Fields("xs").Value)
         rs.Close()
-        cmd.CommandText = "SELECT Sum(cach_t.caml) AS xs From cach_t WHERE  (cdate > ? and cdate <= ?) and cach_t.cash_nf = " & ycash_n : rs.Open(cmd)
+        cmd.CommandText = "SELECT Sum(cach_t.caml) AS xs From cach_t WHERE  (cdate > ? and cdate <= ?) and cach_t.cash_nf = " & xcash_n : rs.Open(cmd)
         xcr = xcr - Format(IIf(IsDBNull(rs.Fields("xs").Value), 0, rs.Fields("xs").Value), "0.00")
 
         rs.Close()
-        cmd.CommandText = "SELECT Sum(cach_t.caml) AS xs From cach_t WHERE (cdate > ? and cdate <= ?)  and cach_t.cash_nt = " & ycash_n : rs.Open(cmd)
+        cmd.CommandText = "SELECT Sum(cach_t.caml) AS xs From cach_t WHERE (cdate > ? and cdate <= ?)  and cach_t.cash_nt = " & xcash_n : rs.Open(cmd)
         xcr = xcr + Format(IIf(IsDBNull(rs.Fields("xs").Value), 0, rs.Fields("xs").Value), "0.00")
 
         rs.Close()
@@ -336,7 +332,7 @@ Module Module1
         ' State 0 means closed. The shared recordset is opened on first use and stays open, so
         ' each call only appends and saves one row.
         If res_log.State = 0 Then
-            res_log.Open("select * from res_log ", db, 2, 3)
+            res_log.Open("select * from res_log ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         End If
         res_log.AddNew()
         res_log.Fields("serial").Value = xserial

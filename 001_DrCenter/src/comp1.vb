@@ -8,9 +8,7 @@ Public Class comp1
         ' The form is moved to the top-left corner only on its first activation, so later
         ' activations keep where the user moved it.
         If xopen = 0 Then
-            Dim x As Short = 0
-            Dim y As Short = 0
-            Me.Location = New System.Drawing.Point(x, y)
+            Me.Location = New Point(0, 0)
             xopen = 1
         End If
     End Sub
@@ -21,7 +19,6 @@ Public Class comp1
 
    
     Private Sub comp1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        Dim key As Short = e.KeyCode
         select_key(e.KeyCode)
     End Sub
 
@@ -74,10 +71,8 @@ Public Class comp1
     Public Sub delete_comp()
         Dim y As Short
 
-        ' 4 + 16 gives Yes/No buttons with a critical icon; 6 is the Yes result.
-        y = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذه الشركه ؟", "Do you want to delete this company ?"), 4 + 16)
-        Dim b As Boolean = False
-        If y = 6 Then
+        y = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذه الشركه ؟", "Do you want to delete this company ?"), MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
+        If y = MsgBoxResult.Yes Then
             Dim exist As Short
             exist = 0
             ' r1 is reused for each check, so every Open must be followed by Close before the next
