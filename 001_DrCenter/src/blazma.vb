@@ -17,11 +17,11 @@ Public Class blazma
     ''' <summary>
     ''' The form has KeyPreview set, so it gets keys even when a child control has focus.
     ''' </summary>
-    Private Sub subling1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub blazma_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         select_key(e.KeyCode)
     End Sub
 
-    Private Sub subling1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub blazma_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         r1 = New Recordset
         xfrm = 13

@@ -1,7 +1,7 @@
 Public Class dosag1
     Dim r1 As ADODB.Recordset
     Dim xopen As Integer
-    Private Sub dr1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub dosag1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' The form moves to the top-left only on its first activation, so later activations keep
         ' where the user moved it.
         If xopen = 0 Then Me.Location = New Point(0, 0) : xopen = 1
@@ -12,7 +12,7 @@ Public Class dosag1
         xfrm = 0
     End Sub
 
-    Private Sub dr1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub dosag1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Select Case e.KeyCode
             ' Adding is checked against permission 117; editing and deleting against 118.
             Case Keys.F1
@@ -45,7 +45,7 @@ Public Class dosag1
         End Select
     End Sub
 
-    Private Sub dosag11_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub dosag1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         r1 = New ADODB.Recordset
         If xar_en = 1 Then
             Label7.Text = "بحث"

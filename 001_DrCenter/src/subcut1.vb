@@ -20,11 +20,11 @@ Public Class subcut1
         xfrm = 9
     End Sub
 
-    Private Sub subling1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub subcut1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Call select_key(e.KeyCode)
     End Sub
 
-    Private Sub subling1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub subcut1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         r1 = New Recordset
 
         xfrm = 9

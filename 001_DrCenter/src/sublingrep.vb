@@ -20,7 +20,7 @@ Public Class sublingrep
         End If
     End Sub
 
-    Private Sub subcutrep_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub sublingrep_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         r1 = New Recordset
         ' One numbering column plus Drop, Date and Sign for each of four bottles: 1 + 4 × 3 = 13.
         DG3.ColumnCount = 13
