@@ -43,10 +43,10 @@ Partial Public Class clinck
                 TextBox1.Text = IIf(IsDBNull(r2.Fields("ls").Value), 0, r2.Fields("ls").Value) + 1
             End If
             r2.Close()
-            r2.Open("select * from p_data", db, 2, 3)
+            r2.Open("select * from p_data", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             r2.Addnew()
         Else
-            r2.Open("select * from p_data where ser_ = " & Val(TextBox1.Text), db, 2, 3)
+            r2.Open("select * from p_data where ser_ = " & Val(TextBox1.Text), db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         End If
         r2.Fields("ser_").Value = Val(TextBox1.Text)
         r2.Fields("pcode").Value = Val(TextBox2.Text)
@@ -78,7 +78,7 @@ Partial Public Class clinck
         ' Drug lines are replaced as a whole: the old rows for this visit are deleted and the grid
         ' is written back, so a removed grid row disappears from the table.
         db.Execute("delete  from d_data where ser_ = " & Val(TextBox1.Text))
-        r2.Open("select * from d_data", db, 2, 3)
+        r2.Open("select * from d_data", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         For I = 1 To D2.RowCount
             r2.Addnew()
             r2.Fields("ser_").Value = Val(TextBox1.Text)
@@ -245,7 +245,7 @@ Partial Public Class clinck
         ' print2 is emptied and refilled with this visit's drugs only; the report reads its lines
         ' from this table.
         db.Execute("delete from print2")
-        r_print.Open("select * from print2", db, 2, 3)
+        r_print.Open("select * from print2", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         write_log("clinic ---1")
         For I = 0 To D2.RowCount - 1
             r_print.Addnew()

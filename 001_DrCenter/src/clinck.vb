@@ -104,9 +104,8 @@ Partial Public Class clinck
             xserverx = rs2get.xserver
             FileClose(f)
             db2 = New ADODB.Connection()
-            ' 3 is the ADO client-side cursor. A CommandTimeout of 0 lets commands on db2 wait
-            ' without limit.
-            db2.CursorLocation = 3
+            ' A CommandTimeout of 0 lets commands on db2 wait without limit.
+            db2.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             db2.CommandTimeout = 0
 
 

@@ -36,7 +36,7 @@ Public Class dosag2
         cmd.ActiveConnection = db
         cmd.CommandText = "select * from dosage where code = ?"
         cmd.Parameters.Append(cmd.CreateParameter("code", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, xccode))
-        r1.Open(cmd, , 2, 3)
+        r1.Open(cmd, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -49,7 +49,7 @@ Public Class dosag2
             r1.Open("Select max(code) as lcode from dosage ", db)
             Dim xi As Integer = IIf(IsDBNull(r1.Fields("lcode").Value), 0, r1.Fields("lcode").Value) + 1
             r1.Close()
-            r1.Open("select * from dosage ", db, 2, 3)
+            r1.Open("select * from dosage ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             r1.AddNew()
             r1.Fields("code").Value = xi
         Else

@@ -50,7 +50,7 @@ Public Class drugs2
         cmd.ActiveConnection = IIf(DRUGS.xdrug_way = 1, db2, db)
         cmd.CommandText = IIf(DRUGS.xdrug_way = 1, "select * from items where nitemcode = ?", "select * from drugs where drg_code = ?")
         cmd.Parameters.Append(cmd.CreateParameter("drg_code", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, xccode))
-        r1.Open(cmd, , 2, 3)
+        r1.Open(cmd, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -63,7 +63,7 @@ Public Class drugs2
             r1.Open("Select max(drg_code) as lcode from drugs ", db)
             Dim xi As Integer = IIf(IsDBNull(r1.Fields("lcode").Value), 0, r1.Fields("lcode").Value) + 1
             r1.Close()
-            r1.Open("select * from drugs ", db, 2, 3)
+            r1.Open("select * from drugs ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             r1.AddNew()
             r1.Fields("drg_code").Value = xi
         Else

@@ -378,7 +378,7 @@ Public Class skin_test
         save_skin()
     End Sub
     Sub save_skin()
-        r1.Open("select * from skin ", db, 2, 3)
+        r1.Open("select * from skin ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         r1.AddNew()
         r1.Fields("ctrlp2").Value = Dg2.Rows(0).Cells(3).Value
         r1.Fields("ctrlp1").Value = Dg2.Rows(0).Cells(2).Value
