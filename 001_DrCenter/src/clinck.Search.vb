@@ -258,8 +258,7 @@ Partial Public Class clinck
     End Sub
 
     Private Sub TextBox6_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox6.Enter
-        ' 00000409 is the Windows keyboard layout identifier for US English.
-        SetKbLayout("00000409")
+        SetKbLayout(LANG_EN_US)
     End Sub
 
     Private Sub TextBox6_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox6.KeyDown

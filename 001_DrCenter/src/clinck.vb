@@ -408,8 +408,7 @@ Partial Public Class clinck
     End Sub
 
     Private Sub TextBox4_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.Enter
-        ' 00000409 is the US English keyboard layout, applied on entry to TextBox4.
-        SetKbLayout("00000409")
+        SetKbLayout(LANG_EN_US)
     End Sub
 
     Private Sub TextBox2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.GotFocus

@@ -139,7 +139,7 @@ Public Class dosag1
     End Sub
 
     Private Sub TextBox1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Enter
-        SetKbLayout("00000409")
+        SetKbLayout(LANG_EN_US)
     End Sub
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         ' Every keystroke re-runs the query and rebuilds the grid.
