@@ -21,8 +21,6 @@ Public Class DRUGS
     End Sub
 
     Private Sub DRUGS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        Dim KeyCode As Int16 = e.KeyCode
-
         ' KeyPreview is set on the form, so keys reach this handler before the focused control.
         select_key(e.KeyCode)
     End Sub

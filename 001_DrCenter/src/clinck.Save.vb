@@ -257,10 +257,9 @@ Partial Public Class clinck
         r_print.Update()
         r_print.Close()
 
-        Dim rp As Object
         write_log("clinic ---2 ---" & xC_printer)
         ' The default printer is switched to xC_printer before either print path runs.
-        rp = SetDefaultPrinter(Trim(xC_printer))
+        SetDefaultPrinter(Trim(xC_printer))
         ' Checked shows the prescription in frm_prn with the test serial as a Code128 barcode;
         ' unchecked prints prn1.rpt straight to the printer.
         If CheckBox1.Checked Then

@@ -6,10 +6,7 @@ Public Class skin_test
     Dim xopen As Short
     Private Sub skin_test_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         If xopen = 0 Then
-            Dim X1, Y1 As Short
-            X1 = 0
-            Y1 = 0
-            Me.Location = New Point(X1, Y1)
+            Me.Location = New Point(0, 0)
             xopen = 1
         End If
 

@@ -7,10 +7,7 @@ Public Class subcutrep
     ''' </summary>
     Private Sub subcutrep_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         If xopen = 0 Then
-            Dim ytop As Short, xleft As Short
-            ytop = 0
-            xleft = 0
-            Me.Location = New Point(xleft, ytop)
+            Me.Location = New Point(0, 0)
             xopen = 1
         End If
 

@@ -10,10 +10,7 @@ Public Class subling1
         ' The form is moved to the top-left corner only on its first activation, so later
         ' activations keep where the user put it.
         If xopen = 0 Then
-            Dim h As Short, w As Short
-            h = 0
-            w = 0
-            Me.Location = New System.Drawing.Point(h, w)
+            Me.Location = New System.Drawing.Point(0, 0)
             xopen = 1
         End If
 

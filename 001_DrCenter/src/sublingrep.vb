@@ -11,11 +11,7 @@ Public Class sublingrep
         ' Moves the form to the top-left corner only on the first activation, so refocusing it
         ' later leaves it wherever the user dragged it.
         If xopen = 0 Then
-            Dim ax, ay As Short
-            ax = 0
-            ay = 0
-
-            Me.Location = New Point(ax, ay)
+            Me.Location = New Point(0, 0)
             xopen = 1
         End If
     End Sub
