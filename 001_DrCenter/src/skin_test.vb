@@ -455,31 +455,31 @@ Public Class skin_test
             "patient.comp = comp_cat.ccode AND patient.comp_cat = comp_cat.cat_code LEFT OUTER JOIN " & _
             "company ON patient.comp = company.ccode where patient.pcode = " & xpcode, db)
         Dim mydisc As Integer
-        Dim disc2 As Short
-        Dim x_pat, x_com As Single
-        Dim pric As Single
+        Dim xcomp As Short
+        Dim x_net, x_pat As Single
+        Dim pat_pers As Single
 
         If r2.RecordCount = 0 Then
-            pric = 100
+            pat_pers = 100
             mydisc = 0
         Else
             If IIf(IsDBNull(r2.Fields("skin").Value), 0, r2.Fields("skin").Value) <> 1 Then
-                pric = 100
+                pat_pers = 100
                 mydisc = 0
             Else
-                pric = IIf(IsDBNull(r2.Fields("cat_pers").Value), 0, r2.Fields("cat_pers").Value)
+                pat_pers = IIf(IsDBNull(r2.Fields("cat_pers").Value), 0, r2.Fields("cat_pers").Value)
                 mydisc = IIf(IsDBNull(r2.Fields("disc").Value), 0, r2.Fields("disc").Value)
-                disc2 = r2.Fields("comp").Value
+                xcomp = r2.Fields("comp").Value
             End If
         End If
         r2.Close()
-        x_pat = Val(TextBox1.Text) - (Val(TextBox1.Text) * mydisc / 100)
-        x_com = (x_pat * pric / 100)
-        r1.Fields("cocode").Value = disc2
+        x_net = Val(TextBox1.Text) - (Val(TextBox1.Text) * mydisc / 100)
+        x_pat = (x_net * pat_pers / 100)
+        r1.Fields("cocode").Value = xcomp
         r1.Fields("price").Value = Val(TextBox1.Text)
         r1.Fields("disc").Value = mydisc
-        r1.Fields("prs_pat").Value = x_com
-        r1.Fields("prs_com").Value = x_pat - x_com
+        r1.Fields("prs_pat").Value = x_pat
+        r1.Fields("prs_com").Value = x_net - x_pat
         db.Execute("delete from skin where serial = " & xser)
         r1.Update()
         r1.Close()
