@@ -39,7 +39,7 @@ Public Class DRUGS
         xdrug_way = IIf(IsDBNull(r1.Fields("drug_way").Value), 0, r1.Fields("drug_way").Value)
         r1.Close()
         If xdrug_way = 1 Then
-            Dim xx2, xx3 As String
+            Dim xcatalog, xsource As String
 
             Dim fileno As Integer
             Dim ss As ztype
@@ -48,15 +48,15 @@ Public Class DRUGS
             fileno = FreeFile()
             FileOpen(fileno, My.Application.Info.DirectoryPath + "\" + "datacontmp.stk", OpenMode.Random, , , Len(ss))
             FileGet(fileno, ss, 1)
-            xx2 = ss.xdata
-            xx3 = ss.xserver
+            xcatalog = ss.xdata
+            xsource = ss.xserver
             FileClose(fileno)
 
 
             db2 = New ADODB.Connection
             db2.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             db2.CommandTimeout = 0
-            db2.Open("Provider=SQLOLEDB.1;Password=" + xnet_pass + ";Persist Security Info=True;User ID=sa;Initial Catalog= " + xx2 + ";Data Source=" + xx3)
+            db2.Open("Provider=SQLOLEDB.1;Password=" + xnet_pass + ";Persist Security Info=True;User ID=sa;Initial Catalog= " + xcatalog + ";Data Source=" + xsource)
             ' Each ALTER fails once its column already exists, and errors are ignored so these
             ' columns are added only on the first run. They must exist before put_data selects
             ' Concentration, Form and Diagnosise.

@@ -16,13 +16,13 @@ Public Class skin_test
         r2 = New ADODB.Recordset
         r1 = New ADODB.Recordset
         Dg2.ColumnCount = 2
-        Dim mmm As New DataGridViewCheckBoxColumn()
+        Dim chk_col As New DataGridViewCheckBoxColumn()
         Dg2.DefaultCellStyle.BackColor = Color.Khaki
 
         Dg2.CellBorderStyle = Windows.Forms.DataGridViewCellBorderStyle.Raised
         Dg2.Columns(0).DefaultCellStyle.Font = New Font("tahoma", 9, FontStyle.Bold)
         Dg2.Columns(1).DefaultCellStyle.Font = New Font("tahoma", 9, FontStyle.Bold)
-        Dg2.Columns.Add(mmm)
+        Dg2.Columns.Add(chk_col)
         Dg2.Columns.Add("dd", "ddd")
 
         Dg2.Columns(3).DefaultCellStyle.Font = New Font("tahoma", 9, FontStyle.Bold)
