@@ -158,16 +158,16 @@ Public Class DRUGS
             Dim resp As Int16
             resp = MsgBox("Do you to Delete this Drug?", vbYesNo + vbCritical)
             Dim rr As ADODB.Recordset
-            Dim xdel As Boolean = False
+            Dim xused As Boolean = False
             If resp = vbYes Then
                 rr = New ADODB.Recordset
                 rr.Open("select * from d_data where d_code = " & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString), db)
                 ' Any d_data row with this code blocks the delete.
                 If rr.RecordCount > 0 Then
-                    xdel = True
+                    xused = True
                 End If
                 rr.Close()
-                If xdel = False Then
+                If xused = False Then
                     db.Execute("Delete from drugs where  drg_code = " & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString))
                 Else
                     MsgBox("لا يمكن الغاء هذه العياده")

@@ -279,9 +279,7 @@ Partial Public Class clinck
     End Sub
     Sub sear2()
         Dim i As Integer
-        ' This local xv2 hides the field of the same name, so building display text here never
-        ' touches the re-entry guard.
-        Dim xdoc, xstr, xv2 As String
+        Dim xdoc, xstr, xname As String
         If xsr_typ = 1 Then
             If TextBox6.Text = "" Then
                 xdoc = ""
@@ -358,14 +356,14 @@ Partial Public Class clinck
                 D3.Rows(i).Cells(3).Value = IIf(IsDBNull(r1.Fields("diagnosise").Value), "", r1.Fields("diagnosise").Value)
                 ' Builds "name - concentration - form" and drops empty parts. For example,
                 ' Paracetamol, 500mg and Tab give "Paracetamol - 500mg - Tab".
-                xv2 = r1("drg_name").Value
+                xname = r1("drg_name").Value
                 If IIf(IsDBNull(r1.Fields("Concentration").Value), "", r1.Fields("Concentration").Value) <> "" Then
-                    xv2 = xv2 & " - " & r1.Fields("Concentration").Value
+                    xname = xname & " - " & r1.Fields("Concentration").Value
                 End If
                 If IIf(IsDBNull(r1.Fields("Form").Value), "", r1.Fields("Form").Value) <> "" Then
-                    xv2 = xv2 & " - " & r1.Fields("form").Value
+                    xname = xname & " - " & r1.Fields("form").Value
                 End If
-                D3.Rows(i).Cells(0).Value = xv2
+                D3.Rows(i).Cells(0).Value = xname
                 If xdrug_way = 1 Then
                     ' The summed stock is stored in column 4, but the column stays hidden in both
                     ' modes.

@@ -36,7 +36,7 @@ Public Class dosag1
                 End If
             Case Keys.F3 'حذف
                 If xalow(xuser_perm, 118) Then
-                    Call delete_dr()
+                    Call delete_dosage()
                 Else
                     MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp)
                 End If
@@ -120,7 +120,7 @@ Public Class dosag1
         dosag2.MdiParent = MDIParent1
         dosag2.Show()
     End Sub
-    Sub delete_dr()
+    Sub delete_dosage()
         Dim xx As Short
         If D2.SelectedCells.Count = 0 Then Exit Sub
         xx = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذه الجرعة ؟", "Do you want to Delete this dosage?"), MsgBoxStyle.Critical Or MsgBoxStyle.YesNo)
@@ -132,7 +132,7 @@ Public Class dosag1
     End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If xalow(xuser_perm, 118) Then
-            Call delete_dr()
+            Call delete_dosage()
         Else
             MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp)
         End If
