@@ -348,19 +348,17 @@ Partial Public Class clinck
         ' Cleared first so that a cancelled dialog leaves FileName empty and nothing is copied.
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.ShowDialog()
-        If True Then
-            If OpenFileDialog1.FileName <> "" Then
-                ' Pictures are kept in a folder named after the visit serial under the program
-                ' directory; Trim drops the leading space Str puts before positive numbers.
-                ' Button12_Click builds the same path and must stay in step with this one.
-                todir = My.Application.Info.DirectoryPath & "\" & Trim(Str(TextBox1.Text))
-                If Not Directory.Exists(todir) Then
-                    Directory.CreateDirectory(todir)
-                End If
-                xfile = todir & "\" & GetFileName(OpenFileDialog1.FileName)
-                ' A file with the same name already in the folder is overwritten.
-                My.Computer.FileSystem.CopyFile(OpenFileDialog1.FileName, xfile, True)
+        If OpenFileDialog1.FileName <> "" Then
+            ' Pictures are kept in a folder named after the visit serial under the program
+            ' directory; Trim drops the leading space Str puts before positive numbers.
+            ' Button12_Click builds the same path and must stay in step with this one.
+            todir = My.Application.Info.DirectoryPath & "\" & Trim(Str(TextBox1.Text))
+            If Not Directory.Exists(todir) Then
+                Directory.CreateDirectory(todir)
             End If
+            xfile = todir & "\" & GetFileName(OpenFileDialog1.FileName)
+            ' A file with the same name already in the folder is overwritten.
+            My.Computer.FileSystem.CopyFile(OpenFileDialog1.FileName, xfile, True)
         End If
 
     End Sub
