@@ -58,7 +58,7 @@ Public Class blazma
     ''' </summary>
     Sub put_data()
 
-        Dim wq As String
+        Dim sql As String
         Dim m As Integer
         Dim f, f2 As Date
         f = Format(D1.Value.Date, "yyyy/MM/dd ")
@@ -66,23 +66,23 @@ Public Class blazma
         f = D1.Value.ToString
         f2 = D2.Value.ToString
 
-        wq = " where ( date >= ? and date <= ?)"
+        sql = " where ( date >= ? and date <= ?)"
         If TextBox1.Text <> "" Then
             ' Val reads only the leading number, so text like "Sam" or "0" searches names, while
             ' "12" or "12ab" searches session number 12.
             If Val(TextBox1.Text) = 0 Then
                 ' Apostrophes are doubled so a name such as O'Brien stays inside the SQL string
                 ' literal.
-                wq = wq & " And pname like '%" & Replace(TextBox1.Text, "'", "''") & "%'"
+                sql = sql & " And pname like '%" & Replace(TextBox1.Text, "'", "''") & "%'"
             Else
-                wq = wq & " And ser = " & Val(TextBox1.Text)
+                sql = sql & " And ser = " & Val(TextBox1.Text)
             End If
         End If
 
         r1 = New Recordset
         Dim cmd As New Command
         cmd.ActiveConnection = db
-        cmd.CommandText = "SELECT blasma.*,  patient.pname  FROM blasma LEFT OUTER JOIN patient ON blasma.pcode = patient.pcode  " & wq
+        cmd.CommandText = "SELECT blasma.*,  patient.pname  FROM blasma LEFT OUTER JOIN patient ON blasma.pcode = patient.pcode  " & sql
         cmd.Parameters.Append(cmd.CreateParameter("d1", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, D1.Value.Date))
         cmd.Parameters.Append(cmd.CreateParameter("d2", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, D2.Value.Date))
         r1.Open(cmd)
