@@ -21,8 +21,6 @@ Public Class DRUGS
     End Sub
 
     Private Sub DRUGS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        Dim KeyCode As Int16 = e.KeyCode
-
         ' KeyPreview is set on the form, so keys reach this handler before the focused control.
         select_key(e.KeyCode)
     End Sub
@@ -41,7 +39,7 @@ Public Class DRUGS
         xdrug_way = IIf(IsDBNull(r1.Fields("drug_way").Value), 0, r1.Fields("drug_way").Value)
         r1.Close()
         If xdrug_way = 1 Then
-            Dim xx2, xx3 As String
+            Dim xcatalog, xsource As String
 
             Dim fileno As Integer
             Dim ss As ztype
@@ -50,15 +48,15 @@ Public Class DRUGS
             fileno = FreeFile()
             FileOpen(fileno, My.Application.Info.DirectoryPath + "\" + "datacontmp.stk", OpenMode.Random, , , Len(ss))
             FileGet(fileno, ss, 1)
-            xx2 = ss.xdata
-            xx3 = ss.xserver
+            xcatalog = ss.xdata
+            xsource = ss.xserver
             FileClose(fileno)
 
 
             db2 = New ADODB.Connection
             db2.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             db2.CommandTimeout = 0
-            db2.Open("Provider=SQLOLEDB.1;Password=" + xnet_pass + ";Persist Security Info=True;User ID=sa;Initial Catalog= " + xx2 + ";Data Source=" + xx3)
+            db2.Open("Provider=SQLOLEDB.1;Password=" + xnet_pass + ";Persist Security Info=True;User ID=sa;Initial Catalog= " + xcatalog + ";Data Source=" + xsource)
             ' Each ALTER fails once its column already exists, and errors are ignored so these
             ' columns are added only on the first run. They must exist before put_data selects
             ' Concentration, Form and Diagnosise.
@@ -160,16 +158,16 @@ Public Class DRUGS
             Dim resp As Int16
             resp = MsgBox("Do you to Delete this Drug?", vbYesNo + vbCritical)
             Dim rr As ADODB.Recordset
-            Dim xdel As Boolean = False
+            Dim xused As Boolean = False
             If resp = vbYes Then
                 rr = New ADODB.Recordset
                 rr.Open("select * from d_data where d_code = " & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString), db)
                 ' Any d_data row with this code blocks the delete.
                 If rr.RecordCount > 0 Then
-                    xdel = True
+                    xused = True
                 End If
                 rr.Close()
-                If xdel = False Then
+                If xused = False Then
                     db.Execute("Delete from drugs where  drg_code = " & Val(dg2.Rows(dg2.SelectedCells(0).RowIndex).Cells(0).Value.ToString))
                 Else
                     MsgBox("لا يمكن الغاء هذه العياده")

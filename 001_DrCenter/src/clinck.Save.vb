@@ -43,10 +43,10 @@ Partial Public Class clinck
                 TextBox1.Text = IIf(IsDBNull(r2.Fields("ls").Value), 0, r2.Fields("ls").Value) + 1
             End If
             r2.Close()
-            r2.Open("select * from p_data", db, 2, 3)
+            r2.Open("select * from p_data", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             r2.Addnew()
         Else
-            r2.Open("select * from p_data where ser_ = " & Val(TextBox1.Text), db, 2, 3)
+            r2.Open("select * from p_data where ser_ = " & Val(TextBox1.Text), db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         End If
         r2.Fields("ser_").Value = Val(TextBox1.Text)
         r2.Fields("pcode").Value = Val(TextBox2.Text)
@@ -78,7 +78,7 @@ Partial Public Class clinck
         ' Drug lines are replaced as a whole: the old rows for this visit are deleted and the grid
         ' is written back, so a removed grid row disappears from the table.
         db.Execute("delete  from d_data where ser_ = " & Val(TextBox1.Text))
-        r2.Open("select * from d_data", db, 2, 3)
+        r2.Open("select * from d_data", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         For I = 1 To D2.RowCount
             r2.Addnew()
             r2.Fields("ser_").Value = Val(TextBox1.Text)
@@ -245,7 +245,7 @@ Partial Public Class clinck
         ' print2 is emptied and refilled with this visit's drugs only; the report reads its lines
         ' from this table.
         db.Execute("delete from print2")
-        r_print.Open("select * from print2", db, 2, 3)
+        r_print.Open("select * from print2", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         write_log("clinic ---1")
         For I = 0 To D2.RowCount - 1
             r_print.Addnew()
@@ -257,10 +257,9 @@ Partial Public Class clinck
         r_print.Update()
         r_print.Close()
 
-        Dim rp As Object
         write_log("clinic ---2 ---" & xC_printer)
         ' The default printer is switched to xC_printer before either print path runs.
-        rp = SetDefaultPrinter(Trim(xC_printer))
+        SetDefaultPrinter(Trim(xC_printer))
         ' Checked shows the prescription in frm_prn with the test serial as a Code128 barcode;
         ' unchecked prints prn1.rpt straight to the printer.
         If CheckBox1.Checked Then
@@ -349,19 +348,17 @@ Partial Public Class clinck
         ' Cleared first so that a cancelled dialog leaves FileName empty and nothing is copied.
         OpenFileDialog1.FileName = ""
         OpenFileDialog1.ShowDialog()
-        If True Then
-            If OpenFileDialog1.FileName <> "" Then
-                ' Pictures are kept in a folder named after the visit serial under the program
-                ' directory; Trim drops the leading space Str puts before positive numbers.
-                ' Button12_Click builds the same path and must stay in step with this one.
-                todir = My.Application.Info.DirectoryPath & "\" & Trim(Str(TextBox1.Text))
-                If Not Directory.Exists(todir) Then
-                    Directory.CreateDirectory(todir)
-                End If
-                xfile = todir & "\" & GetFileName(OpenFileDialog1.FileName)
-                ' A file with the same name already in the folder is overwritten.
-                My.Computer.FileSystem.CopyFile(OpenFileDialog1.FileName, xfile, True)
+        If OpenFileDialog1.FileName <> "" Then
+            ' Pictures are kept in a folder named after the visit serial under the program
+            ' directory; Trim drops the leading space Str puts before positive numbers.
+            ' Button12_Click builds the same path and must stay in step with this one.
+            todir = My.Application.Info.DirectoryPath & "\" & Trim(Str(TextBox1.Text))
+            If Not Directory.Exists(todir) Then
+                Directory.CreateDirectory(todir)
             End If
+            xfile = todir & "\" & GetFileName(OpenFileDialog1.FileName)
+            ' A file with the same name already in the folder is overwritten.
+            My.Computer.FileSystem.CopyFile(OpenFileDialog1.FileName, xfile, True)
         End If
 
     End Sub

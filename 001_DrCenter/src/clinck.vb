@@ -104,9 +104,8 @@ Partial Public Class clinck
             xserverx = rs2get.xserver
             FileClose(f)
             db2 = New ADODB.Connection()
-            ' 3 is the ADO client-side cursor. A CommandTimeout of 0 lets commands on db2 wait
-            ' without limit.
-            db2.CursorLocation = 3
+            ' A CommandTimeout of 0 lets commands on db2 wait without limit.
+            db2.CursorLocation = ADODB.CursorLocationEnum.adUseClient
             db2.CommandTimeout = 0
 
 
@@ -409,8 +408,7 @@ Partial Public Class clinck
     End Sub
 
     Private Sub TextBox4_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox4.Enter
-        ' 00000409 is the US English keyboard layout, applied on entry to TextBox4.
-        SetKbLayout("00000409")
+        SetKbLayout(LANG_EN_US)
     End Sub
 
     Private Sub TextBox2_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox2.GotFocus

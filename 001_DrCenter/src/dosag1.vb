@@ -1,7 +1,7 @@
 Public Class dosag1
     Dim r1 As ADODB.Recordset
     Dim xopen As Integer
-    Private Sub dr1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub dosag1_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' The form moves to the top-left only on its first activation, so later activations keep
         ' where the user moved it.
         If xopen = 0 Then Me.Location = New Point(0, 0) : xopen = 1
@@ -12,7 +12,7 @@ Public Class dosag1
         xfrm = 0
     End Sub
 
-    Private Sub dr1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub dosag1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Select Case e.KeyCode
             ' Adding is checked against permission 117; editing and deleting against 118.
             Case Keys.F1
@@ -36,7 +36,7 @@ Public Class dosag1
                 End If
             Case Keys.F3 'حذف
                 If xalow(xuser_perm, 118) Then
-                    Call delete_dr()
+                    Call delete_dosage()
                 Else
                     MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp)
                 End If
@@ -45,7 +45,7 @@ Public Class dosag1
         End Select
     End Sub
 
-    Private Sub dosag11_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub dosag1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         r1 = New ADODB.Recordset
         If xar_en = 1 Then
             Label7.Text = "بحث"
@@ -120,7 +120,7 @@ Public Class dosag1
         dosag2.MdiParent = MDIParent1
         dosag2.Show()
     End Sub
-    Sub delete_dr()
+    Sub delete_dosage()
         Dim xx As Short
         If D2.SelectedCells.Count = 0 Then Exit Sub
         xx = MsgBox(IIf(xar_en = 1, "هل تريد إلغاء هذه الجرعة ؟", "Do you want to Delete this dosage?"), MsgBoxStyle.Critical Or MsgBoxStyle.YesNo)
@@ -132,14 +132,14 @@ Public Class dosag1
     End Sub
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         If xalow(xuser_perm, 118) Then
-            Call delete_dr()
+            Call delete_dosage()
         Else
             MsgBox("غير مصرح باستخدام هذا البند", MsgBoxStyle.Critical, xapp)
         End If
     End Sub
 
     Private Sub TextBox1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Enter
-        SetKbLayout("00000409")
+        SetKbLayout(LANG_EN_US)
     End Sub
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         ' Every keystroke re-runs the query and rebuilds the grid.

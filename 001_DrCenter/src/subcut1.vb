@@ -10,21 +10,18 @@ Public Class subcut1
         ' The form is moved to the top-left corner only on its first activation, so later
         ' activations keep where the user put it.
         If xopen = 0 Then
-            Dim h As Short, w As Short
-            h = 0
-            w = 0
-            Me.Location = New System.Drawing.Point(h, w)
+            Me.Location = New System.Drawing.Point(0, 0)
             xopen = 1
         End If
 
         xfrm = 9
     End Sub
 
-    Private Sub subling1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub subcut1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         Call select_key(e.KeyCode)
     End Sub
 
-    Private Sub subling1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub subcut1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         r1 = New Recordset
 
         xfrm = 9

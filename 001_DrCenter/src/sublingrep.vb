@@ -11,16 +11,12 @@ Public Class sublingrep
         ' Moves the form to the top-left corner only on the first activation, so refocusing it
         ' later leaves it wherever the user dragged it.
         If xopen = 0 Then
-            Dim ax, ay As Short
-            ax = 0
-            ay = 0
-
-            Me.Location = New Point(ax, ay)
+            Me.Location = New Point(0, 0)
             xopen = 1
         End If
     End Sub
 
-    Private Sub subcutrep_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub sublingrep_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         r1 = New Recordset
         ' One numbering column plus Drop, Date and Sign for each of four bottles: 1 + 4 × 3 = 13.
         DG3.ColumnCount = 13
