@@ -8,7 +8,7 @@ Partial Public Class reserv2
     ''' with its payments and services. The lists must be filled before the booking is loaded,
     ''' because the booking is shown by setting combo text and values that must already exist.
     ''' </summary>
-    Private Sub reserv_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub reserv2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         xv = 0
         xpat_per = 100

@@ -31,7 +31,7 @@ Partial Public Class reserv2
     ''' basic.d_ser_w (0: one day numbering for all clinics) and deprat.service (1: no doctor).
     ''' </summary>
     Dim yid, xcan_id, xd_Ser, xres_way, xsrv As Integer
-    Private Sub reserv_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
+    Private Sub reserv2_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' Activated fires each time the form regains focus, so this guard moves it to the corner
         ' only once and later user moves stay.
         If xopen = 0 Then
@@ -41,7 +41,7 @@ Partial Public Class reserv2
         ' This runs on every activation.
         xfrm = 0
     End Sub
-    Private Sub reserv_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
+    Private Sub reserv2_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
 
     End Sub
     ''' <summary>
@@ -283,7 +283,7 @@ Partial Public Class reserv2
         save_res()
         reser1.put_data()
     End Sub
-    Private Sub reserv_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
+    Private Sub reserv2_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles Me.FormClosed
         ' FormClosed fires however the form is closed.
         My.Forms.reser1.Enabled = True
     End Sub
