@@ -287,7 +287,7 @@ Public Class reser1
 
     End Sub
 
-    Private Sub _Label1_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Label1_3.Click
+    Private Sub Label1_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Label1_3.Click
 
     End Sub
 
@@ -359,7 +359,7 @@ Public Class reser1
         put_data()
     End Sub
 
-    Private Sub _Label1_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Label1_5.Click
+    Private Sub Label1_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Label1_5.Click
 
     End Sub
 
