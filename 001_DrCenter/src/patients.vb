@@ -92,7 +92,7 @@ Public Class patients
         cmd.ActiveConnection = db
         cmd.CommandText = "select * from patient where pcode = ?"
         cmd.Parameters.Append(cmd.CreateParameter("pcode", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 4, xpcode))
-        r1.Open(cmd, , 2, 3)
+        r1.Open(cmd, , ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
     End Sub
 
     Private Sub ComboBox4_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBox4.SelectedIndexChanged
@@ -109,7 +109,7 @@ Public Class patients
             r1.Open("Select max(Pcode) as lcode from patient ", db)
             TextBox1.Text = IIf(IsDBNull(r1.Fields("lcode").Value), 0, r1.Fields("lcode").Value) + 1
             r1.Close()
-            r1.Open("select * from patient ", db, 2, 3)
+            r1.Open("select * from patient ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             r1.AddNew()
             r1.Fields("pcode").Value = Val(TextBox1.Text)
         Else

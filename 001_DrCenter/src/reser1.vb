@@ -182,7 +182,7 @@ Public Class reser1
             ' Shifts for this cash desk come back ordered by scode, so MoveLast reaches the
             ' highest scode. No shift rows lets the booking go ahead. An e_date on that last shift
             ' (a closed shift) blocks it.
-            record.Open("select * from shift where   cash_no = " & xcash & " order by scode ", db, 2, 3)
+            record.Open("select * from shift where   cash_no = " & xcash & " order by scode ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             If record.RecordCount = 0 Then
             Else
                 record.MoveLast()

@@ -665,12 +665,10 @@ Public Class reserv
                 TextBox15.Text = IIf(IsDBNull(r2.Fields("ls").Value), 0, r2.Fields("ls").Value) + 1
             End If
             r2.Close()
-            ' Cursor type 2 and lock type 3 are adOpenDynamic and adLockOptimistic, which allow
-            ' AddNew and Update.
-            r2.Open("select * from test_data", db, 2, 3)
+            r2.Open("select * from test_data", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             r2.AddNew()
         Else
-            r2.Open("select * from test_data where serial = " & xser, db, 2, 3)
+            r2.Open("select * from test_data where serial = " & xser, db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         End If
         r2.Fields("serial").Value = Val(TextBox15.Text)
         r2.Fields("pcode").Value = Val(TextBox1.Text)
@@ -713,7 +711,7 @@ Public Class reserv
                     yid = IIf(IsDBNull(r10.Fields("lcode").Value), 0, r10.Fields("lcode").Value) + 1
                 End If
                 r10.Close()
-                r10.Open("Select * from payment", db, 2, 3)
+                r10.Open("Select * from payment", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                 r10.AddNew()
                 r10.Fields("an_serial").Value = Val(TextBox15.Text)
 
@@ -757,7 +755,7 @@ Public Class reserv
                         xcan_id = IIf(IsDBNull(r10.Fields("lcode").Value), 0, r10.Fields("lcode").Value) + 1
                     End If
                     r10.Close()
-                    r10.Open("Select * from payment ", db, 2, 3)
+                    r10.Open("Select * from payment ", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                     r10.AddNew()
                     r10.Fields("an_serial").Value = Val(TextBox15.Text)
                     r10.Fields("pay_t").Value = 0
@@ -806,7 +804,7 @@ Public Class reserv
                 TextBox1.Text = IIf(IsDBNull(r2.Fields("lcode").Value), 0, r2.Fields("lcode").Value) + 1
             End If
             r2.Close()
-            r2.Open("select * from patient ", db, 2, 3)
+            r2.Open("select * from patient ", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             r2.AddNew()
         Else
             If TextBox1.Text = "" Then
@@ -814,7 +812,7 @@ Public Class reserv
                 Return False
 
             End If
-            r2.Open("select * from patient where  pcode = " & Val(TextBox1.Text), db, 2, 3)
+            r2.Open("select * from patient where  pcode = " & Val(TextBox1.Text), db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If r2.EOF Then r2.Close() : MsgBox("Patients not present") : Return False
         End If
 

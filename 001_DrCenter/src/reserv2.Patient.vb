@@ -25,9 +25,7 @@ Partial Public Class reserv2
 
             r2.Close()
 
-            ' Cursor type 2 (dynamic) and lock type 3 (optimistic) make the recordset writable so
-            ' AddNew and Update can work.
-            r2.Open("select * from patient ", db, 2, 3)
+            r2.Open("select * from patient ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             r2.AddNew()
 
         Else
@@ -37,7 +35,7 @@ Partial Public Class reserv2
             End If
 
             ' The update path writes to whatever row this query returns for Val(TextBox1.Text).
-            r2.Open("select * from patient where  pcode = " & Val(TextBox1.Text), db, 2, 3)
+            r2.Open("select * from patient where  pcode = " & Val(TextBox1.Text), db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             If r2.EOF Then r2.Close() : MsgBox("Patients not present") : Return False
 
         End If
@@ -391,7 +389,7 @@ Partial Public Class reserv2
 
             ryp.Close()
 
-            ryp.Open("select * from print1", db, 2, 3)
+            ryp.Open("select * from print1", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             ryp.AddNew()
 
 

@@ -66,7 +66,7 @@ Partial Public Class reserv2
         ' The last shift by scode for the chosen cash box decides the result. An e_date on that
         ' shift blocks the save. A cash box with no shift rows at all lets the save go on. With no
         ' cash box, cash_no 0 is checked.
-        rst.Open("select * from shift where   cash_no = " & csh_code & " order by scode ", db, 2, 3)
+        rst.Open("select * from shift where   cash_no = " & csh_code & " order by scode ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If rst.RecordCount = 0 Then
         Else
             rst.MoveLast()
@@ -109,7 +109,7 @@ Partial Public Class reserv2
 
 
         If xnew = True Then
-            r2.Open("select * from test_data", db, 2, 3)
+            r2.Open("select * from test_data", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             r2.AddNew()
             Dim rst_lst As ADODB.Recordset
             rst_lst = New ADODB.Recordset
@@ -123,7 +123,7 @@ Partial Public Class reserv2
             End If
             rst_lst.Close()
         Else
-            r2.Open("select * from test_data where serial = " & xser, db, 2, 3)
+            r2.Open("select * from test_data where serial = " & xser, db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         End If
         r2.Fields("serial").Value = Val(TextBox15.Text)
         r2.Fields("pcode").Value = Val(TextBox1.Text)
@@ -202,7 +202,7 @@ Partial Public Class reserv2
                 End If
                 rst_pay.Close()
 
-                rst_pay.Open("Select * from payment", db, 2, 3)
+                rst_pay.Open("Select * from payment", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                 rst_pay.AddNew()
                 rst_pay.Fields("an_serial").Value = Val(TextBox15.Text)
                 rst_pay.Fields("pay_t").Value = 0
@@ -247,7 +247,7 @@ Partial Public Class reserv2
                         xcan_id = IIf(IsDBNull(rst_pay.Fields("lcode").Value), 0, rst_pay.Fields("lcode").Value) + 1
                     End If
                     rst_pay.Close()
-                    rst_pay.Open("Select * from payment ", db, 2, 3)
+                    rst_pay.Open("Select * from payment ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
                     rst_pay.AddNew()
                     rst_pay.Fields("an_serial").Value = Val(TextBox15.Text)
                     rst_pay.Fields("pay_t").Value = 0
@@ -276,7 +276,7 @@ Partial Public Class reserv2
         ' An empty grid leaves the visit with no services.
         db.Execute("delete from srv_data where serial =" & Val(TextBox15.Text))
         ' %%%%%%%%%%%%%%%% save services
-        r2.Open("select * from srv_data ", db, 2, 3)
+        r2.Open("select * from srv_data ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         For j = 0 To Dg3.Rows.Count - 1
             r2.AddNew()
             r2.Fields("serial").Value = Val(TextBox15.Text)

@@ -324,7 +324,7 @@ Partial Public Class reserv2
         Dim rs1 As New Recordset
         ' print2 is emptied first so that the slip holds no rows from an earlier print.
         db.Execute("delete from print2")
-        rs1.Open("select * from print2", db, 2, 3)
+        rs1.Open("select * from print2", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         write_log("clinic ---1")
         Dim rep As ReportDocument
         Dim txt As TextObject
