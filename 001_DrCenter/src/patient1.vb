@@ -146,7 +146,7 @@ Public Class patient1
     End Sub
 
     Private Sub TextBox1_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.Enter
-        SetKbLayout("00000409")
+        SetKbLayout(LANG_EN_US)
     End Sub
 
     Private Sub TextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
