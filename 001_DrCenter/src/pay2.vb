@@ -235,17 +235,17 @@ Public Class pay2
         xnm = VB6.GetItemData(ComboBox4, ComboBox4.SelectedIndex)
         ' The patient/company choice is saved in the pay_t column, and the payment/return choice
         ' in the type column.
-        xtype = IIf(RadioButton1.Checked = True, 0, 1)
-        xpay_t = IIf(RadioButton3.Checked = True, 0, 1)
+        xpay_t = IIf(RadioButton1.Checked = True, 0, 1)
+        xtype = IIf(RadioButton3.Checked = True, 0, 1)
         Dim cm As New Command
         cm.ActiveConnection = db
         cm.Parameters.Append(cm.CreateParameter("p_date", DataTypeEnum.adDBTimeStamp, ParameterDirectionEnum.adParamInput, 0, D1.Value))
         If xnew_ = True Then
             ' cat is always 3, and time_ is saved as a 24-hour "HH:mm" value, for example "14:05".
             ' Single quotes in the note are doubled.
-            cm.CommandText = "insert Into payment (id,aml,ccode,pcode,p_date,note,pay_t,type,cat,user_,time_) select " & Val(TextBox1.Text) & "," & Val(TextBox3.Text) & "," & xcashier & "," & xnm & ",?,'" & Replace(TextBox4.Text, "'", "''") & "'," & xtype & "," & xpay_t & ",3," & xuser_code & ",'" & Format(Now, "HH:mm") & "'"
+            cm.CommandText = "insert Into payment (id,aml,ccode,pcode,p_date,note,pay_t,type,cat,user_,time_) select " & Val(TextBox1.Text) & "," & Val(TextBox3.Text) & "," & xcashier & "," & xnm & ",?,'" & Replace(TextBox4.Text, "'", "''") & "'," & xpay_t & "," & xtype & ",3," & xuser_code & ",'" & Format(Now, "HH:mm") & "'"
         Else
-            cm.CommandText = "Update payment set an_serial = " & xan_ser & ",aml =" & Val(TextBox3.Text) & ", ccode = " & xcashier & ", pcode = " & xnm & ",p_date= ?,note='" & Replace(TextBox4.Text, "'", "''") & "',pay_t = " & xtype & ",type = " & xpay_t & ",user_=" & xuser_code & " where  id=" & xid
+            cm.CommandText = "Update payment set an_serial = " & xan_ser & ",aml =" & Val(TextBox3.Text) & ", ccode = " & xcashier & ", pcode = " & xnm & ",p_date= ?,note='" & Replace(TextBox4.Text, "'", "''") & "',pay_t = " & xpay_t & ",type = " & xtype & ",user_=" & xuser_code & " where  id=" & xid
         End If
         cm.Execute()
         Me.Close()
