@@ -137,15 +137,15 @@ Public Class acc
         Dim fdate As Date
         Dim tdate As Date
         Dim i As Integer
-        Dim pp As Short
+        Dim xpay_t As Short
         If Dg3.RowCount < 1 OrElse Dg3.SelectedCells.Count = 0 Then
             dg2.Rows.Clear()
             Exit Sub
         End If
         If RadioButton1.Checked = True Then
-            pp = 0 'patient
+            xpay_t = 0 'patient
         Else
-            pp = 1 'company
+            xpay_t = 1 'company
         End If
         fdate = Format(D1.Value.Date, "yyyy/MM/dd 00:00:00")
         tdate = Format(D2.Value.Date, "yyyy/MM/dd 23:59:59")
@@ -156,7 +156,7 @@ Public Class acc
         cmd.Parameters.Append(cmd.CreateParameter("code", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 4, Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString)))
         cmd.Parameters.Append(cmd.CreateParameter("fdate", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, fdate))
         cmd.Parameters.Append(cmd.CreateParameter("tdate", DataTypeEnum.adDBDate, ParameterDirectionEnum.adParamInput, 0, tdate.Date.AddDays(1)))
-        If pp = 0 Then
+        If xpay_t = 0 Then
             r1.Open("select * from patient where pcode = " & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString), db)
             xtot_db = IIf(IsDBNull(r1.Fields("db").Value), 0, r1.Fields("db").Value)
             xtot_cr = IIf(IsDBNull(r1.Fields("cr").Value), 0, r1.Fields("cr").Value)
@@ -208,12 +208,12 @@ Public Class acc
             r1.Close()
         End If
 
-        cmd.CommandText = "select sum(aml) as cr from payment where isnull(type,0) = 0 and pay_t = " & pp & " and pcode = ? and P_date < ?"
+        cmd.CommandText = "select sum(aml) as cr from payment where isnull(type,0) = 0 and pay_t = " & xpay_t & " and pcode = ? and P_date < ?"
         r1.Open(cmd)
         xtot_cr += IIf(IsDBNull(r1.Fields("cr").Value), 0, r1.Fields("cr").Value)
         r1.Close()
 
-        cmd.CommandText = "select sum(aml) as cr from payment where isnull(type,0) = 1 and pay_t = " & pp & " and pcode = ? and P_date < ?"
+        cmd.CommandText = "select sum(aml) as cr from payment where isnull(type,0) = 1 and pay_t = " & xpay_t & " and pcode = ? and P_date < ?"
         r1.Open(cmd)
         xtot_cr -= IIf(IsDBNull(r1.Fields("cr").Value), 0, r1.Fields("cr").Value)
         r1.Close()
@@ -240,7 +240,7 @@ Public Class acc
         End If
       
         db.Execute("delete from tmp_acc1")
-        If pp = 0 Then
+        If xpay_t = 0 Then
             cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,pat_p+isnull(tot_serv,0),ltrim(name) + ' مسلسل : ' + ltrim(str(serial)) ,0 from  test_data LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code where stat <> 2 and pcode = ? and (date >= ? and date < ?)"
             cmd.Execute()
             cmd.CommandText = "Insert Into tmp_acc1 (adate,db,note1,type) select date,prs_pat,'Skin Test Serial ' + ltrim(str(serial)) ,0 from skin where  pcode = ? and (date >= ? and date < ?)"

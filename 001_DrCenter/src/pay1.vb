@@ -157,8 +157,8 @@ Public Class pay1
         If Dg3.RowCount > 0 Then
             Dim df As String
             df = ""
-            Dim type As Short
-            type = 0
+            Dim xpay_t As Short
+            xpay_t = 0
             ' Any error from here on, such as no selected cell or a null code, jumps to err1. The
             ' method then ends with no message, and table2 keeps whatever it already held.
             On Error GoTo err1
@@ -166,17 +166,17 @@ Public Class pay1
             ' on the payment pcode column.
             If RadioButton1.Checked Then
                 If Dg3.SelectedCells(0).RowIndex = -1 Then Exit Sub
-                type = 0
+                xpay_t = 0
                 df = " and pcode = " & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString())
             Else
-                type = 1
+                xpay_t = 1
                 df = " and pcode = " & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString())
 
             End If
 
             Dim cmd As New ADODB.Command
             cmd.ActiveConnection = db
-            cmd.CommandText = "select * from payment where  pay_t = " & type & " " & df
+            cmd.CommandText = "select * from payment where  pay_t = " & xpay_t & " " & df
             ' From-To keeps the receipts from 00:00 on D1 to the end of D2; All keeps every date.
             If RadioButton4.Checked Then
                 cmd.CommandText &= " and p_date >= ? and p_date < ?"
