@@ -81,10 +81,10 @@ Public Class acc
             Else
                 xsql1 = " Where pcode =" & Val(TextBox1.Text)
             End If
-            Dim Daliytable As New SqlDataAdapter("select pcode,pname from patient " & xsql1 & " Order By pcode", cnn)
-            Daliytable.SelectCommand.Parameters.AddWithValue("@pname", Trim(TextBox1.Text) & "%")
+            Dim sda As New SqlDataAdapter("select pcode,pname from patient " & xsql1 & " Order By pcode", cnn)
+            sda.SelectCommand.Parameters.AddWithValue("@pname", Trim(TextBox1.Text) & "%")
             table1.Clear()
-            Daliytable.Fill(table1)
+            sda.Fill(table1)
 
             Dg3.DefaultCellStyle.BackColor = Color.White
             Dg3.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -107,10 +107,10 @@ Public Class acc
             Else
                 xsql1 = " Where ccode =" & Val(TextBox1.Text)
             End If
-            Dim Daliytable As New SqlDataAdapter("select ccode as pcode,cname as pname from company " & xsql1 & " Order By ccode", cnn)
-            Daliytable.SelectCommand.Parameters.AddWithValue("@pname", Trim(TextBox1.Text) & "%")
+            Dim sda As New SqlDataAdapter("select ccode as pcode,cname as pname from company " & xsql1 & " Order By ccode", cnn)
+            sda.SelectCommand.Parameters.AddWithValue("@pname", Trim(TextBox1.Text) & "%")
             table1.Clear()
-            Daliytable.Fill(table1)
+            sda.Fill(table1)
         End If
     End Sub
 
