@@ -262,19 +262,19 @@ Partial Public Class reserv2
 
     Private Sub ComboBox5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox5.SelectedIndexChanged
         Dim r As New ADODB.Recordset()
-        Dim dr_code As Integer
-        Dim xxx As Single
+        Dim xdep_code As Integer
+        Dim xfee As Single
 
         ' Empty text uses code 0, so the query then matches any deprat row with code 0.
         If ComboBox5.Text = "" Then
-            dr_code = 0
+            xdep_code = 0
         Else
-            dr_code = VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex)
+            xdep_code = VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex)
         End If
-        r.Open("select deprat.*,dr_data.drname  FROM deprat LEFT OUTER JOIN dr_data ON deprat.def_doc = dr_data.drcode where code = " & dr_code, db)
+        r.Open("select deprat.*,dr_data.drname  FROM deprat LEFT OUTER JOIN dr_data ON deprat.def_doc = dr_data.drcode where code = " & xdep_code, db)
         ' When no row matches, yprs to yprs4 and xsrv keep the values from the previous selection.
         If r.RecordCount > 0 Then
-            xxx = IIf(IsDBNull(r.Fields("prs").Value), 0, r.Fields("prs").Value)
+            xfee = IIf(IsDBNull(r.Fields("prs").Value), 0, r.Fields("prs").Value)
 
             yprs = IIf(IsDBNull(r.Fields("prs").Value), 0, r.Fields("prs").Value)
             yprs2 = IIf(IsDBNull(r.Fields("prs2").Value), 0, r.Fields("prs2").Value)
@@ -292,22 +292,22 @@ Partial Public Class reserv2
         ' RadioButton10 alone gives prs2, RadioButton8 alone gives prs3, and neither gives prs4.
         If RadioButton10.Checked = True Then
             If RadioButton8.Checked = True Then
-                xxx = yprs
+                xfee = yprs
             Else
-                xxx = yprs2
+                xfee = yprs2
             End If
 
         Else
             If RadioButton8.Checked = True Then
-                xxx = yprs3
+                xfee = yprs3
             Else
-                xxx = yprs4
+                xfee = yprs4
             End If
         End If
-        TextBox28.Text = xxx
+        TextBox28.Text = xfee
 
         ' Fee times the quantity in TextBox27, for example 100 × 2 = 200.
-        TextBox9.Text = xxx * Val(TextBox27.Text)
+        TextBox9.Text = xfee * Val(TextBox27.Text)
 
         ' The discount and the net follow the fee, as in TextBox27_Validated; calc_pat_per then
         ' sums the bill once (calc_tot).
