@@ -739,11 +739,11 @@ Public Class reserv
 
         Else
             ' Cashier code, 0 when none is selected.
-            Dim xtyp As Short = 0
+            Dim xcash_code As Short = 0
             If ComboBox3.SelectedIndex = -1 Then
-                xtyp = 0
+                xcash_code = 0
             Else
-                xtyp = VB6.GetItemData(ComboBox3, ComboBox3.SelectedIndex)
+                xcash_code = VB6.GetItemData(ComboBox3, ComboBox3.SelectedIndex)
             End If
 
             If RadioButton3.Checked Then
@@ -759,7 +759,7 @@ Public Class reserv
                     r10.AddNew()
                     r10.Fields("an_serial").Value = Val(TextBox15.Text)
                     r10.Fields("pay_t").Value = 0
-                    r10.Fields("ccode").Value = xtyp
+                    r10.Fields("ccode").Value = xcash_code
                     r10.Fields("pcode").Value = Val(TextBox1.Text)
                     r10.Fields("id").Value = xcan_id
                     ' The cancellation row carries the total already paid, from TextBox17.
@@ -771,10 +771,10 @@ Public Class reserv
                     r10.Close()
                 Else
                     ' type is 0 for Reservation and Confirmed and 1 for Canceled.
-                    db.Execute("Update payment set aml =" & Val(TextBox17.Text) & ",ccode=" & xtyp & ",type =" & IIf(RadioButton1.Checked, 0, IIf(RadioButton2.Checked, 0, 1)) & " where id = " & xcan_id)
+                    db.Execute("Update payment set aml =" & Val(TextBox17.Text) & ",ccode=" & xcash_code & ",type =" & IIf(RadioButton1.Checked, 0, IIf(RadioButton2.Checked, 0, 1)) & " where id = " & xcan_id)
                 End If
             Else
-                db.Execute("Update payment set aml =" & Val(TextBox14.Text) & ",ccode=" & xtyp & ",type =" & IIf(RadioButton1.Checked, 0, IIf(RadioButton2.Checked, 0, 1)) & " where id = " & yid)
+                db.Execute("Update payment set aml =" & Val(TextBox14.Text) & ",ccode=" & xcash_code & ",type =" & IIf(RadioButton1.Checked, 0, IIf(RadioButton2.Checked, 0, 1)) & " where id = " & yid)
             End If
         End If
         ' Written last, once the payment id for a new reservation is known.

@@ -230,11 +230,11 @@ Partial Public Class reserv2
                 rst_pay.Close()
             End If
         Else
-            Dim yy As Short
+            Dim xcash_code As Short
             If ComboBox3.SelectedIndex = -1 Then
-                yy = 0
+                xcash_code = 0
             Else
-                yy = ComboBox3.SelectedValue
+                xcash_code = ComboBox3.SelectedValue
             End If
             If RadioButton3.Checked = True Then
                 ' An xcan_id of 0 means this visit has no refund row yet, so one is added using
@@ -264,7 +264,7 @@ Partial Public Class reserv2
                     rst_pay.Update()
                     rst_pay.Close()
                 Else
-                    db.Execute("Update payment set aml =" & Val(TextBox17.Text) & ",ccode=" & yy & ",note='" & Replace(ComboBox5.Text, "'", "''") & "',type =" & IIf(RadioButton1.Checked = True, 0, IIf(RadioButton2.Checked = True, 0, 1)) & " where id = " & xcan_id)
+                    db.Execute("Update payment set aml =" & Val(TextBox17.Text) & ",ccode=" & xcash_code & ",note='" & Replace(ComboBox5.Text, "'", "''") & "',type =" & IIf(RadioButton1.Checked = True, 0, IIf(RadioButton2.Checked = True, 0, 1)) & " where id = " & xcan_id)
                 End If
             End If
         End If
