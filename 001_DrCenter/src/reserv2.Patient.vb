@@ -102,29 +102,29 @@ Partial Public Class reserv2
             xrResult = False
         End Try
         'we verify is a date
-        Dim yy As Integer
-        Dim xx As Integer
+        Dim mth As Integer
+        Dim yer As Integer
         If xrResult = True Then
 
 
-            yy = 0
-            xx = 0
+            mth = 0
+            yer = 0
 
 
             ' DateDiff by month counts month boundaries crossed, not whole months lived. The 31st
             ' of one month to the 1st of the next counts as 1.
-            yy = DateAndTime.DateDiff(DateInterval.Month, dt.Date, Now.Date, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+            mth = DateAndTime.DateDiff(DateInterval.Month, dt.Date, Now.Date, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
 
             ' Splits the month count into years and remaining months, for example 30 months gives
             ' 2 years and 6 months. Fix truncates toward zero, so a future date of -14 months
             ' gives -1 year and -2 months.
-            xx = Fix(yy / 12)
+            yer = Fix(mth / 12)
 
 
-            yy = yy - (xx * 12)
+            mth = mth - (yer * 12)
 
-            TextBox8.Text = yy
-            TextBox7.Text = xx
+            TextBox8.Text = mth
+            TextBox7.Text = yer
         Else
 
 
