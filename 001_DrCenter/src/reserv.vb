@@ -842,16 +842,16 @@ Public Class reserv
         Else
             r2.Fields("comp_cat").Value = VB6.GetItemData(ComboBox2, ComboBox2.SelectedIndex)
         End If
-        Dim xbor As Boolean
-        xbor = True
+        Dim xdate_ok As Boolean
+        xdate_ok = True
         Dim cdb As Date
         Try
             ' A partly filled mask fails to convert, and bdate is then stored as null.
             cdb = MaskedTextBox1.Text
         Catch ex As Exception
-            xbor = False
+            xdate_ok = False
         End Try
-        If xbor Then
+        If xdate_ok Then
             r2.Fields("bdate").Value = cdb.Date
         Else
             r2.Fields("bdate").Value = DBNull.Value
@@ -867,14 +867,14 @@ Public Class reserv
     ''' </summary>
     Private Sub MaskedTextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MaskedTextBox1.Validated
         Dim brd As Date
-        Dim x1 As Boolean
-        x1 = True
+        Dim xdate_ok As Boolean
+        xdate_ok = True
         Try
             brd = MaskedTextBox1.Text
         Catch ex As Exception
-            x1 = False
+            xdate_ok = False
         End Try
-        If x1 Then
+        If xdate_ok Then
 
             Dim mth, yer As Integer
             mth = 0
