@@ -71,7 +71,6 @@ Public Class acc
         put_account()
     End Sub
     Sub put_pat_com()
-        Dim xprt As Integer = 0
         If RadioButton1.Checked = True Then
             Dim xsql1 As String = ""
             If TextBox1.Text = "" Then

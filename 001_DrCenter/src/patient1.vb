@@ -39,7 +39,6 @@ Public Class patient1
         dt.Columns.Add("كود", GetType(System.String))
         dt.Columns.Add("الاسم", GetType(System.String))
 
-        Dim i As Integer
         Dim txt As String = ""
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db

@@ -185,8 +185,6 @@ Public Class pay1
             End If
             r1 = New ADODB.Recordset
             r1.Open(cmd)
-            Dim I As Integer
-            I = 0
             Dim row2 As DataRow
 
             table2.Clear()

@@ -266,7 +266,6 @@ Public Class reser1
             sda.SelectCommand.Parameters.AddWithValue("@pname", "%" & pname_filter & "%")
         End If
 
-        Dim i As Integer = 0
         table.Clear()
 
         sda.Fill(table)

@@ -492,8 +492,6 @@ Partial Public Class reserv2
 
             write_log("reserv ---1")
 
-            Dim fnum As Integer
-            fnum = FreeFile()
             '=======================================================
             FileOpen(1, "c:\escapes.txt", OpenMode.Output)
             PrintLine(1, Chr(27) & "p" & Chr(0) & Chr(25) & Chr(250))
