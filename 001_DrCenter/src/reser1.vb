@@ -11,10 +11,7 @@ Public Class reser1
         xfrm = 10
         ' Moves the form to the top-left only on its first activation.
         If xopen = 0 Then
-            Dim x, y As Int16
-            x = 0
-            y = 0
-            Me.Location = New System.Drawing.Point(x, y)
+            Me.Location = New System.Drawing.Point(0, 0)
             xopen = 1
         End If
 
@@ -139,16 +136,14 @@ Public Class reser1
         button_name = 1
         While Not record.EOF
             Dim button As New Button()
-            Dim object1 As Button = button
-            object1.Size = New Size(270, 29)
-            object1.Name = "button" & Trim(Str(button_name))
-            object1.Location = New Size(x, y)
-            object1.Text = record.Fields("name").Value
+            button.Size = New Size(270, 29)
+            button.Name = "button" & Trim(Str(button_name))
+            button.Location = New Size(x, y)
+            button.Text = record.Fields("name").Value
             ' The click handler passes the button's Text to reserv2, not this Tag.
-            object1.Tag = record.Fields("code").Value
-            object1.RightToLeft = Windows.Forms.RightToLeft.Yes
-            object1.ForeColor = Color.Red
-            object1 = Nothing
+            button.Tag = record.Fields("code").Value
+            button.RightToLeft = Windows.Forms.RightToLeft.Yes
+            button.ForeColor = Color.Red
             AddHandler button.Click, AddressOf xbutton_click
             Me.Panel1.Controls.Add(button)
             button.Font = xfont

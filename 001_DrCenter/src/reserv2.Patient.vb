@@ -428,9 +428,8 @@ Partial Public Class reserv2
             ryp.Close()
 
 
-            Dim dtb As Object
             ' Makes the receipt printer the system default before the report is printed.
-            dtb = SetDefaultPrinter(xR_printer)
+            SetDefaultPrinter(xR_printer)
 
 
             ''''''''''=========================================''''''''''''''''''

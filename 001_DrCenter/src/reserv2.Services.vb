@@ -331,7 +331,7 @@ Partial Public Class reserv2
         write_log("clinic ---2 " & "---" & xC_printer)
         ' The default printer is switched before the report is loaded. The pause lets the change
         ' take effect before Load picks up the printer.
-        Dim test = SetDefaultPrinter(Trim(xC_printer))
+        SetDefaultPrinter(Trim(xC_printer))
         Threading.Thread.Sleep(2000)
         write_log("clinic ---4 ")
 
