@@ -108,23 +108,23 @@ Public Class patient1
         Dim res As Short
         If Dg3.RowCount > 0 Then
             res = MsgBox("هل تريد إلغاء هذا المريض ؟", MsgBoxStyle.Critical + MsgBoxStyle.YesNo)
-            Dim flg1 As Boolean = False
+            Dim xin_use As Boolean = False
 
             If res = MsgBoxResult.Yes Then
                 Dim r1 As New ADODB.Recordset
-                ' Any row for this code in test_data, p_data or payment sets flg1, and the patient
+                ' Any row for this code in test_data, p_data or payment sets xin_use, and the patient
                 ' is then kept.
                 r1.Open("select * from test_data where pcode = " & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString), db)
-                If r1.RecordCount > 0 Then flg1 = True
+                If r1.RecordCount > 0 Then xin_use = True
                 r1.Close()
                 r1.Open("select * from p_data where pcode = " & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString), db)
-                If r1.RecordCount > 0 Then flg1 = True
+                If r1.RecordCount > 0 Then xin_use = True
                 r1.Close()
                 r1.Open("select * from payment where pcode = " & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString), db)
-                If r1.RecordCount > 0 Then flg1 = True
+                If r1.RecordCount > 0 Then xin_use = True
                 r1.Close()
 
-                If flg1 = False Then
+                If xin_use = False Then
                     db.Execute("Delete from patient where pcode = " & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(0).Value.ToString))
                 Else
                     MsgBox("لا يمكن الغاء هذا المريض")

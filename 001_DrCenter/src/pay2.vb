@@ -197,7 +197,7 @@ Public Class pay2
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim xcashier As Short, xnm As Integer
+        Dim xcashier As Short, xpcode As Integer
         Dim xpay_t As Byte, xtype As Byte
         If ComboBox4.Text = "" OrElse ComboBox4.SelectedIndex = -1 Then
             MsgBox("ادخل اسم المريض/الشركة", , xapp)
@@ -232,7 +232,7 @@ Public Class pay2
             End If
         End If
         xcashier = ComboBox2.SelectedValue
-        xnm = VB6.GetItemData(ComboBox4, ComboBox4.SelectedIndex)
+        xpcode = VB6.GetItemData(ComboBox4, ComboBox4.SelectedIndex)
         ' The patient/company choice is saved in the pay_t column, and the payment/return choice
         ' in the type column.
         xpay_t = IIf(RadioButton1.Checked = True, 0, 1)
@@ -243,9 +243,9 @@ Public Class pay2
         If xnew_ = True Then
             ' cat is always 3, and time_ is saved as a 24-hour "HH:mm" value, for example "14:05".
             ' Single quotes in the note are doubled.
-            cm.CommandText = "insert Into payment (id,aml,ccode,pcode,p_date,note,pay_t,type,cat,user_,time_) select " & Val(TextBox1.Text) & "," & Val(TextBox3.Text) & "," & xcashier & "," & xnm & ",?,'" & Replace(TextBox4.Text, "'", "''") & "'," & xpay_t & "," & xtype & ",3," & xuser_code & ",'" & Format(Now, "HH:mm") & "'"
+            cm.CommandText = "insert Into payment (id,aml,ccode,pcode,p_date,note,pay_t,type,cat,user_,time_) select " & Val(TextBox1.Text) & "," & Val(TextBox3.Text) & "," & xcashier & "," & xpcode & ",?,'" & Replace(TextBox4.Text, "'", "''") & "'," & xpay_t & "," & xtype & ",3," & xuser_code & ",'" & Format(Now, "HH:mm") & "'"
         Else
-            cm.CommandText = "Update payment set an_serial = " & xan_ser & ",aml =" & Val(TextBox3.Text) & ", ccode = " & xcashier & ", pcode = " & xnm & ",p_date= ?,note='" & Replace(TextBox4.Text, "'", "''") & "',pay_t = " & xpay_t & ",type = " & xtype & ",user_=" & xuser_code & " where  id=" & xid
+            cm.CommandText = "Update payment set an_serial = " & xan_ser & ",aml =" & Val(TextBox3.Text) & ", ccode = " & xcashier & ", pcode = " & xpcode & ",p_date= ?,note='" & Replace(TextBox4.Text, "'", "''") & "',pay_t = " & xpay_t & ",type = " & xtype & ",user_=" & xuser_code & " where  id=" & xid
         End If
         cm.Execute()
         Me.Close()

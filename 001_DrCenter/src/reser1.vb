@@ -227,33 +227,33 @@ Public Class reser1
         ElseIf RadioButton7.Checked Then
             tab = 3
         End If
-        Dim t2 As String
-        t2 = " where ( date >= @date_from and date <= @date_to)"
+        Dim xwh As String
+        xwh = " where ( date >= @date_from and date <= @date_to)"
 
         If tab = 3 Then
         Else
-            t2 = t2 & " AND stat = " & tab
+            xwh = xwh & " AND stat = " & tab
         End If
         If TextBox1.Text <> "" Then
             ' Text whose Val is nonzero searches by serial: "12abc" looks for serial 12. Text like
             ' "abc" or "0" searches the patient name instead.
             If Val(TextBox1.Text) <> 0 Then
-                t2 = t2 & " And serial = " & Val(TextBox1.Text)
+                xwh = xwh & " And serial = " & Val(TextBox1.Text)
             Else
-                t2 = t2 & " And pname like @pname"
+                xwh = xwh & " And pname like @pname"
                 pname_filter = TextBox1.Text
             End If
         End If
         If ComboBox5.SelectedIndex <> -1 Then
             ' The department code comes from the item data stored at the same index in Load; a
             ' name still being typed filters nothing.
-            t2 = t2 & " and r_type = " & VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex)
+            xwh = xwh & " and r_type = " & VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex)
         End If
 
         ' Fill matches result columns to table's columns by name. The Arabic aliases equal the
         ' names Load gives. Rows with a null d_ser sort as 1000, so after daily
         ' serials below 1000.
-        Dim sda As New SqlDataAdapter("select test_data.serial as مسلسل, patient.pname as الاسم, convert(varchar, test_data.rdate, 111) as التاريخ,convert(varchar, test_data.rdate, 8) as الوقت, case when  stat = 0 then 'حجز' else case when stat = 1  then 'تأكيد' else 'إلغاء' end end as الحاله, deprat.name as العياده, d_ser as يومي,  test_data.bed_no as سرير, test_data.csh_code as خزينه FROM test_data LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code LEFT OUTER JOIN patient ON test_data.pcode = patient.pcode  " + t2 + " Order By isnull(d_ser,1000),serial", cnn)
+        Dim sda As New SqlDataAdapter("select test_data.serial as مسلسل, patient.pname as الاسم, convert(varchar, test_data.rdate, 111) as التاريخ,convert(varchar, test_data.rdate, 8) as الوقت, case when  stat = 0 then 'حجز' else case when stat = 1  then 'تأكيد' else 'إلغاء' end end as الحاله, deprat.name as العياده, d_ser as يومي,  test_data.bed_no as سرير, test_data.csh_code as خزينه FROM test_data LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code LEFT OUTER JOIN patient ON test_data.pcode = patient.pcode  " + xwh + " Order By isnull(d_ser,1000),serial", cnn)
         sda.SelectCommand.Parameters.AddWithValue("@date_from", date_from)
         sda.SelectCommand.Parameters.AddWithValue("@date_to", date_to)
         If pname_filter IsNot Nothing Then
