@@ -990,18 +990,18 @@ Public Class reserv
 
     ''' <summary>
     ''' Only the price is replaced. The net and the shares follow when TextBox9 is validated, and
-    ''' xva stays 0 when the department has no row.
+    ''' xfee stays 0 when the department has no row.
     ''' </summary>
     Private Sub ComboBox5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox5.SelectedIndexChanged
         Dim r10 As New ADODB.Recordset
         r10.Open("select * from deprat where code = " & VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex), db)
 
-        Dim xva As Single
+        Dim xfee As Single
         If r10.RecordCount > 0 Then
-            xva = IIf(IsDBNull(r10.Fields("prs").Value), 0, r10.Fields("prs").Value)
+            xfee = IIf(IsDBNull(r10.Fields("prs").Value), 0, r10.Fields("prs").Value)
         End If
         r10.Close()
-        TextBox9.Text = xva
+        TextBox9.Text = xfee
 
     End Sub
 End Class
