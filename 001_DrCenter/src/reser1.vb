@@ -11,10 +11,7 @@ Public Class reser1
         xfrm = 10
         ' Moves the form to the top-left only on its first activation.
         If xopen = 0 Then
-            Dim x, y As Int16
-            x = 0
-            y = 0
-            Me.Location = New System.Drawing.Point(x, y)
+            Me.Location = New System.Drawing.Point(0, 0)
             xopen = 1
         End If
 
@@ -139,16 +136,14 @@ Public Class reser1
         button_name = 1
         While Not record.EOF
             Dim button As New Button()
-            Dim object1 As Button = button
-            object1.Size = New Size(270, 29)
-            object1.Name = "button" & Trim(Str(button_name))
-            object1.Location = New Size(x, y)
-            object1.Text = record.Fields("name").Value
+            button.Size = New Size(270, 29)
+            button.Name = "button" & Trim(Str(button_name))
+            button.Location = New Size(x, y)
+            button.Text = record.Fields("name").Value
             ' The click handler passes the button's Text to reserv2, not this Tag.
-            object1.Tag = record.Fields("code").Value
-            object1.RightToLeft = Windows.Forms.RightToLeft.Yes
-            object1.ForeColor = Color.Red
-            object1 = Nothing
+            button.Tag = record.Fields("code").Value
+            button.RightToLeft = Windows.Forms.RightToLeft.Yes
+            button.ForeColor = Color.Red
             AddHandler button.Click, AddressOf xbutton_click
             Me.Panel1.Controls.Add(button)
             button.Font = xfont
@@ -182,7 +177,7 @@ Public Class reser1
             ' Shifts for this cash desk come back ordered by scode, so MoveLast reaches the
             ' highest scode. No shift rows lets the booking go ahead. An e_date on that last shift
             ' (a closed shift) blocks it.
-            record.Open("select * from shift where   cash_no = " & xcash & " order by scode ", db, 2, 3)
+            record.Open("select * from shift where   cash_no = " & xcash & " order by scode ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             If record.RecordCount = 0 Then
             Else
                 record.MoveLast()
@@ -232,33 +227,33 @@ Public Class reser1
         ElseIf RadioButton7.Checked Then
             tab = 3
         End If
-        Dim t2 As String
-        t2 = " where ( date >= @date_from and date <= @date_to)"
+        Dim xwh As String
+        xwh = " where ( date >= @date_from and date <= @date_to)"
 
         If tab = 3 Then
         Else
-            t2 = t2 & " AND stat = " & tab
+            xwh = xwh & " AND stat = " & tab
         End If
         If TextBox1.Text <> "" Then
             ' Text whose Val is nonzero searches by serial: "12abc" looks for serial 12. Text like
             ' "abc" or "0" searches the patient name instead.
             If Val(TextBox1.Text) <> 0 Then
-                t2 = t2 & " And serial = " & Val(TextBox1.Text)
+                xwh = xwh & " And serial = " & Val(TextBox1.Text)
             Else
-                t2 = t2 & " And pname like @pname"
+                xwh = xwh & " And pname like @pname"
                 pname_filter = TextBox1.Text
             End If
         End If
         If ComboBox5.SelectedIndex <> -1 Then
             ' The department code comes from the item data stored at the same index in Load; a
             ' name still being typed filters nothing.
-            t2 = t2 & " and r_type = " & VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex)
+            xwh = xwh & " and r_type = " & VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex)
         End If
 
         ' Fill matches result columns to table's columns by name. The Arabic aliases equal the
         ' names Load gives. Rows with a null d_ser sort as 1000, so after daily
         ' serials below 1000.
-        Dim sda As New SqlDataAdapter("select test_data.serial as مسلسل, patient.pname as الاسم, convert(varchar, test_data.rdate, 111) as التاريخ,convert(varchar, test_data.rdate, 8) as الوقت, case when  stat = 0 then 'حجز' else case when stat = 1  then 'تأكيد' else 'إلغاء' end end as الحاله, deprat.name as العياده, d_ser as يومي,  test_data.bed_no as سرير, test_data.csh_code as خزينه FROM test_data LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code LEFT OUTER JOIN patient ON test_data.pcode = patient.pcode  " + t2 + " Order By isnull(d_ser,1000),serial", cnn)
+        Dim sda As New SqlDataAdapter("select test_data.serial as مسلسل, patient.pname as الاسم, convert(varchar, test_data.rdate, 111) as التاريخ,convert(varchar, test_data.rdate, 8) as الوقت, case when  stat = 0 then 'حجز' else case when stat = 1  then 'تأكيد' else 'إلغاء' end end as الحاله, deprat.name as العياده, d_ser as يومي,  test_data.bed_no as سرير, test_data.csh_code as خزينه FROM test_data LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code LEFT OUTER JOIN patient ON test_data.pcode = patient.pcode  " + xwh + " Order By isnull(d_ser,1000),serial", cnn)
         sda.SelectCommand.Parameters.AddWithValue("@date_from", date_from)
         sda.SelectCommand.Parameters.AddWithValue("@date_to", date_to)
         If pname_filter IsNot Nothing Then
@@ -266,7 +261,6 @@ Public Class reser1
             sda.SelectCommand.Parameters.AddWithValue("@pname", "%" & pname_filter & "%")
         End If
 
-        Dim i As Integer = 0
         table.Clear()
 
         sda.Fill(table)
@@ -287,7 +281,7 @@ Public Class reser1
 
     End Sub
 
-    Private Sub _Label1_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Label1_3.Click
+    Private Sub Label1_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Label1_3.Click
 
     End Sub
 
@@ -359,7 +353,7 @@ Public Class reser1
         put_data()
     End Sub
 
-    Private Sub _Label1_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Label1_5.Click
+    Private Sub Label1_5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _Label1_5.Click
 
     End Sub
 

@@ -665,12 +665,10 @@ Public Class reserv
                 TextBox15.Text = IIf(IsDBNull(r2.Fields("ls").Value), 0, r2.Fields("ls").Value) + 1
             End If
             r2.Close()
-            ' Cursor type 2 and lock type 3 are adOpenDynamic and adLockOptimistic, which allow
-            ' AddNew and Update.
-            r2.Open("select * from test_data", db, 2, 3)
+            r2.Open("select * from test_data", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             r2.AddNew()
         Else
-            r2.Open("select * from test_data where serial = " & xser, db, 2, 3)
+            r2.Open("select * from test_data where serial = " & xser, db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         End If
         r2.Fields("serial").Value = Val(TextBox15.Text)
         r2.Fields("pcode").Value = Val(TextBox1.Text)
@@ -713,7 +711,7 @@ Public Class reserv
                     yid = IIf(IsDBNull(r10.Fields("lcode").Value), 0, r10.Fields("lcode").Value) + 1
                 End If
                 r10.Close()
-                r10.Open("Select * from payment", db, 2, 3)
+                r10.Open("Select * from payment", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                 r10.AddNew()
                 r10.Fields("an_serial").Value = Val(TextBox15.Text)
 
@@ -741,11 +739,11 @@ Public Class reserv
 
         Else
             ' Cashier code, 0 when none is selected.
-            Dim xtyp As Short = 0
+            Dim xcash_code As Short = 0
             If ComboBox3.SelectedIndex = -1 Then
-                xtyp = 0
+                xcash_code = 0
             Else
-                xtyp = VB6.GetItemData(ComboBox3, ComboBox3.SelectedIndex)
+                xcash_code = VB6.GetItemData(ComboBox3, ComboBox3.SelectedIndex)
             End If
 
             If RadioButton3.Checked Then
@@ -757,11 +755,11 @@ Public Class reserv
                         xcan_id = IIf(IsDBNull(r10.Fields("lcode").Value), 0, r10.Fields("lcode").Value) + 1
                     End If
                     r10.Close()
-                    r10.Open("Select * from payment ", db, 2, 3)
+                    r10.Open("Select * from payment ", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
                     r10.AddNew()
                     r10.Fields("an_serial").Value = Val(TextBox15.Text)
                     r10.Fields("pay_t").Value = 0
-                    r10.Fields("ccode").Value = xtyp
+                    r10.Fields("ccode").Value = xcash_code
                     r10.Fields("pcode").Value = Val(TextBox1.Text)
                     r10.Fields("id").Value = xcan_id
                     ' The cancellation row carries the total already paid, from TextBox17.
@@ -773,10 +771,10 @@ Public Class reserv
                     r10.Close()
                 Else
                     ' type is 0 for Reservation and Confirmed and 1 for Canceled.
-                    db.Execute("Update payment set aml =" & Val(TextBox17.Text) & ",ccode=" & xtyp & ",type =" & IIf(RadioButton1.Checked, 0, IIf(RadioButton2.Checked, 0, 1)) & " where id = " & xcan_id)
+                    db.Execute("Update payment set aml =" & Val(TextBox17.Text) & ",ccode=" & xcash_code & ",type =" & IIf(RadioButton1.Checked, 0, IIf(RadioButton2.Checked, 0, 1)) & " where id = " & xcan_id)
                 End If
             Else
-                db.Execute("Update payment set aml =" & Val(TextBox14.Text) & ",ccode=" & xtyp & ",type =" & IIf(RadioButton1.Checked, 0, IIf(RadioButton2.Checked, 0, 1)) & " where id = " & yid)
+                db.Execute("Update payment set aml =" & Val(TextBox14.Text) & ",ccode=" & xcash_code & ",type =" & IIf(RadioButton1.Checked, 0, IIf(RadioButton2.Checked, 0, 1)) & " where id = " & yid)
             End If
         End If
         ' Written last, once the payment id for a new reservation is known.
@@ -806,7 +804,7 @@ Public Class reserv
                 TextBox1.Text = IIf(IsDBNull(r2.Fields("lcode").Value), 0, r2.Fields("lcode").Value) + 1
             End If
             r2.Close()
-            r2.Open("select * from patient ", db, 2, 3)
+            r2.Open("select * from patient ", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             r2.AddNew()
         Else
             If TextBox1.Text = "" Then
@@ -814,7 +812,7 @@ Public Class reserv
                 Return False
 
             End If
-            r2.Open("select * from patient where  pcode = " & Val(TextBox1.Text), db, 2, 3)
+            r2.Open("select * from patient where  pcode = " & Val(TextBox1.Text), db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
             If r2.EOF Then r2.Close() : MsgBox("Patients not present") : Return False
         End If
 
@@ -844,16 +842,16 @@ Public Class reserv
         Else
             r2.Fields("comp_cat").Value = VB6.GetItemData(ComboBox2, ComboBox2.SelectedIndex)
         End If
-        Dim xbor As Boolean
-        xbor = True
+        Dim xdate_ok As Boolean
+        xdate_ok = True
         Dim cdb As Date
         Try
             ' A partly filled mask fails to convert, and bdate is then stored as null.
             cdb = MaskedTextBox1.Text
         Catch ex As Exception
-            xbor = False
+            xdate_ok = False
         End Try
-        If xbor Then
+        If xdate_ok Then
             r2.Fields("bdate").Value = cdb.Date
         Else
             r2.Fields("bdate").Value = DBNull.Value
@@ -869,14 +867,14 @@ Public Class reserv
     ''' </summary>
     Private Sub MaskedTextBox1_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MaskedTextBox1.Validated
         Dim brd As Date
-        Dim x1 As Boolean
-        x1 = True
+        Dim xdate_ok As Boolean
+        xdate_ok = True
         Try
             brd = MaskedTextBox1.Text
         Catch ex As Exception
-            x1 = False
+            xdate_ok = False
         End Try
-        If x1 Then
+        If xdate_ok Then
 
             Dim mth, yer As Integer
             mth = 0
@@ -909,7 +907,7 @@ Public Class reserv
         Me.Close()
     End Sub
 
-    Private Sub DateTimePicker1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles d2.ValueChanged
+    Private Sub d2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles d2.ValueChanged
         reser1.put_data()
     End Sub
 
@@ -992,18 +990,18 @@ Public Class reserv
 
     ''' <summary>
     ''' Only the price is replaced. The net and the shares follow when TextBox9 is validated, and
-    ''' xva stays 0 when the department has no row.
+    ''' xfee stays 0 when the department has no row.
     ''' </summary>
     Private Sub ComboBox5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox5.SelectedIndexChanged
         Dim r10 As New ADODB.Recordset
         r10.Open("select * from deprat where code = " & VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex), db)
 
-        Dim xva As Single
+        Dim xfee As Single
         If r10.RecordCount > 0 Then
-            xva = IIf(IsDBNull(r10.Fields("prs").Value), 0, r10.Fields("prs").Value)
+            xfee = IIf(IsDBNull(r10.Fields("prs").Value), 0, r10.Fields("prs").Value)
         End If
         r10.Close()
-        TextBox9.Text = xva
+        TextBox9.Text = xfee
 
     End Sub
 End Class

@@ -25,9 +25,7 @@ Partial Public Class reserv2
 
             r2.Close()
 
-            ' Cursor type 2 (dynamic) and lock type 3 (optimistic) make the recordset writable so
-            ' AddNew and Update can work.
-            r2.Open("select * from patient ", db, 2, 3)
+            r2.Open("select * from patient ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             r2.AddNew()
 
         Else
@@ -37,7 +35,7 @@ Partial Public Class reserv2
             End If
 
             ' The update path writes to whatever row this query returns for Val(TextBox1.Text).
-            r2.Open("select * from patient where  pcode = " & Val(TextBox1.Text), db, 2, 3)
+            r2.Open("select * from patient where  pcode = " & Val(TextBox1.Text), db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             If r2.EOF Then r2.Close() : MsgBox("Patients not present") : Return False
 
         End If
@@ -104,29 +102,29 @@ Partial Public Class reserv2
             xrResult = False
         End Try
         'we verify is a date
-        Dim yy As Integer
-        Dim xx As Integer
+        Dim mth As Integer
+        Dim yer As Integer
         If xrResult = True Then
 
 
-            yy = 0
-            xx = 0
+            mth = 0
+            yer = 0
 
 
             ' DateDiff by month counts month boundaries crossed, not whole months lived. The 31st
             ' of one month to the 1st of the next counts as 1.
-            yy = DateAndTime.DateDiff(DateInterval.Month, dt.Date, Now.Date, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
+            mth = DateAndTime.DateDiff(DateInterval.Month, dt.Date, Now.Date, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)
 
             ' Splits the month count into years and remaining months, for example 30 months gives
             ' 2 years and 6 months. Fix truncates toward zero, so a future date of -14 months
             ' gives -1 year and -2 months.
-            xx = Fix(yy / 12)
+            yer = Fix(mth / 12)
 
 
-            yy = yy - (xx * 12)
+            mth = mth - (yer * 12)
 
-            TextBox8.Text = yy
-            TextBox7.Text = xx
+            TextBox8.Text = mth
+            TextBox7.Text = yer
         Else
 
 
@@ -164,7 +162,7 @@ Partial Public Class reserv2
 
     End Sub
 
-    Private Sub DateTimePicker1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles d2.ValueChanged
+    Private Sub d2_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles d2.ValueChanged
 
     End Sub
 
@@ -264,19 +262,19 @@ Partial Public Class reserv2
 
     Private Sub ComboBox5_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox5.SelectedIndexChanged
         Dim r As New ADODB.Recordset()
-        Dim dr_code As Integer
-        Dim xxx As Single
+        Dim xdep_code As Integer
+        Dim xfee As Single
 
         ' Empty text uses code 0, so the query then matches any deprat row with code 0.
         If ComboBox5.Text = "" Then
-            dr_code = 0
+            xdep_code = 0
         Else
-            dr_code = VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex)
+            xdep_code = VB6.GetItemData(ComboBox5, ComboBox5.SelectedIndex)
         End If
-        r.Open("select deprat.*,dr_data.drname  FROM deprat LEFT OUTER JOIN dr_data ON deprat.def_doc = dr_data.drcode where code = " & dr_code, db)
+        r.Open("select deprat.*,dr_data.drname  FROM deprat LEFT OUTER JOIN dr_data ON deprat.def_doc = dr_data.drcode where code = " & xdep_code, db)
         ' When no row matches, yprs to yprs4 and xsrv keep the values from the previous selection.
         If r.RecordCount > 0 Then
-            xxx = IIf(IsDBNull(r.Fields("prs").Value), 0, r.Fields("prs").Value)
+            xfee = IIf(IsDBNull(r.Fields("prs").Value), 0, r.Fields("prs").Value)
 
             yprs = IIf(IsDBNull(r.Fields("prs").Value), 0, r.Fields("prs").Value)
             yprs2 = IIf(IsDBNull(r.Fields("prs2").Value), 0, r.Fields("prs2").Value)
@@ -294,22 +292,22 @@ Partial Public Class reserv2
         ' RadioButton10 alone gives prs2, RadioButton8 alone gives prs3, and neither gives prs4.
         If RadioButton10.Checked = True Then
             If RadioButton8.Checked = True Then
-                xxx = yprs
+                xfee = yprs
             Else
-                xxx = yprs2
+                xfee = yprs2
             End If
 
         Else
             If RadioButton8.Checked = True Then
-                xxx = yprs3
+                xfee = yprs3
             Else
-                xxx = yprs4
+                xfee = yprs4
             End If
         End If
-        TextBox28.Text = xxx
+        TextBox28.Text = xfee
 
         ' Fee times the quantity in TextBox27, for example 100 × 2 = 200.
-        TextBox9.Text = xxx * Val(TextBox27.Text)
+        TextBox9.Text = xfee * Val(TextBox27.Text)
 
         ' The discount and the net follow the fee, as in TextBox27_Validated; calc_pat_per then
         ' sums the bill once (calc_tot).
@@ -391,7 +389,7 @@ Partial Public Class reserv2
 
             ryp.Close()
 
-            ryp.Open("select * from print1", db, 2, 3)
+            ryp.Open("select * from print1", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
             ryp.AddNew()
 
 
@@ -430,9 +428,8 @@ Partial Public Class reserv2
             ryp.Close()
 
 
-            Dim dtb As Object
             ' Makes the receipt printer the system default before the report is printed.
-            dtb = SetDefaultPrinter(xR_printer)
+            SetDefaultPrinter(xR_printer)
 
 
             ''''''''''=========================================''''''''''''''''''
@@ -494,8 +491,6 @@ Partial Public Class reserv2
 
             write_log("reserv ---1")
 
-            Dim fnum As Integer
-            fnum = FreeFile()
             '=======================================================
             FileOpen(1, "c:\escapes.txt", OpenMode.Output)
             PrintLine(1, Chr(27) & "p" & Chr(0) & Chr(25) & Chr(250))

@@ -324,14 +324,14 @@ Partial Public Class reserv2
         Dim rs1 As New Recordset
         ' print2 is emptied first so that the slip holds no rows from an earlier print.
         db.Execute("delete from print2")
-        rs1.Open("select * from print2", db, 2, 3)
+        rs1.Open("select * from print2", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         write_log("clinic ---1")
         Dim rep As ReportDocument
         Dim txt As TextObject
         write_log("clinic ---2 " & "---" & xC_printer)
         ' The default printer is switched before the report is loaded. The pause lets the change
         ' take effect before Load picks up the printer.
-        Dim test = SetDefaultPrinter(Trim(xC_printer))
+        SetDefaultPrinter(Trim(xC_printer))
         Threading.Thread.Sleep(2000)
         write_log("clinic ---4 ")
 
