@@ -4,7 +4,7 @@ Imports Microsoft.VisualBasic.Compatibility.VB6
 
 Public Class clinc_report
     Dim table1 As New DataTable
-    Private Sub doc_rep_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub clinc_report_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         If xar_en = 1 Then
@@ -158,7 +158,7 @@ Public Class clinc_report
         put_data()
     End Sub
 
-    Private Sub _Label1_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1_3.Click
+    Private Sub Label1_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1_3.Click
 
     End Sub
 

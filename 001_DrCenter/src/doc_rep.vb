@@ -215,7 +215,7 @@ Public Class doc_rep
         put_data()
     End Sub
 
-    Private Sub _Label1_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1_3.Click
+    Private Sub Label1_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label1_3.Click
 
     End Sub
 
