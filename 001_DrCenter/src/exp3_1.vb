@@ -56,7 +56,7 @@ Public Class exp3_1
         ' change the list that deletes and adds work on.
         r1.Open(" select code,name from subx where mcode = " & _
                 xmcode & _
-                " Order By code", db, 2, 3)
+                " Order By code", db, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
 
             ii = 0
             ' Rows are cleared first so ii matches the index of each added row.

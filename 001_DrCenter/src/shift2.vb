@@ -87,7 +87,7 @@ Public Class shift2
         Dim x2 As Integer = 0
         ' The previous shift is always taken as the proposed number minus one. The outer join
         ' keeps the shift row even when its worker is missing, and the name then falls back to "".
-        r1.Open("select * from worcker RIGHT OUTER JOIN shift ON worcker.wcode = shift.man_ where   cash_no = " & xcash_no & " and scode = " & Val(TextBox1.Text) - 1, db, 2, 3)
+        r1.Open("select * from worcker RIGHT OUTER JOIN shift ON worcker.wcode = shift.man_ where   cash_no = " & xcash_no & " and scode = " & Val(TextBox1.Text) - 1, db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If r1.RecordCount = 0 Then
             xman_n = ""
         Else
@@ -95,7 +95,7 @@ Public Class shift2
         End If
         r1.Close()
 
-        r1.Open("select * from shift  where   cash_no = " & xcash_no & " and scode = " & Val(TextBox1.Text) - 1, db, 2, 3)
+        r1.Open("select * from shift  where   cash_no = " & xcash_no & " and scode = " & Val(TextBox1.Text) - 1, db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If r1.RecordCount = 0 Then
             ' With no previous shift there is nothing to close, total or report.
             x2 = 1
@@ -118,7 +118,7 @@ Public Class shift2
         End If
 
         If x2 = 0 Then ybal = calc_shift(xcash_no, 0, xs_date, xe_date)
-        r1.Open("select * from shift ", db, 2, 3)
+        r1.Open("select * from shift ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         r1.AddNew()
         r1!scode = Val(TextBox1.Text)
         ' D2 is disabled, so the start time is the value it held when the form was created.
@@ -172,7 +172,7 @@ Public Class shift2
         cmd.CommandText = "SELECt sum(aml) as a1 ,count(an_serial) as a2, deprat.name FROM payment LEFT OUTER JOIN test_data ON payment.ccode = test_data.csh_code AND payment.an_serial = test_data.serial LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code WHERE (p_date >= ? AND p_date <= ?) and ccode = " & xcash_no & vbTab & "and type = 0 group by deprat.name"
         r8.Open(cmd)
 
-        r9.Open("select * from [print1]", db, 2, 3)
+        r9.Open("select * from [print1]", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Do Until r8.EOF
             r9.AddNew()
             r9!f1 = r8!name
@@ -192,7 +192,7 @@ Public Class shift2
         cmd.CommandText = "SELECt sum(aml) as a1 ,count(an_serial) as a2, deprat.name FROM deprat RIGHT OUTER JOIN test_data ON deprat.code = test_data.r_type RIGHT OUTER JOIN payment ON test_data.serial = payment.an_serial AND test_data.csh_code = payment.ccode WHERE (p_date >= ? AND p_date <= ?) and ccode = " & xcash_no & vbTab & "and type = 1 group by deprat.name"
         r8.Open(cmd)
 
-        r9.Open("select * from [print1]", db, 2, 3)
+        r9.Open("select * from [print1]", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Do Until r8.EOF
             r9.AddNew()
             r9!f1 = r8!name
@@ -212,7 +212,7 @@ Public Class shift2
 
         cmd.CommandText = "SELECT SUM(dailyexp.value) AS Expr1, mainx.name FROM dailyexp LEFT OUTER JOIN mainx ON dailyexp.mcode = mainx.code WHERE  (expdate >= ? AND expdate <= ?) and (dailyexp.cash_n = " & xcash_no & ") GROUP BY dailyexp.mcode, mainx.name"
         r8.Open(cmd)
-        r9.Open("select * from [print1]", db, 2, 3)
+        r9.Open("select * from [print1]", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Do Until r8.EOF
             r9.AddNew()
             r9!f1 = r8!name
