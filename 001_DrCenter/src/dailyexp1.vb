@@ -328,8 +328,7 @@ Public Class dailyexp1
         If dg2.RowCount > 0 Then
             ' DefaultButton2 makes No the default answer, so pressing Enter does not delete.
             a = MsgBox("هل تريد الإلغاء ؟ ", MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.Critical, xapp)
-            ' 6 is the Yes result of MsgBox.
-            If a = 6 Then
+            If a = MsgBoxResult.Yes Then
 
                 ' Deletes by the serial held in hidden column 3 of the selected Dg3 row.
                 db.Execute("delete  from dailyexp where serial = " & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(3).Value.ToString))
