@@ -98,7 +98,6 @@ Public Class clinc_report
     End Sub
 
     Public Sub put_data()
-        Dim xx As String
         Dim rs As ADODB.Recordset
         Dim i As Integer
         Dim total_expr1 As Single
@@ -118,7 +117,7 @@ Public Class clinc_report
         rs = New ADODB.Recordset
         ' Only visits with done = 1 are counted, one row per department. The inner join on patient
         ' also drops visits whose pcode has no patient row.
-        rs.Open("SELECT deprat.name,  test_data.r_type, COUNT(test_data.serial) AS Expr1, SUM(test_data.price) AS Expr2 FROM test_data INNER JOIN patient ON test_data.pcode = patient.pcode INNER JOIN deprat ON test_data.r_type = deprat.code WHERE(test_data.done = 1) " & str1 & " GROUP BY deprat.name,test_data.r_type" & xx, db)
+        rs.Open("SELECT deprat.name,  test_data.r_type, COUNT(test_data.serial) AS Expr1, SUM(test_data.price) AS Expr2 FROM test_data INNER JOIN patient ON test_data.pcode = patient.pcode INNER JOIN deprat ON test_data.r_type = deprat.code WHERE(test_data.done = 1) " & str1 & " GROUP BY deprat.name,test_data.r_type", db)
 
 
 

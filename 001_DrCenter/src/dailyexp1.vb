@@ -63,7 +63,6 @@ Public Class dailyexp1
         dt.Columns.Add("name", GetType(String))
         ComboBox1.Items.Clear()
         ComboBox1.SelectedIndex = -1
-        Dim i As Integer
 
         While Not r1.EOF
 

@@ -140,13 +140,11 @@ Public Class doc_rep
         Dim ss_where As String = " And (rdate >='" & Format(D1.Value.Date, "yyyy/MM/dd 00:00:00") & "' and rdate <= '" & Format(D2.Value.Date, "yyyy/MM/dd 23:59:59") & "') "
 
         Dim cmd22 As String
-        Dim rdd As Boolean
         ' The doctor condition is appended after GROUP BY, so it forms a HAVING clause. The
         ' department is not grouped, so its condition joins the WHERE conditions in ss_where.
         ' Text typed into a box that matches no item filters on code 0.
         If ComboBox2.Text <> "" Then
             cmd22 = " Having test_data.drcode = " & Val(ComboBox2.SelectedValue)
-            rdd = True
         End If
 
         If CheckBox1.Checked = False Then

@@ -36,7 +36,7 @@ Public Class doc_sub_r
         xpa = IIf(IsDBNull(rs.Fields("test_p").Value), 0, rs.Fields("test_p").Value)
         rs.Close()
 
-        Dim xq, xqp, xqr As String
+        Dim xq As String
 
         ' The filter sits in HAVING, after GROUP BY, and compares the date part only, so both
         ' bounds are inclusive whole days. One row comes back per day that has at least one done

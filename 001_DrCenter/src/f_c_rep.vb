@@ -59,8 +59,7 @@ Public Class f_c_rep
         Dim xc, xcash_no As Integer
         Dim xd1, xd2 As Date
         Dim det1, det2 As String
-        Dim t1, t2, t3, t4, t5, t6, t7, t8, t9, t10 As Single
-        Dim txts, txte As String
+        Dim t1, t2 As Single
         Dim tex, tew As String
 
         If ComboBox1.Text = "" Then xcash_no = 0 Else xcash_no = GetItemData(ComboBox1, ComboBox1.SelectedIndex)
@@ -188,11 +187,6 @@ Public Class f_c_rep
         Dim r As New ADODB.Recordset
         ' Every row in print1 is removed, so the table only ever holds the last saved report.
         db.Execute("delete from print1")
-        Dim i, j As Short
-        i = 0
-        j = 0
-        Dim k As Integer
-        k = 1
         r.Open("select * from print1", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         r.AddNew()
         ' Fields f1 to f10 take grid rows 0 to 9; the net in row 10 is not saved.
@@ -207,7 +201,6 @@ Public Class f_c_rep
         r.Fields("f9").Value = f1.TextMatrix(8, 1)
         r.Fields("f10").Value = f1.TextMatrix(9, 1)
         r.Fields("user_c").Value = xuser_code
-        k = k + 1
 
         r.Update()
         r.Close()

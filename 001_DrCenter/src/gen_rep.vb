@@ -21,7 +21,6 @@ Public Class gen_rep
     ''' events raised by the refill do not run a report against a half-built shift list.
     ''' </summary>
     Dim ysh_ As Integer
-    Dim XSH_L As Integer
     ''' <summary>
     ''' True from Load until the first Timer1 tick. It blocks put_d1 and DG2_SelectionChanged while
     ''' the combo boxes are bound and filled, since those steps raise change events.
@@ -575,7 +574,6 @@ Public Class gen_rep
     Sub put_d2(ByVal yd1 As DateTime, ByVal yd2 As DateTime)
         Dim rs As ADODB.Recordset
         Dim sql As String = " WHERE (rdate >=? and rdate <= ? ) and stat <> 2 "
-        Dim fld1 As String
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
         cmd.Parameters.Append(cmd.CreateParameter("yd1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, yd1))
@@ -606,7 +604,7 @@ Public Class gen_rep
         rs = New ADODB.Recordset
         ' The INNER joins leave out visits without a matching patient or clinic row, so these
         ' counts can be lower than the list shows.
-        cmd.CommandText = "SELECT deprat.name,  test_data.r_type, COUNT(test_data.serial) AS Expr1, SUM(test_data.price) AS Expr2 FROM test_data INNER JOIN patient ON test_data.pcode = patient.pcode INNER JOIN deprat ON test_data.r_type = deprat.code " & sql & " GROUP BY deprat.name,test_data.r_type" & fld1
+        cmd.CommandText = "SELECT deprat.name,  test_data.r_type, COUNT(test_data.serial) AS Expr1, SUM(test_data.price) AS Expr2 FROM test_data INNER JOIN patient ON test_data.pcode = patient.pcode INNER JOIN deprat ON test_data.r_type = deprat.code " & sql & " GROUP BY deprat.name,test_data.r_type"
         rs.Open(cmd)
         Dim i As Integer
         i = 0
@@ -646,7 +644,6 @@ Public Class gen_rep
     ''' Per-item quantity and value totals; only rows with stat = 1 are counted.
     ''' </summary>
     Sub put_sd2(ByVal yd1 As DateTime, ByVal yd2 As DateTime)
-        Dim fld1 As String
         Dim rs As ADODB.Recordset
         Dim sql As String = " WHERE (rdate >=? and rdate <= ? ) and stat = 1 "
         Dim cmd As New ADODB.Command
@@ -675,7 +672,7 @@ Public Class gen_rep
         End If
         rs = New ADODB.Recordset
         ' Grouped by item code as well, so items sharing a name stay on separate rows.
-        cmd.CommandText = "SELECT SUM(srv_data.quan) AS Expr1, SUM(srv_data.quan * srv_data.price) AS Expr2, items.iname FROM srv_data LEFT OUTER JOIN items ON srv_data.icode = items.code LEFT OUTER JOIN test_data ON srv_data.serial = test_data.serial " & sql & " GROUP BY srv_data.icode, items.iname" & fld1
+        cmd.CommandText = "SELECT SUM(srv_data.quan) AS Expr1, SUM(srv_data.quan * srv_data.price) AS Expr2, items.iname FROM srv_data LEFT OUTER JOIN items ON srv_data.icode = items.code LEFT OUTER JOIN test_data ON srv_data.serial = test_data.serial " & sql & " GROUP BY srv_data.icode, items.iname"
         rs.Open(cmd)
         Dim i As Integer
         i = 0
@@ -786,7 +783,6 @@ Public Class gen_rep
         x1.Visible = True
 
 
-        Dim missValue As Object = System.Reflection.Missing.Value
         Dim exdir As String = My.Application.Info.DirectoryPath & "\" & Trim("Gen_report")
         If Not System.IO.Directory.Exists(exdir) Then
             System.IO.Directory.CreateDirectory(exdir)
