@@ -11,9 +11,7 @@ Public Class dep_sort
         ' Moves the form to the top-left corner on first activation only, so later activations
         ' leave it where the user put it.
         If xopen = 0 Then
-            Dim barwidth As Short = 0
-            Dim barheight As Short = 0
-            Me.Location = New Point(barwidth, barheight)
+            Me.Location = New Point(0, 0)
             xopen = 1
         End If
     End Sub

@@ -190,7 +190,6 @@ Public Class shift1
     End Sub
     Sub print_rep(ByVal xs_date As Date, ByVal xe_date As Date, ByVal ybal As Double, ByVal xman_n As String, ByVal xser As Long)
         Dim rs, rs1 As ADODB.Recordset
-        rs = New ADODB.Recordset
 
         ' Clears only this user's rows in print1 before refilling it; the report's xuser parameter
         ' reads back just these rows, so users printing at once do not mix data.
@@ -198,14 +197,11 @@ Public Class shift1
 
         rs = New ADODB.Recordset
         rs1 = New ADODB.Recordset
-        Dim xs_date1, xe_date1 As Date
-        xs_date1 = xs_date
-        xe_date1 = xe_date
         ' The two dates are the parameters of the three queries below, so they read the same in any culture.
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
-        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xs_date1))
-        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xe_date1))
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xs_date))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xe_date))
 
         ' Payments are rows where type is null or 0. The left joins keep payments with no matching
         ' test or department, which then group under a null name. The vbTab only separates the
@@ -295,9 +291,9 @@ Public Class shift1
         tx = mainr.ReportDefinition.ReportObjects("text11")
         tx.Text = ComboBox1.Text
         tx = mainr.ReportDefinition.ReportObjects("text6")
-        tx.Text = xs_date1
+        tx.Text = xs_date
         tx = mainr.ReportDefinition.ReportObjects("text7")
-        tx.Text = xe_date1
+        tx.Text = xe_date
         tx = mainr.ReportDefinition.ReportObjects("text5")
         tx.Text = xman_n
         tx = mainr.ReportDefinition.ReportObjects("text8")

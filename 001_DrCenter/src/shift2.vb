@@ -151,21 +151,14 @@ Public Class shift2
     ''' </summary>
     Public Sub print_rep(ByVal xs_date As Date, ByVal xe_date As Date, ByVal ybal As Double, ByVal xman_n As String, ByVal xser As Long)
 
-        Dim r As New ADODB.Recordset, re1 As ADODB.Connection
-        re1 = db
-        re1.Execute("delete from print1 where user_c = " & xuser_code)
+        db.Execute("delete from print1 where user_c = " & xuser_code)
         Dim r8 As New ADODB.Recordset
         Dim r9 As New ADODB.Recordset
-        Dim dxs_date As Date
-        Dim dxe_date As Date
-
-        dxs_date = xs_date
-        dxe_date = xe_date
         ' The two dates are the parameters of the three queries below, so they read the same in any culture.
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
-        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, dxs_date))
-        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, dxe_date))
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xs_date))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xe_date))
 
         ' The vbTab is the only whitespace between the cash number and "and". Removing it joins
         ' them into invalid SQL.
@@ -229,7 +222,7 @@ Public Class shift2
 
         r8.Close()
 
-        Dim xd As Object = SetDefaultPrinter(xR_printer)
+        SetDefaultPrinter(xR_printer)
 
         Dim xrep As New CrystalDecisions.CrystalReports.Engine.ReportDocument()
 
@@ -272,10 +265,10 @@ Public Class shift2
         yh1.Text = xcash_nm
 
         yh1 = xrep.ReportDefinition.ReportObjects.Item("text6")
-        yh1.Text = dxs_date
+        yh1.Text = xs_date
 
         yh1 = xrep.ReportDefinition.ReportObjects.Item("text7")
-        yh1.Text = dxe_date
+        yh1.Text = xe_date
 
         yh1 = xrep.ReportDefinition.ReportObjects.Item("text5")
         yh1.Text = xman_n
