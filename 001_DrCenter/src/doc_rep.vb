@@ -5,7 +5,7 @@ Public Class doc_rep
     ''' Gate for put_data. It stays 0 while the doctor list is being bound, so the change events
     ''' fired by that binding do not run the report query. It is set to 1 once binding is finished.
     ''' </summary>
-    Dim xxx As Integer
+    Dim xready As Integer
 
     Private Sub Dg3_CellContentClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles Dg3.CellContentClick
 
@@ -105,8 +105,8 @@ Public Class doc_rep
         End While
         rds.Close()
         ' The DataSource assignment and the SelectedIndex resets below raise SelectedIndexChanged
-        ' and TextChanged. With xxx at 0, put_data returns straight away for each of them.
-        xxx = 0
+        ' and TextChanged. With xready at 0, put_data returns straight away for each of them.
+        xready = 0
         ComboBox2.SelectedIndex = -1
 
         ComboBox2.DataSource = dr2
@@ -116,10 +116,10 @@ Public Class doc_rep
         ' filter.
         ComboBox2.ValueMember = "code"
         ComboBox2.SelectedIndex = -1
-        xxx = 1
+        xready = 1
 
         ' Users without permission 91 are pinned to their own doctor code and cannot pick another
-        ' doctor. Setting SelectedValue here already triggers put_data, because xxx is 1 by now.
+        ' doctor. Setting SelectedValue here already triggers put_data, because xready is 1 by now.
         If xalow(xuser_perm, 91) = True Then
 
         Else
@@ -136,15 +136,15 @@ Public Class doc_rep
     ''' on D1 to 23:59:59 on D2, so both end days are included in full.
     ''' </summary>
     Public Sub put_data()
-        If xxx = 0 Then Exit Sub
+        If xready = 0 Then Exit Sub
         Dim ss_where As String = " And (rdate >='" & Format(D1.Value.Date, "yyyy/MM/dd 00:00:00") & "' and rdate <= '" & Format(D2.Value.Date, "yyyy/MM/dd 23:59:59") & "') "
 
-        Dim cmd22 As String
+        Dim ss_having As String
         ' The doctor condition is appended after GROUP BY, so it forms a HAVING clause. The
         ' department is not grouped, so its condition joins the WHERE conditions in ss_where.
         ' Text typed into a box that matches no item filters on code 0.
         If ComboBox2.Text <> "" Then
-            cmd22 = " Having test_data.drcode = " & Val(ComboBox2.SelectedValue)
+            ss_having = " Having test_data.drcode = " & Val(ComboBox2.SelectedValue)
         End If
 
         If CheckBox1.Checked = False Then
@@ -163,7 +163,7 @@ Public Class doc_rep
             ", COUNT(test_data.serial) AS Expr1, " & _
             "SUM(test_data.price) AS Expr2 FROM test_data LEFT OUTER JOIN " & _
             "deprat ON test_data.r_type = deprat.code LEFT OUTER JOIN " & _
-            "dr_data ON test_data.drcode = dr_data.drcode WHERE(test_data.done = 1) and test_data.drcode <> 0   " & ss_where & " GROUP BY dr_data.dr_type,dr_data.drname,test_data.drcode,dr_data.salery,dr_data.day_per" & cmd22, db)
+            "dr_data ON test_data.drcode = dr_data.drcode WHERE(test_data.done = 1) and test_data.drcode <> 0   " & ss_where & " GROUP BY dr_data.dr_type,dr_data.drname,test_data.drcode,dr_data.salery,dr_data.day_per" & ss_having, db)
 
         Dim i As Integer
         i = 0
