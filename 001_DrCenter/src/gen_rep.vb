@@ -767,20 +767,20 @@ Public Class gen_rep
     ''' earlier export of the same kind.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim x1 = CreateObject("excel.Application")
+        Dim xl_app = CreateObject("excel.Application")
 
-        If x1 Is Nothing Then
+        If xl_app Is Nothing Then
             MessageBox.Show("Excel is not properly installed!!")
             Exit Sub
         End If
         ' Excel automation can fail when the thread culture differs from Excel's language, so
         ' en-US is used until the workbook is closed. Finally restores it and quits Excel even when
         ' deleting or saving the old file throws.
-        Dim CultureInfo As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
+        Dim xculture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
-        Dim mybook As Object = x1.Workbooks.Add
+        Dim mybook As Object = xl_app.Workbooks.Add
         Dim mysheet As Object = mybook.Worksheets(1)
-        x1.Visible = True
+        xl_app.Visible = True
 
 
         Dim exdir As String = My.Application.Info.DirectoryPath & "\" & Trim("Gen_report")
@@ -850,13 +850,13 @@ Public Class gen_rep
 
         mybook.Close(SaveChanges:=True)
         Finally
-        System.Threading.Thread.CurrentThread.CurrentCulture = CultureInfo
+        System.Threading.Thread.CurrentThread.CurrentCulture = xculture
 
 
-        x1.Quit()
+        xl_app.Quit()
         releaseObject(mysheet)
         releaseObject(mybook)
-        releaseObject(x1)
+        releaseObject(xl_app)
         End Try
 
 
