@@ -158,7 +158,7 @@ Public Class exp_rep
 
         dg2.Rows.Clear()
         ' This is local, so the total restarts at zero on every refill.
-        Dim s11 As Double
+        Dim xtotal As Double
         While Not r2.EOF
             dg2.Rows.Add()
 
@@ -168,14 +168,14 @@ Public Class exp_rep
             dg2.Rows(i).Cells(3).Value = r2.Fields("notes").Value
             dg2.Rows(i).Cells(4).Value = r2.Fields("chname").Value
 
-            s11 = s11 + r2.Fields("value").Value
+            xtotal = xtotal + r2.Fields("value").Value
             i = i + 1
             r2.MoveNext()
         End While
         r2.Close()
         ' The total row is always appended, so an empty result still shows 0.00.
         dg2.Rows.Add()
-        dg2.Rows(i).Cells(1).Value = Format(s11, "0.00")
+        dg2.Rows(i).Cells(1).Value = Format(xtotal, "0.00")
         dg2.Rows(i).Cells(2).Value = "الاجمالي"
 
 

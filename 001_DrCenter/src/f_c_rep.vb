@@ -3,7 +3,7 @@ Imports Microsoft.VisualBasic.Compatibility.VB6
 Public Class f_c_rep
     Dim r1, r2 As ADODB.Recordset
     Dim xopen As Integer
-    Dim xl As Integer
+    Dim xloaded As Integer
     Private Sub f_c_rep_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' The form is moved to the corner only on its first activation.
         If xopen = 0 Then
@@ -53,7 +53,7 @@ Public Class f_c_rep
         put_data()
         ' Set last so the date, checkbox and shift grid events do not run queries while the form
         ' is still loading.
-        xl = 1
+        xloaded = 1
     End Sub
     Public Sub put_data()
         Dim xc, xcash_no As Integer
@@ -210,7 +210,7 @@ Public Class f_c_rep
     End Sub
 
     Private Sub D1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles D1.ValueChanged, D2.ValueChanged
-        If xl = 1 Then
+        If xloaded = 1 Then
             put_shift()
             put_data()
         End If
@@ -255,7 +255,7 @@ Public Class f_c_rep
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         ' Switching the checkbox only recalculates the totals; the shift list stays the same.
-        If xl = 1 Then put_data()
+        If xloaded = 1 Then put_data()
     End Sub
 
     Private Sub F2_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F2.Enter
@@ -263,6 +263,6 @@ Public Class f_c_rep
 
     Private Sub F2_RowColChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles F2.RowColChange
         ' Moving to another shift row recalculates the totals for that shift.
-        If xl = 1 Then put_data()
+        If xloaded = 1 Then put_data()
     End Sub
 End Class

@@ -84,7 +84,7 @@ Public Class shift2
         End If
         r.Close()
 
-        Dim x2 As Integer = 0
+        Dim xno_rep As Integer = 0
         ' The previous shift is always taken as the proposed number minus one. The outer join
         ' keeps the shift row even when its worker is missing, and the name then falls back to "".
         r1.Open("select * from worcker RIGHT OUTER JOIN shift ON worcker.wcode = shift.man_ where   cash_no = " & xcash_no & " and scode = " & Val(TextBox1.Text) - 1, db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
@@ -98,10 +98,10 @@ Public Class shift2
         r1.Open("select * from shift  where   cash_no = " & xcash_no & " and scode = " & Val(TextBox1.Text) - 1, db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If r1.RecordCount = 0 Then
             ' With no previous shift there is nothing to close, total or report.
-            x2 = 1
+            xno_rep = 1
             r1.Close()
         Else
-            ' If the previous shift is still open, it is closed now. If it was already closed, x2
+            ' If the previous shift is still open, it is closed now. If it was already closed, xno_rep
             ' = 1 suppresses the report, so a closing report prints only once.
             If IsDBNull(r1!e_date) Then
                 xser = IIf(IsDBNull(r1!scode) = True, "", r1!scode)
@@ -109,7 +109,7 @@ Public Class shift2
                 r1.Update()
             Else
                 xser = Val(TextBox1.Text) - 1
-                x2 = 1
+                xno_rep = 1
             End If
             ' The dates are read after the update, so the end date is the close time just written.
             xs_date = r1!s_date
@@ -117,7 +117,7 @@ Public Class shift2
             r1.Close()
         End If
 
-        If x2 = 0 Then ybal = calc_shift(xcash_no, 0, xs_date, xe_date)
+        If xno_rep = 0 Then ybal = calc_shift(xcash_no, 0, xs_date, xe_date)
         r1.Open("select * from shift ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         r1.AddNew()
         r1!scode = Val(TextBox1.Text)
@@ -129,7 +129,7 @@ Public Class shift2
 
         r1.Close()
 
-        If x2 = 0 Then
+        If xno_rep = 0 Then
             Call print_rep(xs_date, xe_date, ybal, xman_n, xser)
         End If
         shift1.put_d()
