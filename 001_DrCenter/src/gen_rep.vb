@@ -783,7 +783,7 @@ Public Class gen_rep
         xl_app.Visible = True
 
 
-        Dim exdir As String = My.Application.Info.DirectoryPath & "\" & Trim("Gen_report")
+        Dim exdir As String = My.Application.Info.DirectoryPath & "\Gen_report"
         If Not System.IO.Directory.Exists(exdir) Then
             System.IO.Directory.CreateDirectory(exdir)
         End If
