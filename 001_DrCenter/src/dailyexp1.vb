@@ -5,7 +5,7 @@ Public Class dailyexp1
     ''' r2 is reused by every query on this screen. Each block closes it before the next Open,
     ''' because an ADODB recordset that is still open cannot be opened again.
     ''' </summary>
-    Dim r1, r2, r3 As ADODB.Recordset
+    Dim r1, r2 As ADODB.Recordset
     Public xnew_ As Boolean
     Dim xopen As Integer
     ''' <summary>
@@ -54,7 +54,6 @@ Public Class dailyexp1
         End If
         r1 = New ADODB.Recordset
         r2 = New ADODB.Recordset
-        r3 = New ADODB.Recordset
         xfil = 0
 
         r1.Open("select * from cash1 ", db)

@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 Imports Microsoft.VisualBasic.Compatibility
 Public Class exp_rep
-    Dim r1, r2, r3 As ADODB.Recordset
+    Dim r1, r2 As ADODB.Recordset
 
     Private Sub exp_rep_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         xfrm = 0

@@ -204,7 +204,6 @@ Public Class gen_rep
         Dg3.Columns(4).Width = 180
         Dg3.Columns(5).Width = 180
         Dg3.Columns(6).Width = 100
-        Dim i As Integer
         Dim xd1 As String
         Dim xd2 As String
         ' Whole-day bounds: D1 from midnight, D2 up to 23:59:59 inclusive.
@@ -307,7 +306,6 @@ Public Class gen_rep
         rs = New ADODB.Recordset
         cmd.CommandText = "SELECT test_data.*,tmp_pay.tot,deprat.name as dname,drname, patient.pname AS pname,cname FROM  test_data LEFT OUTER JOIN tmp_pay ON test_data.serial = tmp_pay.serial LEFT OUTER JOIN dr_data ON test_data.drcode = dr_data.drcode LEFT OUTER JOIN cash1 ON test_data.csh_code = cash1.ccode LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code LEFT OUTER JOIN patient ON test_data.pcode = patient.pcode " & sql & " Order By rdate"
         rs.Open(cmd)
-        i = 0
         Dim rw As DataRow
         ' Single keeps about 7 significant digits. From 1,048,576 up the step is 0.125, so the
         ' cents of a large total are rounded.
@@ -373,7 +371,6 @@ Public Class gen_rep
         DG6.Columns(4).Width = 90
         DG6.Columns(5).Width = 180
         DG6.Columns(6).Width = 100
-        Dim i As Integer
         Dim xd1 As String
         Dim xd2 As String
         xd1 = Format(D1.Value.Date, "yyyy/MM/dd 00:00:00")
@@ -453,7 +450,6 @@ Public Class gen_rep
         ' Rows with a null d_ser sort as 1000, then by serial.
         cmd.CommandText = "SELECT srv_data.*, test_data.rdate ,cash1.cname, items.iname, patient.pname FROM patient RIGHT OUTER JOIN test_data ON patient.pcode = test_data.pcode LEFT OUTER JOIN cash1 ON test_data.csh_code = cash1.ccode RIGHT OUTER JOIN srv_data LEFT OUTER JOIN items ON srv_data.icode = items.code ON test_data.serial = srv_data.serial " & sql & " Order By isnull(d_ser,1000),serial"
         rs.Open(cmd)
-        i = 0
         Dim rw As DataRow
         Dim sum As Single
         table5.Clear()
@@ -606,8 +602,6 @@ Public Class gen_rep
         ' counts can be lower than the list shows.
         cmd.CommandText = "SELECT deprat.name,  test_data.r_type, COUNT(test_data.serial) AS Expr1, SUM(test_data.price) AS Expr2 FROM test_data INNER JOIN patient ON test_data.pcode = patient.pcode INNER JOIN deprat ON test_data.r_type = deprat.code " & sql & " GROUP BY deprat.name,test_data.r_type"
         rs.Open(cmd)
-        Dim i As Integer
-        i = 0
         Dg4.DataSource = table7
         Dg4.DefaultCellStyle.BackColor = Color.PaleTurquoise
         Dg4.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -674,8 +668,6 @@ Public Class gen_rep
         ' Grouped by item code as well, so items sharing a name stay on separate rows.
         cmd.CommandText = "SELECT SUM(srv_data.quan) AS Expr1, SUM(srv_data.quan * srv_data.price) AS Expr2, items.iname FROM srv_data LEFT OUTER JOIN items ON srv_data.icode = items.code LEFT OUTER JOIN test_data ON srv_data.serial = test_data.serial " & sql & " GROUP BY srv_data.icode, items.iname"
         rs.Open(cmd)
-        Dim i As Integer
-        i = 0
         Dg4.DataSource = table7
         Dg4.DefaultCellStyle.BackColor = Color.PaleTurquoise
         Dg4.CellBorderStyle = DataGridViewCellBorderStyle.Raised
