@@ -5,7 +5,7 @@ Public Class dailyexp1
     ''' r2 is reused by every query on this screen. Each block closes it before the next Open,
     ''' because an ADODB recordset that is still open cannot be opened again.
     ''' </summary>
-    Dim r1, r2, r3 As ADODB.Recordset
+    Dim r1, r2 As ADODB.Recordset
     Public xnew_ As Boolean
     Dim xopen As Integer
     ''' <summary>
@@ -54,7 +54,6 @@ Public Class dailyexp1
         End If
         r1 = New ADODB.Recordset
         r2 = New ADODB.Recordset
-        r3 = New ADODB.Recordset
         xfil = 0
 
         r1.Open("select * from cash1 ", db)
@@ -63,7 +62,6 @@ Public Class dailyexp1
         dt.Columns.Add("name", GetType(String))
         ComboBox1.Items.Clear()
         ComboBox1.SelectedIndex = -1
-        Dim i As Integer
 
         While Not r1.EOF
 
@@ -328,8 +326,7 @@ Public Class dailyexp1
         If dg2.RowCount > 0 Then
             ' DefaultButton2 makes No the default answer, so pressing Enter does not delete.
             a = MsgBox("هل تريد الإلغاء ؟ ", MsgBoxStyle.YesNo Or MsgBoxStyle.DefaultButton2 Or MsgBoxStyle.Critical, xapp)
-            ' 6 is the Yes result of MsgBox.
-            If a = 6 Then
+            If a = MsgBoxResult.Yes Then
 
                 ' Deletes by the serial held in hidden column 3 of the selected Dg3 row.
                 db.Execute("delete  from dailyexp where serial = " & Val(Dg3.Rows(Dg3.SelectedCells(0).RowIndex).Cells(3).Value.ToString))

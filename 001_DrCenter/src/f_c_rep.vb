@@ -3,7 +3,7 @@ Imports Microsoft.VisualBasic.Compatibility.VB6
 Public Class f_c_rep
     Dim r1, r2 As ADODB.Recordset
     Dim xopen As Integer
-    Dim xl As Integer
+    Dim xloaded As Integer
     Private Sub f_c_rep_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Activated
         ' The form is moved to the corner only on its first activation.
         If xopen = 0 Then
@@ -53,14 +53,13 @@ Public Class f_c_rep
         put_data()
         ' Set last so the date, checkbox and shift grid events do not run queries while the form
         ' is still loading.
-        xl = 1
+        xloaded = 1
     End Sub
     Public Sub put_data()
         Dim xc, xcash_no As Integer
         Dim xd1, xd2 As Date
         Dim det1, det2 As String
-        Dim t1, t2, t3, t4, t5, t6, t7, t8, t9, t10 As Single
-        Dim txts, txte As String
+        Dim t1, t2 As Single
         Dim tex, tew As String
 
         If ComboBox1.Text = "" Then xcash_no = 0 Else xcash_no = GetItemData(ComboBox1, ComboBox1.SelectedIndex)
@@ -188,11 +187,6 @@ Public Class f_c_rep
         Dim r As New ADODB.Recordset
         ' Every row in print1 is removed, so the table only ever holds the last saved report.
         db.Execute("delete from print1")
-        Dim i, j As Short
-        i = 0
-        j = 0
-        Dim k As Integer
-        k = 1
         r.Open("select * from print1", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         r.AddNew()
         ' Fields f1 to f10 take grid rows 0 to 9; the net in row 10 is not saved.
@@ -207,7 +201,6 @@ Public Class f_c_rep
         r.Fields("f9").Value = f1.TextMatrix(8, 1)
         r.Fields("f10").Value = f1.TextMatrix(9, 1)
         r.Fields("user_c").Value = xuser_code
-        k = k + 1
 
         r.Update()
         r.Close()
@@ -217,7 +210,7 @@ Public Class f_c_rep
     End Sub
 
     Private Sub D1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles D1.ValueChanged, D2.ValueChanged
-        If xl = 1 Then
+        If xloaded = 1 Then
             put_shift()
             put_data()
         End If
@@ -262,7 +255,7 @@ Public Class f_c_rep
 
     Private Sub CheckBox1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox1.CheckedChanged
         ' Switching the checkbox only recalculates the totals; the shift list stays the same.
-        If xl = 1 Then put_data()
+        If xloaded = 1 Then put_data()
     End Sub
 
     Private Sub F2_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles F2.Enter
@@ -270,6 +263,6 @@ Public Class f_c_rep
 
     Private Sub F2_RowColChange(ByVal sender As Object, ByVal e As System.EventArgs) Handles F2.RowColChange
         ' Moving to another shift row recalculates the totals for that shift.
-        If xl = 1 Then put_data()
+        If xloaded = 1 Then put_data()
     End Sub
 End Class

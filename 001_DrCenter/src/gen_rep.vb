@@ -21,7 +21,6 @@ Public Class gen_rep
     ''' events raised by the refill do not run a report against a half-built shift list.
     ''' </summary>
     Dim ysh_ As Integer
-    Dim XSH_L As Integer
     ''' <summary>
     ''' True from Load until the first Timer1 tick. It blocks put_d1 and DG2_SelectionChanged while
     ''' the combo boxes are bound and filled, since those steps raise change events.
@@ -205,7 +204,6 @@ Public Class gen_rep
         Dg3.Columns(4).Width = 180
         Dg3.Columns(5).Width = 180
         Dg3.Columns(6).Width = 100
-        Dim i As Integer
         Dim xd1 As String
         Dim xd2 As String
         ' Whole-day bounds: D1 from midnight, D2 up to 23:59:59 inclusive.
@@ -308,7 +306,6 @@ Public Class gen_rep
         rs = New ADODB.Recordset
         cmd.CommandText = "SELECT test_data.*,tmp_pay.tot,deprat.name as dname,drname, patient.pname AS pname,cname FROM  test_data LEFT OUTER JOIN tmp_pay ON test_data.serial = tmp_pay.serial LEFT OUTER JOIN dr_data ON test_data.drcode = dr_data.drcode LEFT OUTER JOIN cash1 ON test_data.csh_code = cash1.ccode LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code LEFT OUTER JOIN patient ON test_data.pcode = patient.pcode " & sql & " Order By rdate"
         rs.Open(cmd)
-        i = 0
         Dim rw As DataRow
         ' Single keeps about 7 significant digits. From 1,048,576 up the step is 0.125, so the
         ' cents of a large total are rounded.
@@ -374,7 +371,6 @@ Public Class gen_rep
         DG6.Columns(4).Width = 90
         DG6.Columns(5).Width = 180
         DG6.Columns(6).Width = 100
-        Dim i As Integer
         Dim xd1 As String
         Dim xd2 As String
         xd1 = Format(D1.Value.Date, "yyyy/MM/dd 00:00:00")
@@ -454,7 +450,6 @@ Public Class gen_rep
         ' Rows with a null d_ser sort as 1000, then by serial.
         cmd.CommandText = "SELECT srv_data.*, test_data.rdate ,cash1.cname, items.iname, patient.pname FROM patient RIGHT OUTER JOIN test_data ON patient.pcode = test_data.pcode LEFT OUTER JOIN cash1 ON test_data.csh_code = cash1.ccode RIGHT OUTER JOIN srv_data LEFT OUTER JOIN items ON srv_data.icode = items.code ON test_data.serial = srv_data.serial " & sql & " Order By isnull(d_ser,1000),serial"
         rs.Open(cmd)
-        i = 0
         Dim rw As DataRow
         Dim sum As Single
         table5.Clear()
@@ -575,7 +570,6 @@ Public Class gen_rep
     Sub put_d2(ByVal yd1 As DateTime, ByVal yd2 As DateTime)
         Dim rs As ADODB.Recordset
         Dim sql As String = " WHERE (rdate >=? and rdate <= ? ) and stat <> 2 "
-        Dim fld1 As String
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
         cmd.Parameters.Append(cmd.CreateParameter("yd1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, yd1))
@@ -606,10 +600,8 @@ Public Class gen_rep
         rs = New ADODB.Recordset
         ' The INNER joins leave out visits without a matching patient or clinic row, so these
         ' counts can be lower than the list shows.
-        cmd.CommandText = "SELECT deprat.name,  test_data.r_type, COUNT(test_data.serial) AS Expr1, SUM(test_data.price) AS Expr2 FROM test_data INNER JOIN patient ON test_data.pcode = patient.pcode INNER JOIN deprat ON test_data.r_type = deprat.code " & sql & " GROUP BY deprat.name,test_data.r_type" & fld1
+        cmd.CommandText = "SELECT deprat.name,  test_data.r_type, COUNT(test_data.serial) AS Expr1, SUM(test_data.price) AS Expr2 FROM test_data INNER JOIN patient ON test_data.pcode = patient.pcode INNER JOIN deprat ON test_data.r_type = deprat.code " & sql & " GROUP BY deprat.name,test_data.r_type"
         rs.Open(cmd)
-        Dim i As Integer
-        i = 0
         Dg4.DataSource = table7
         Dg4.DefaultCellStyle.BackColor = Color.PaleTurquoise
         Dg4.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -646,7 +638,6 @@ Public Class gen_rep
     ''' Per-item quantity and value totals; only rows with stat = 1 are counted.
     ''' </summary>
     Sub put_sd2(ByVal yd1 As DateTime, ByVal yd2 As DateTime)
-        Dim fld1 As String
         Dim rs As ADODB.Recordset
         Dim sql As String = " WHERE (rdate >=? and rdate <= ? ) and stat = 1 "
         Dim cmd As New ADODB.Command
@@ -675,10 +666,8 @@ Public Class gen_rep
         End If
         rs = New ADODB.Recordset
         ' Grouped by item code as well, so items sharing a name stay on separate rows.
-        cmd.CommandText = "SELECT SUM(srv_data.quan) AS Expr1, SUM(srv_data.quan * srv_data.price) AS Expr2, items.iname FROM srv_data LEFT OUTER JOIN items ON srv_data.icode = items.code LEFT OUTER JOIN test_data ON srv_data.serial = test_data.serial " & sql & " GROUP BY srv_data.icode, items.iname" & fld1
+        cmd.CommandText = "SELECT SUM(srv_data.quan) AS Expr1, SUM(srv_data.quan * srv_data.price) AS Expr2, items.iname FROM srv_data LEFT OUTER JOIN items ON srv_data.icode = items.code LEFT OUTER JOIN test_data ON srv_data.serial = test_data.serial " & sql & " GROUP BY srv_data.icode, items.iname"
         rs.Open(cmd)
-        Dim i As Integer
-        i = 0
         Dg4.DataSource = table7
         Dg4.DefaultCellStyle.BackColor = Color.PaleTurquoise
         Dg4.CellBorderStyle = DataGridViewCellBorderStyle.Raised
@@ -770,24 +759,23 @@ Public Class gen_rep
     ''' earlier export of the same kind.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
-        Dim x1 = CreateObject("excel.Application")
+        Dim xl_app = CreateObject("excel.Application")
 
-        If x1 Is Nothing Then
+        If xl_app Is Nothing Then
             MessageBox.Show("Excel is not properly installed!!")
             Exit Sub
         End If
         ' Excel automation can fail when the thread culture differs from Excel's language, so
         ' en-US is used until the workbook is closed. Finally restores it and quits Excel even when
         ' deleting or saving the old file throws.
-        Dim CultureInfo As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
+        Dim xculture As System.Globalization.CultureInfo = System.Threading.Thread.CurrentThread.CurrentCulture
         System.Threading.Thread.CurrentThread.CurrentCulture = New System.Globalization.CultureInfo("en-US")
-        Dim mybook As Object = x1.Workbooks.Add
+        Dim mybook As Object = xl_app.Workbooks.Add
         Dim mysheet As Object = mybook.Worksheets(1)
-        x1.Visible = True
+        xl_app.Visible = True
 
 
-        Dim missValue As Object = System.Reflection.Missing.Value
-        Dim exdir As String = My.Application.Info.DirectoryPath & "\" & Trim("Gen_report")
+        Dim exdir As String = My.Application.Info.DirectoryPath & "\Gen_report"
         If Not System.IO.Directory.Exists(exdir) Then
             System.IO.Directory.CreateDirectory(exdir)
         End If
@@ -854,13 +842,13 @@ Public Class gen_rep
 
         mybook.Close(SaveChanges:=True)
         Finally
-        System.Threading.Thread.CurrentThread.CurrentCulture = CultureInfo
+        System.Threading.Thread.CurrentThread.CurrentCulture = xculture
 
 
-        x1.Quit()
+        xl_app.Quit()
         releaseObject(mysheet)
         releaseObject(mybook)
-        releaseObject(x1)
+        releaseObject(xl_app)
         End Try
 
 

@@ -84,10 +84,10 @@ Public Class shift2
         End If
         r.Close()
 
-        Dim x2 As Integer = 0
+        Dim xno_rep As Integer = 0
         ' The previous shift is always taken as the proposed number minus one. The outer join
         ' keeps the shift row even when its worker is missing, and the name then falls back to "".
-        r1.Open("select * from worcker RIGHT OUTER JOIN shift ON worcker.wcode = shift.man_ where   cash_no = " & xcash_no & " and scode = " & Val(TextBox1.Text) - 1, db, 2, 3)
+        r1.Open("select * from worcker RIGHT OUTER JOIN shift ON worcker.wcode = shift.man_ where   cash_no = " & xcash_no & " and scode = " & Val(TextBox1.Text) - 1, db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If r1.RecordCount = 0 Then
             xman_n = ""
         Else
@@ -95,13 +95,13 @@ Public Class shift2
         End If
         r1.Close()
 
-        r1.Open("select * from shift  where   cash_no = " & xcash_no & " and scode = " & Val(TextBox1.Text) - 1, db, 2, 3)
+        r1.Open("select * from shift  where   cash_no = " & xcash_no & " and scode = " & Val(TextBox1.Text) - 1, db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         If r1.RecordCount = 0 Then
             ' With no previous shift there is nothing to close, total or report.
-            x2 = 1
+            xno_rep = 1
             r1.Close()
         Else
-            ' If the previous shift is still open, it is closed now. If it was already closed, x2
+            ' If the previous shift is still open, it is closed now. If it was already closed, xno_rep
             ' = 1 suppresses the report, so a closing report prints only once.
             If IsDBNull(r1!e_date) Then
                 xser = IIf(IsDBNull(r1!scode) = True, "", r1!scode)
@@ -109,7 +109,7 @@ Public Class shift2
                 r1.Update()
             Else
                 xser = Val(TextBox1.Text) - 1
-                x2 = 1
+                xno_rep = 1
             End If
             ' The dates are read after the update, so the end date is the close time just written.
             xs_date = r1!s_date
@@ -117,8 +117,8 @@ Public Class shift2
             r1.Close()
         End If
 
-        If x2 = 0 Then ybal = calc_shift(xcash_no, 0, xs_date, xe_date)
-        r1.Open("select * from shift ", db, 2, 3)
+        If xno_rep = 0 Then ybal = calc_shift(xcash_no, 0, xs_date, xe_date)
+        r1.Open("select * from shift ", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         r1.AddNew()
         r1!scode = Val(TextBox1.Text)
         ' D2 is disabled, so the start time is the value it held when the form was created.
@@ -129,7 +129,7 @@ Public Class shift2
 
         r1.Close()
 
-        If x2 = 0 Then
+        If xno_rep = 0 Then
             Call print_rep(xs_date, xe_date, ybal, xman_n, xser)
         End If
         shift1.put_d()
@@ -151,28 +151,21 @@ Public Class shift2
     ''' </summary>
     Public Sub print_rep(ByVal xs_date As Date, ByVal xe_date As Date, ByVal ybal As Double, ByVal xman_n As String, ByVal xser As Long)
 
-        Dim r As New ADODB.Recordset, re1 As ADODB.Connection
-        re1 = db
-        re1.Execute("delete from print1 where user_c = " & xuser_code)
+        db.Execute("delete from print1 where user_c = " & xuser_code)
         Dim r8 As New ADODB.Recordset
         Dim r9 As New ADODB.Recordset
-        Dim dxs_date As Date
-        Dim dxe_date As Date
-
-        dxs_date = xs_date
-        dxe_date = xe_date
         ' The two dates are the parameters of the three queries below, so they read the same in any culture.
         Dim cmd As New ADODB.Command
         cmd.ActiveConnection = db
-        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, dxs_date))
-        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, dxe_date))
+        cmd.Parameters.Append(cmd.CreateParameter("d1", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xs_date))
+        cmd.Parameters.Append(cmd.CreateParameter("d2", ADODB.DataTypeEnum.adDBTimeStamp, ADODB.ParameterDirectionEnum.adParamInput, 0, xe_date))
 
         ' The vbTab is the only whitespace between the cash number and "and". Removing it joins
         ' them into invalid SQL.
         cmd.CommandText = "SELECt sum(aml) as a1 ,count(an_serial) as a2, deprat.name FROM payment LEFT OUTER JOIN test_data ON payment.ccode = test_data.csh_code AND payment.an_serial = test_data.serial LEFT OUTER JOIN deprat ON test_data.r_type = deprat.code WHERE (p_date >= ? AND p_date <= ?) and ccode = " & xcash_no & vbTab & "and type = 0 group by deprat.name"
         r8.Open(cmd)
 
-        r9.Open("select * from [print1]", db, 2, 3)
+        r9.Open("select * from [print1]", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Do Until r8.EOF
             r9.AddNew()
             r9!f1 = r8!name
@@ -192,7 +185,7 @@ Public Class shift2
         cmd.CommandText = "SELECt sum(aml) as a1 ,count(an_serial) as a2, deprat.name FROM deprat RIGHT OUTER JOIN test_data ON deprat.code = test_data.r_type RIGHT OUTER JOIN payment ON test_data.serial = payment.an_serial AND test_data.csh_code = payment.ccode WHERE (p_date >= ? AND p_date <= ?) and ccode = " & xcash_no & vbTab & "and type = 1 group by deprat.name"
         r8.Open(cmd)
 
-        r9.Open("select * from [print1]", db, 2, 3)
+        r9.Open("select * from [print1]", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Do Until r8.EOF
             r9.AddNew()
             r9!f1 = r8!name
@@ -212,7 +205,7 @@ Public Class shift2
 
         cmd.CommandText = "SELECT SUM(dailyexp.value) AS Expr1, mainx.name FROM dailyexp LEFT OUTER JOIN mainx ON dailyexp.mcode = mainx.code WHERE  (expdate >= ? AND expdate <= ?) and (dailyexp.cash_n = " & xcash_no & ") GROUP BY dailyexp.mcode, mainx.name"
         r8.Open(cmd)
-        r9.Open("select * from [print1]", db, 2, 3)
+        r9.Open("select * from [print1]", db, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
         Do Until r8.EOF
             r9.AddNew()
             r9!f1 = r8!name
@@ -229,7 +222,7 @@ Public Class shift2
 
         r8.Close()
 
-        Dim xd As Object = SetDefaultPrinter(xR_printer)
+        SetDefaultPrinter(xR_printer)
 
         Dim xrep As New CrystalDecisions.CrystalReports.Engine.ReportDocument()
 
@@ -272,10 +265,10 @@ Public Class shift2
         yh1.Text = xcash_nm
 
         yh1 = xrep.ReportDefinition.ReportObjects.Item("text6")
-        yh1.Text = dxs_date
+        yh1.Text = xs_date
 
         yh1 = xrep.ReportDefinition.ReportObjects.Item("text7")
-        yh1.Text = dxe_date
+        yh1.Text = xe_date
 
         yh1 = xrep.ReportDefinition.ReportObjects.Item("text5")
         yh1.Text = xman_n
